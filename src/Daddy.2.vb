@@ -1,0 +1,7 @@
+Partial Public Class Daddy
+	Inherits System.Windows.Forms.Form
+
+#Region " Menu Declarations "
+#End Region
+
+End Class

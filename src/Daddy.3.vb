@@ -1,0 +1,4 @@
+Partial Public Class Daddy
+    Inherits System.Windows.Forms.Form
+
+End Class
