@@ -25,7 +25,7 @@ Partial Public Class Daddy
             InternetGetLastResponseInfo(i, szDesc, j)
             ' The first call only reports the length in j; the second call needs a buffer that
             ' long. If j comes back as 40, the buffer is 41 "0" characters.
-            szBuffer = StrDup(j + 1, "0")
+            szBuffer = StrDup(CInt(j + 1), "0")
             InternetGetLastResponseInfo(i, szBuffer, j)
             szError = szCallFunction & " Extd Err: " & i & " " & szBuffer
             MsgBox(szError)

@@ -98,7 +98,7 @@ Err_Renamed:
         ' Integer division: 2000 \ 6 = 333 pods.
         MaxPods = MaxPlayers \ 6
         abort = False
-        AppPath = Application.StartupPath & "\"
+        AppPath = Application.StartupPath & IO.Path.DirectorySeparatorChar
         fileSpeech = AppPath & "speech.dat"
         ' The main window is shown before the splash, which opens as its MDI child. Sleep blocks
         ' the UI thread for the 2 seconds.

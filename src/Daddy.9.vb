@@ -84,10 +84,10 @@ Partial Public Class Daddy
             LoadEventPrizes()
 
             If FO(nx).program > 0 Then
-                ' A format set for the current round in melvatiaFormat takes precedence over the
+                ' A format set for the current round in dciFormat takes precedence over the
                 ' event's own format; zero means none is set.
-                If melvatiaFormat(nx, FO(nx).program) > 0 Then
-                    Gfmtix = FindGameIndex(melvatiaFormat(nx, FO(nx).program))
+                If dciFormat(nx, FO(nx).program) > 0 Then
+                    Gfmtix = FindGameIndex(dciFormat(nx, FO(nx).program))
                 Else
                     Gfmtix = FindGameIndex(FO(nx).format)
                 End If

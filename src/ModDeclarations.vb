@@ -83,7 +83,7 @@ Module ModDeclarations
     ''' which also holds for the other (,) and (,,) arrays here.
     ''' </summary>
     Public sTable(,) As Integer
-    Public melvatiaFormat(,) As Integer
+    Public dciFormat(,) As Integer
     Public WOTCcert As String
     Public TimeStampPair(,) As String
 
@@ -574,7 +574,7 @@ Module ModDeclarations
     Public fileServerTrans As String
     Public fileClientTrans As String
     Public fileEvPrizes() As String
-    Public fileRatings As String
+    Public fileRatings() As String
 
     Public SEActive As Boolean
     Public SEdir As String

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Data.SqlClient
 Imports System.Drawing.Printing
 
-Module Module4
+Partial Module Module4
 
     ''' <summary>
     ''' Character position where the next page starts. All four print jobs share this one value, so

@@ -779,4 +779,9 @@ fejl:
         Me.Close()
     End Sub
 
+    Private Sub SaveAP()
+    End Sub
+
+    Private Sub SMessage(ByVal mailTo As String, ByVal subject As String, ByVal body As String)
+    End Sub
 End Class

@@ -1106,7 +1106,7 @@ next1:                  Next cnt1
                     For ent = 1 To remember
                         writer.WriteStartElement("round")
                         writer.WriteAttributeString("number", ent.ToString)
-                        If melvatiaFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", melvatiaFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
+                        If dciFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", dciFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
                         ' A stored timestamp is used only when it has 19 or 20 characters
                         ' (yyyy-MM-ddTHH:mm:ss, plus one optional character). Otherwise 09:00:00
                         ' on the event date is used.
@@ -1274,7 +1274,7 @@ next5:                      Next cnt1
                     For ent = 1 To remember 'ent = round
                         writer.WriteStartElement("round")
                         writer.WriteAttributeString("number", ent.ToString)
-                        If melvatiaFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", melvatiaFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
+                        If dciFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", dciFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
                         If Len(TimeStampPair(nx, ent)) = 19 Or Len(TimeStampPair(nx, ent)) = 20 Then
                             writer.WriteAttributeString("date", TimeStampPair(nx, ent))
                         Else
@@ -1366,7 +1366,7 @@ next5:                      Next cnt1
                     For ent = 1 To remember 'ent = round
                         writer.WriteStartElement("round")
                         writer.WriteAttributeString("number", ent.ToString)
-                        If melvatiaFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", melvatiaFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
+                        If dciFormat(nx, ent) > 0 Then writer.WriteAttributeString("gamecd", dciFormat(nx, ent).ToString) Else writer.WriteAttributeString("gamecd", FO(nx).format.ToString)
                         If Len(TimeStampPair(nx, ent)) = 19 Or Len(TimeStampPair(nx, ent)) = 20 Then
                             writer.WriteAttributeString("date", TimeStampPair(nx, ent))
                         Else
@@ -1841,7 +1841,7 @@ next5:                      Next cnt1
                                 ' Every swiss and playoff round takes the new format, so each
                                 ' round's gamecd in the report follows it.
                                 For cnt2 = 1 To FO(nx).ar + FO(nx).POar
-                                    melvatiaFormat(nx, cnt2) = tall
+                                    dciFormat(nx, cnt2) = tall
                                 Next
                             Else
                                 VB.MsgBox(langL(170, 1), VB.MsgBoxStyle.Exclamation) : TextBox1.Focus() : Exit Sub

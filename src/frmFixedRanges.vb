@@ -679,4 +679,12 @@ Optimering:
             Me.Close()
         End If
     End Sub
+    Private Sub LoadFixedRanges()
+    End Sub
+
+    Private Sub SaveFixedRanges()
+    End Sub
+
+    Private Sub MakeFixedRanges()
+    End Sub
 End Class

@@ -929,4 +929,6 @@ slut:
             Button1.PerformClick()
         End If
     End Sub
+    Private Sub frmJudges_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
 End Class

@@ -7,6 +7,10 @@ Imports System.Drawing.Printing
 ''' "X", 5 hidden index into LP. Row 0 is the fixed header, and data rows start at 1.
 ''' </summary>
 Public Class frmLocalPlayers2
+    Private Const vbKeyReturn As Integer = Keys.Return
+    Private Const vbKeySpace As Integer = Keys.Space
+    Private Const vbKeyUp As Integer = Keys.Up
+    Private Const vbKeyDown As Integer = Keys.Down
 
     ''' <summary>
     ''' The last sort applied: 0 pin, 1 country, 2 first or last name. The search compares it with 3

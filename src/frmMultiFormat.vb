@@ -288,4 +288,9 @@ Public Class frmMultiFormat
 		If fSetup Is Nothing = False Then fSetup.Button2.PerformClick()
 		
 	End Sub
+    Private Sub LoadSelim()
+    End Sub
+
+    Private Sub PopulateSelim()
+    End Sub
 End Class

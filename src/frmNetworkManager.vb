@@ -1303,4 +1303,6 @@ ShowRadioButtons:
 
     Delegate Sub CStransUpdater(ByVal t As String)
 
+    Private Sub PopulateRatings2()
+    End Sub
 End Class

@@ -111,14 +111,14 @@ Partial Public Class frmPlayerEntry
                 ' Yes goes on to the file dialog at L3. No asks a second question whose default is
                 ' No, and only a Yes there drops the current database. Either way the handler then
                 ' exits.
-                xx = MsgBox(langL(1581), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+                xx = MsgBox(langL(1581, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                 If xx = MsgBoxResult.Yes Then
                 Else
-                    xx = MsgBox(langL(1582), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
+                    xx = MsgBox(langL(1582, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
                     If xx <> MsgBoxResult.No Then
                         koord.pin_dbname = ""
                         If Not (fPINdb Is Nothing) Then fPINdb.Close()
-                        If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504)
+                        If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504, 1)
                     End If
                     TextBox3.Focus()
                     Exit Sub
@@ -127,7 +127,7 @@ Partial Public Class frmPlayerEntry
                 If Len(TextBox3.Text) = 8 Then
                     If ValidPin(Val(TextBox3.Text)) = False Then
                         Media.SystemSounds.Beep.Play()
-                        MsgBox(langL(1043), MsgBoxStyle.Exclamation)
+                        MsgBox(langL(1043, 1), MsgBoxStyle.Exclamation)
                         TextBox3.Focus()
                         Exit Sub
                     End If
@@ -144,20 +144,20 @@ Partial Public Class frmPlayerEntry
                 If Len(TextBox3.Text) = 10 Then
                     If ValidPin(Val(TextBox3.Text)) = False Then
                         Media.SystemSounds.Beep.Play()
-                        MsgBox(langL(1043), MsgBoxStyle.Exclamation)
+                        MsgBox(langL(1043, 1), MsgBoxStyle.Exclamation)
                         TextBox3.Focus()
                         Exit Sub
                     End If
                     PINmdbLookup()
                     Exit Sub
                 End If
-                xx = MsgBox(langL(1581), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+                xx = MsgBox(langL(1581, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                 If xx = MsgBoxResult.Yes Then
                 Else
-                    xx = MsgBox(langL(1582), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
+                    xx = MsgBox(langL(1582, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
                     If xx <> MsgBoxResult.No Then
                         koord.pin_dbname = ""
-                        If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504)
+                        If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504, 1)
                     End If
                     TextBox3.Focus()
                     Exit Sub
@@ -175,7 +175,7 @@ Partial Public Class frmPlayerEntry
                     If Len(TextBox3.Text) = 8 OrElse Len(TextBox3.Text) = 10 Then
                         If ValidPin(Val(TextBox3.Text)) = False Then
                             Media.SystemSounds.Beep.Play()
-                            MsgBox(langL(1043), MsgBoxStyle.Exclamation)
+                            MsgBox(langL(1043, 1), MsgBoxStyle.Exclamation)
                             TextBox3.Focus()
                             Exit Sub
                         End If
@@ -186,13 +186,13 @@ Partial Public Class frmPlayerEntry
                         Exit Sub
                     End If
                 Else
-                    xx = MsgBox(langL(1581), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+                    xx = MsgBox(langL(1581, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                     If xx = MsgBoxResult.Yes Then
                     Else
-                        xx = MsgBox(langL(1582), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
+                        xx = MsgBox(langL(1582, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2)
                         If xx <> MsgBoxResult.No Then
                             koord.pin_dbname = ""
-                            If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504)
+                            If lasp = 0 Then Label1.Visible = False Else Label1.Text = langL(1504, 1)
                         End If
                         TextBox3.Focus()
                         Exit Sub
@@ -230,7 +230,7 @@ L3:     On Error GoTo L4
         ' With Option Compare Text both checks ignore case, so "pin" and ".MDB" also match.
         ' Otherwise an OK/Cancel question defaults to Cancel. Cancel stops, and OK shows a notice
         ' and goes on with the current koord.pin_dbname.
-        If InStr(1, Filename, "Pin") > 0 AndAlso Strings.Right(Filename, 4) = ".mdb" Then koord.pin_dbname = Filename Else Cursor = Cursors.Default : xx = MsgBox(langL(1583) & vbCrLf & langL(1611), MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2) : If xx = MsgBoxResult.Ok Then MsgBox(langL(1584), MsgBoxStyle.Information) Else Button1.Focus() : Exit Sub
+        If InStr(1, Filename, "Pin") > 0 AndAlso Strings.Right(Filename, 4) = ".mdb" Then koord.pin_dbname = Filename Else Cursor = Cursors.Default : xx = MsgBox(langL(1583, 1) & vbCrLf & langL(1611, 1), MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2) : If xx = MsgBoxResult.Ok Then MsgBox(langL(1584, 1), MsgBoxStyle.Information) Else Button1.Focus() : Exit Sub
 
         Cursor = Cursors.WaitCursor
         Application.DoEvents()
@@ -253,12 +253,12 @@ L3:     On Error GoTo L4
         End With
         Application.DoEvents()
         Cursor = Cursors.Default
-        Label1.Text = langL(892)
+        Label1.Text = langL(892, 1)
         Label1.Visible = True
         If RadioButton4.Checked = True OrElse RadioButton5.Checked = True Then
-            Button12.Text = langL(890)
+            Button12.Text = langL(890, 1)
         Else
-            Button12.Text = langL(398)
+            Button12.Text = langL(398, 1)
         End If
         Cursor = Cursors.Default
         TextBox3.Focus()
@@ -293,7 +293,7 @@ L4:     If xx <> MsgBoxResult.Cancel Then
             .Height = Height
             .Top = Top
             Dim screenSize As Rectangle : screenSize = Screen.GetBounds(Me) : .Left = screenSize.Width - .Width
-            .TextBox1.Text = langL(234) : .TextBox1.SendToBack() : .Show() : Application.DoEvents()
+            .TextBox1.Text = langL(234, 1) : .TextBox1.SendToBack() : .Show() : Application.DoEvents()
         End With
         fInfo.Focus()
     End Sub
@@ -304,7 +304,7 @@ L4:     If xx <> MsgBoxResult.Cancel Then
             .Height = Height
             .Top = Top
             Dim screenSize As Rectangle : screenSize = Screen.GetBounds(Me) : .Left = screenSize.Width - .Width
-            .TextBox1.Text = langL(328) : .TextBox1.SendToBack() : .Show() : Application.DoEvents()
+            .TextBox1.Text = langL(328, 1) : .TextBox1.SendToBack() : .Show() : Application.DoEvents()
         End With
         fInfo.Focus()
     End Sub
@@ -317,12 +317,12 @@ L4:     If xx <> MsgBoxResult.Cancel Then
         Dim seed As Integer
         If FO(nx).program > 0 Then
             If FO(nx).BoardGame Then
-                MsgBox(langL(1853), MsgBoxStyle.Information)
+                MsgBox(langL(1853, 1), MsgBoxStyle.Information)
                 RadioButton1.Checked = True
                 Exit Sub
             End If
             If FO(nx).DoubleElim OrElse FO(nx).DoubleSwiss OrElse FO(nx).SwissSkin Then
-                MsgBox(langL(1933), MsgBoxStyle.Information)
+                MsgBox(langL(1933, 1), MsgBoxStyle.Information)
                 RadioButton1.Checked = True
                 Exit Sub
             End If
@@ -341,17 +341,17 @@ L4:     If xx <> MsgBoxResult.Cancel Then
                     If Aktive(nx) = 2 ^ seed Then w9 = 1 : Exit For
                 Next
                 If w9 = 1 OrElse FO(nx).program > 1 OrElse FO(nx).kampf > 0 Then
-                    txt1 = langL(708)
+                    txt1 = langL(708, 1)
                     ' A full power-of-two bracket takes no new player once program is ahead of
                     ' kampf.
-                    If w9 = 1 AndAlso FO(nx).program > FO(nx).kampf Then Media.SystemSounds.Beep.Play() : txt1 = txt1 & vbCrLf & langL(1709) : MsgBox(txt1, MsgBoxStyle.Exclamation) : RadioButton1.Checked = True : Exit Sub
+                    If w9 = 1 AndAlso FO(nx).program > FO(nx).kampf Then Media.SystemSounds.Beep.Play() : txt1 = txt1 & vbCrLf & langL(1709, 1) : MsgBox(txt1, MsgBoxStyle.Exclamation) : RadioButton1.Checked = True : Exit Sub
                 End If
             End If
             ' kampf equal to program and above 0: non-Selim events need an OK first, and the new
             ' number is fixed as read-only.
             If FO(nx).kampf > 0 AndAlso FO(nx).kampf = FO(nx).program Then
-                If FO(nx).Selim = False Then emne = MsgBox(langL(956), MsgBoxStyle.OkCancel + MsgBoxStyle.Information) : If emne = MsgBoxResult.Ok Then Else RadioButton1.Checked = True : Exit Sub
-                If Label1.Visible Then Button12.Text = langL(890)
+                If FO(nx).Selim = False Then emne = MsgBox(langL(956, 1), MsgBoxStyle.OkCancel + MsgBoxStyle.Information) : If emne = MsgBoxResult.Ok Then Else RadioButton1.Checked = True : Exit Sub
+                If Label1.Visible Then Button12.Text = langL(890, 1)
                 ' Next free number, e.g. asp 24 gives 25.
                 TextBox1.Text = asp(nx) + 1
                 TextBox1.ReadOnly = True
@@ -362,8 +362,8 @@ L4:     If xx <> MsgBoxResult.Cancel Then
                 TextBox3.Focus()
             Else
                 ' A kampf between 0 and program blocks new entries.
-                If FO(nx).kampf > 0 AndAlso FO(nx).kampf < FO(nx).program Then Media.SystemSounds.Beep.Play() : MsgBox(langL(1841), MsgBoxStyle.Exclamation) : RadioButton1.Checked = True : Exit Sub
-                If Label1.Visible Then Button12.Text = langL(890)
+                If FO(nx).kampf > 0 AndAlso FO(nx).kampf < FO(nx).program Then Media.SystemSounds.Beep.Play() : MsgBox(langL(1841, 1), MsgBoxStyle.Exclamation) : RadioButton1.Checked = True : Exit Sub
+                If Label1.Visible Then Button12.Text = langL(890, 1)
                 TextBox1.Text = asp(nx) + 1
                 TextBox1.ReadOnly = True
                 TextBox2.Text = ""
@@ -377,7 +377,7 @@ L4:     If xx <> MsgBoxResult.Cancel Then
         Else
             ' In team events new entries are allowed only before the program starts.
             If FO(nx).program > 0 Then TextBox1.Text = "" : RadioButton1.Checked = True : Exit Sub
-            If Label1.Visible Then Button12.Text = langL(890)
+            If Label1.Visible Then Button12.Text = langL(890, 1)
             TextBox1.Text = asp(nx) + 1
             TextBox2.Text = ""
             TextBox10.Text = ""
@@ -395,7 +395,7 @@ L4:     If xx <> MsgBoxResult.Cancel Then
         ' Setting Checked from code raises CheckedChanged, not Click, so RadioButton4_Click's
         ' checks and field setup do not run here.
         If asp(nx) = 0 AndAlso FO(nx).Team = False Then RadioButton4.Checked = True : Exit Sub
-        If Label1.Visible Then Button12.Text = langL(398)
+        If Label1.Visible Then Button12.Text = langL(398, 1)
         ' Undoes the read-only set by RadioButton4.
         TextBox1.ReadOnly = False
         TextBox3.Text = ""
@@ -428,7 +428,7 @@ L4:     If xx <> MsgBoxResult.Cancel Then
     Private Sub RadioButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton2.Click
         On Error Resume Next
         If asp(nx) = 0 AndAlso FO(nx).Team = False Then RadioButton4.Checked = True : Exit Sub
-        If Label1.Visible Then Button12.Text = langL(398)
+        If Label1.Visible Then Button12.Text = langL(398, 1)
         If FO(nx).program = 0 Then
             CheckBox3.Checked = False
             TextBox1.Text = ""

@@ -1129,4 +1129,6 @@ slut:
             Me.Close()
         End If
     End Sub
+    Private Sub OrderFixedSeats(ByVal Seats As Integer)
+    End Sub
 End Class

@@ -669,4 +669,6 @@ Public Class frmPrizes
         End With
     End Sub
 
+    Private Sub SaveEventPrizes()
+    End Sub
 End Class

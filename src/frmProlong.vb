@@ -1,4 +1,5 @@
 Public Class frmProlong
+    Private Const charTab As String = vbTab
     Private nyident As String
     Private Sub skriv_label()
         Dim s As String = langL(1469, 1)
@@ -365,7 +366,7 @@ Public Class frmProlong
             FO(nx).BoardGame = False
             ' Format is set for 4 + 5 = 9 entries.
             For i = 1 To (FO(nx).ar + 5)
-                melvatiaFormat(nx, i) = 37
+                dciFormat(nx, i) = 37
             Next i
         End If
         For i = 1 To FO(nx).ar

@@ -11,6 +11,8 @@ Imports ClassLibrary1
 
 Public Class frmRating
     Inherits System.Windows.Forms.Form
+    ' Column of langL that the printouts read.
+    Private Const G As Integer = 1
     Dim dlgPS As New PageSetupDialog
     Dim dlgFD As New FontDialog
     Dim dlgPD As New PrintDialog

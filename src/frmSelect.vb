@@ -382,7 +382,7 @@ Public Class frmSelect
             End If
             'NOT BOARD GAME ONLY
         Else
-            Laufzeit = Timer
+            Laufzeit = DateAndTime.Timer
             ListBox3.Items.Clear()
             'SELECT TABLE
             'LISTBOX1 PLAYER
@@ -422,7 +422,7 @@ Public Class frmSelect
                         ' Timer counts seconds, so the repeated passes caused by duplicate draws
                         ' stop after about three seconds, even if fewer tables than requested were
                         ' found.
-                        If Timer - Laufzeit > 3 Then Exit Do
+                        If DateAndTime.Timer - Laufzeit > 3 Then Exit Do
                         For x = 1 To CInt(Val(TextBox2.Text))   'NUMBER OF TABLES
                             ok = 0
                             Do

@@ -707,4 +707,9 @@ DriveErr:
             Command3.PerformClick()
         End If
     End Sub
+    Private Sub vis_mp3()
+    End Sub
+
+    Private Sub vis_mp5()
+    End Sub
 End Class

@@ -138,7 +138,7 @@ Partial Public Class frmTeam
                     With Team(x)
                         ' Any '&' in the team name shows as a space, so the box text can differ
                         ' from the stored name.
-                        TextBox6.Text = Replace(.TeamName, "&", " ")
+                        TextBox6.Text = Strings.Replace(.TeamName, "&", " ")
                         TextBox10.Text = .Country
                     End With
                     TextBox1.Text = ""

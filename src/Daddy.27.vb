@@ -1,0 +1,127 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Data.OleDb
+
+''' <summary>
+''' Start of the main window: its constructor, the language tables and the menus shown before and
+''' after the user file is read.
+''' </summary>
+Partial Public Class Daddy
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>Column of langL that the messages of this window read.</summary>
+    Private Const iLang As Integer = 1
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Fills menusL() from table Menus of the English database, then of the chosen one, and gives
+    ''' each menu item named in that table its caption. A text missing from the chosen database
+    ''' keeps the English one.
+    ''' </summary>
+    Private Sub SetMenus(ByVal language As Integer, ByVal englishDB As String, ByVal chosenDB As String)
+        Dim item As System.Reflection.FieldInfo
+        Dim rd As OleDbDataReader
+        ReDim menusL(300)
+        For Each f As String In New String() {englishDB, chosenDB}
+            rd = OpenLanguageTable(f, "SELECT ID, Name, Caption FROM Menus")
+            While rd.Read()
+                If rd.IsDBNull(2) Then Continue While
+                If Not rd.IsDBNull(0) Then menusL(CInt(rd.GetValue(0))) = rd.GetString(2)
+                If rd.IsDBNull(1) Then Continue While
+                item = GetType(Daddy).GetField(rd.GetString(1), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase)
+                If item IsNot Nothing Then CType(item.GetValue(Me), MenuItem).Text = rd.GetString(2)
+            End While
+            rd.Close()
+            If chosenDB = englishDB Then Exit For
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Fills langL(id, 1) with the texts of table Dialogs in the chosen language, falling back to
+    ''' English, and langL(id, 2) with the English texts.
+    ''' </summary>
+    Private Sub SetDialogs(ByVal language As Integer, ByVal englishDB As String, ByVal chosenDB As String)
+        Dim id As Integer
+        Dim rd As OleDbDataReader
+        ReDim langL(2200, 2)
+        For Each f As String In New String() {englishDB, chosenDB}
+            rd = OpenLanguageTable(f, "SELECT ID, Caption FROM Dialogs")
+            While rd.Read()
+                If rd.IsDBNull(1) Then Continue While
+                id = CInt(rd.GetValue(0))
+                langL(id, 1) = rd.GetString(1)
+                If f Is englishDB Then langL(id, 2) = rd.GetString(1)
+            End While
+            rd.Close()
+            If chosenDB = englishDB Then Exit For
+        Next
+    End Sub
+
+    ''' <summary>A reader over one table of a language database; closing it closes the file.</summary>
+    Private Function OpenLanguageTable(ByVal file As String, ByVal sql As String) As OleDbDataReader
+        Dim cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+        cn.Open()
+        Return New OleDbCommand(sql, cn).ExecuteReader(CommandBehavior.CloseConnection)
+    End Function
+
+    ''' <summary>
+    ''' The menus with no event open: the tournament menus, without the side-event ones.
+    ''' </summary>
+    Private Sub Menu_managementStart()
+        For Each m As MenuItem In New MenuItem() {mnuFile, mnuEdit, mnuView, mnuPerform, mnuPrint}
+            m.Visible = True
+            m.Enabled = True
+        Next
+        For Each m As MenuItem In New MenuItem() {mnuFile2, mnuEdit2, mnuView2, mnuPerform2, mnuPrint2}
+            m.Visible = False
+        Next
+        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose, mnuEdit, mnuView, mnuPerform, mnuPrint}
+            m.Enabled = False
+        Next
+        mnuDCIutil.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' After the user file is read: the items that its options turn on.
+    ''' </summary>
+    Private Sub Menu_managementStart2()
+        mnuSideEvents.Visible = UserConfig.SideEvents
+        mnuCS.Visible = UserConfig.ClientServer
+        mnuComposite.Visible = UserConfig.Composite
+        mnuMultiFormat.Visible = UserConfig.Multiformat
+        mnuSpecialEditor.Visible = UserConfig.SpecialEditor
+        mnuSwissSkin.Visible = UserConfig.SwissSkin
+        mnuSideboard.Visible = UserConfig.SideBoard
+        mnuImportPre.Visible = UserConfig.PreRegistration
+        mnuViewPreReg.Visible = UserConfig.PreRegistration
+        pmnuPreReg.Visible = UserConfig.PreRegistration
+        MenuProPins.Visible = UserConfig.UseProFlag
+        mnuImportRatings.Visible = UserConfig.UseRatings
+        mnuCalcAwardByes.Visible = UserConfig.AwardedByes
+        mnuCut.Visible = UserConfig.Cut
+        mnuPlayoffPairing.Visible = UserConfig.Playoff
+        mnuBrackets.Visible = UserConfig.Playoff
+        mnuAlert.Visible = UserConfig.PhoneAlerts Or UserConfig.EmailAlerts
+        mnuCellProvider.Visible = UserConfig.PhoneAlerts
+        mnupAlertSlip.Visible = UserConfig.PhoneAlerts Or UserConfig.EmailAlerts
+        mnuDCIutil.Visible = UserConfig.DCIutilities
+        mnuCertify.Visible = OPcertification
+    End Sub
+
+    Private Sub ClientServerBackup()
+    End Sub
+
+    Private Sub SavePenalties()
+    End Sub
+
+    Private Sub PlayoffPairing()
+    End Sub
+
+    Private Sub ProFlagUpdate()
+    End Sub
+End Class

@@ -1,0 +1,2 @@
+Public Class frmAboutW
+End Class

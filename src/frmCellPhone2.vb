@@ -1,0 +1,2 @@
+Public Class frmCellPhone2
+End Class

@@ -1,0 +1,2 @@
+Public Class frmCellPhone3
+End Class

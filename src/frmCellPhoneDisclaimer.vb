@@ -1,0 +1,2 @@
+Public Class frmCellPhoneDisclaimer
+End Class

@@ -1,0 +1,2 @@
+Public Class frmCertification
+End Class

@@ -1,0 +1,2 @@
+Public Class frmCleanup
+End Class

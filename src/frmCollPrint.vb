@@ -1,0 +1,2 @@
+Public Class frmCollPrint
+End Class

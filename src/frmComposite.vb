@@ -1,0 +1,2 @@
+Public Class frmComposite
+End Class

@@ -1,0 +1,2 @@
+Public Class frmCreateA
+End Class

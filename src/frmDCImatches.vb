@@ -1,0 +1,2 @@
+Public Class frmDCImatches
+End Class

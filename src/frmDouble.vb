@@ -1,0 +1,2 @@
+Public Class frmDouble
+End Class

@@ -1,0 +1,2 @@
+Public Class frmDraftSeating
+End Class

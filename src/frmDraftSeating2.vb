@@ -1,0 +1,2 @@
+Public Class frmDraftSeating2
+End Class

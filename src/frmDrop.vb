@@ -1,0 +1,2 @@
+Public Class frmDrop
+End Class

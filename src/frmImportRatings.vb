@@ -1,0 +1,2 @@
+Public Class frmImportRatings
+End Class

@@ -1,0 +1,2 @@
+Public Class frmInfo
+End Class

@@ -1,0 +1,2 @@
+Public Class frmKlokke
+End Class

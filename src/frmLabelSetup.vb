@@ -1,0 +1,2 @@
+Public Class frmLabelSetup
+End Class

@@ -1,0 +1,30 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmM1
+    Inherits System.Windows.Forms.Form
+    <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If Not components Is Nothing Then components.Dispose()
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents AxMSFlexGrid1 As AxMSFlexGridLib.AxMSFlexGrid
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.AxMSFlexGrid1 = New AxMSFlexGridLib.AxMSFlexGrid
+        CType(Me.AxMSFlexGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        Me.AxMSFlexGrid1.Name = "AxMSFlexGrid1"
+        Me.AxMSFlexGrid1.Location = New System.Drawing.Point(8, 8)
+        Me.AxMSFlexGrid1.Size = New System.Drawing.Size(560, 300)
+        Me.Controls.Add(Me.AxMSFlexGrid1)
+        CType(Me.AxMSFlexGrid1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ClientSize = New System.Drawing.Size(576, 324)
+        Me.Name = "frmM1"
+        Me.Text = "frmM1"
+        Me.ResumeLayout(False)
+    End Sub
+End Class

@@ -1,0 +1,2 @@
+Public Class frmM1
+End Class

@@ -1,0 +1,2 @@
+Public Class frmM2
+End Class

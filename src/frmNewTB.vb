@@ -1,0 +1,2 @@
+Public Class frmNewTB
+End Class

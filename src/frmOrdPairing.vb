@@ -1,0 +1,2 @@
+Public Class frmOrdPairing
+End Class

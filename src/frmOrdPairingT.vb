@@ -1,0 +1,2 @@
+Public Class frmOrdPairingT
+End Class

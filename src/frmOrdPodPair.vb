@@ -1,0 +1,2 @@
+Public Class frmOrdPodPair
+End Class

@@ -1,0 +1,2 @@
+Public Class frmPINdb
+End Class

@@ -1,0 +1,2 @@
+Public Class frmPINdbUpdate
+End Class

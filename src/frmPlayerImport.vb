@@ -1,0 +1,2 @@
+Public Class frmPlayerImport
+End Class

@@ -1,0 +1,3 @@
+Public Class frmPrizeT
+    Public PType As Integer
+End Class

@@ -1,0 +1,2 @@
+Public Class frmRating2
+End Class

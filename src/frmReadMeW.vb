@@ -1,0 +1,2 @@
+Public Class frmReadMeW
+End Class

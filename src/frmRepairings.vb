@@ -1,0 +1,2 @@
+Public Class frmRepairings
+End Class

@@ -1,0 +1,2 @@
+Public Class frmResult1
+End Class

@@ -1,0 +1,2 @@
+Public Class frmResult3
+End Class

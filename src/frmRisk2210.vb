@@ -1,0 +1,2 @@
+Public Class frmRisk2210
+End Class

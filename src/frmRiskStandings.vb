@@ -1,0 +1,2 @@
+Public Class frmRiskStandings
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSetup
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSideAllEv
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSideBtxt
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSideComposite
+End Class

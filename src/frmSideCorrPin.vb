@@ -1,0 +1,2 @@
+Public Class frmSideCorrPin
+End Class

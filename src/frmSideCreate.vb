@@ -1,0 +1,2 @@
+Public Class frmSideCreate
+End Class

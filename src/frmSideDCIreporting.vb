@@ -1,0 +1,2 @@
+Public Class frmSideDCIreporting
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSideJudgeLoad
+End Class

@@ -1,0 +1,4 @@
+Public Class frmSideOpenEv
+    Public Sub VisOpenEvents()
+    End Sub
+End Class

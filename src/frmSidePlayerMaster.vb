@@ -1,0 +1,2 @@
+Public Class frmSidePlayerMaster
+End Class

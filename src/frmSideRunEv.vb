@@ -1,0 +1,2 @@
+Public Class frmSideRunEv
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSideSummary
+End Class

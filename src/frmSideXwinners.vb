@@ -1,0 +1,2 @@
+Public Class frmSideXwinners
+End Class

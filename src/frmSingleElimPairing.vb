@@ -1,0 +1,2 @@
+Public Class frmSingleElimPairing
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSlips
+End Class

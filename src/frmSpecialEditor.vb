@@ -1,0 +1,2 @@
+Public Class frmSpecialEditor
+End Class

@@ -1,0 +1,2 @@
+Public Class frmStandings
+End Class

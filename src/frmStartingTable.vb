@@ -1,0 +1,2 @@
+Public Class frmStartingTable
+End Class

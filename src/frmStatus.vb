@@ -1,0 +1,2 @@
+Public Class frmStatus
+End Class

@@ -1,0 +1,2 @@
+Public Class frmSwissPairing
+End Class

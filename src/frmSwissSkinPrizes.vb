@@ -1,0 +1,2 @@
+Public Class frmSwissSkinPrizes
+End Class

@@ -1,0 +1,2 @@
+Public Class frmTeamMaster
+End Class

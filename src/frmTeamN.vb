@@ -1,0 +1,2 @@
+Public Class frmTeamN
+End Class

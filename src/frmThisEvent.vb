@@ -1,0 +1,2 @@
+Public Class frmThisEvent
+End Class

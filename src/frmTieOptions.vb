@@ -1,0 +1,2 @@
+Public Class frmTieOptions
+End Class

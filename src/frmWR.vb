@@ -1,0 +1,3 @@
+Public Class frmWR
+    Public sindx As Integer
+End Class
