@@ -95,9 +95,9 @@ Partial Public Class Daddy
         Try
           ' The fixed MBCSimages folder must exist before Japanese can be chosen. If it cannot be
           ' created, a message is shown and the language stays as it was.
-          If Directory.Exists("C:\NormeToUser\Databases\MBCSimages") = False Then
+          If Directory.Exists("C:\DCIReporterUser\Databases\MBCSimages") = False Then
             Try
-              Directory.CreateDirectory("C:\NormeToUser\Databases\MBCSimages")
+              Directory.CreateDirectory("C:\DCIReporterUser\Databases\MBCSimages")
             Catch ex As Exception
                 MsgBox(langL(307, 1), MsgBoxStyle.Exclamation)
               Exit Sub

@@ -244,9 +244,9 @@ Partial Public Class Daddy
 	Private Sub mnuChinese_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChinese.Click
 		Try
 			' If the MBCSimages folder cannot be created, Chinese is not switched on at all.
-			If Directory.Exists("C:\MELVATIAReporterUser\Databases\MBCSimages") = False Then
+			If Directory.Exists("C:\DCIReporterUser\Databases\MBCSimages") = False Then
 				Try
-					Directory.CreateDirectory("C:\MELVATIAReporterUser\Databases\MBCSimages")
+					Directory.CreateDirectory("C:\DCIReporterUser\Databases\MBCSimages")
 				Catch ex As Exception
 					MsgBox(langL(308, 1), MsgBoxStyle.Exclamation)
 					Exit Sub
