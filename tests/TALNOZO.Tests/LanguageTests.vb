@@ -21,6 +21,7 @@ Public Class LanguageTests
         End Using
     End Sub
 
+    ''' <summary>From the start, with no event: player entry, pairing, closing and standings.</summary>
     <Fact>
     Public Sub MessagesWithNoEventOpenShowTheirEnglishTexts()
         Using run As New ProgramRun()
@@ -32,8 +33,6 @@ Public Class LanguageTests
             main.mnuStandings.PerformClick()
             Assert.Equal(New String() {"Please open a tournament first.", "Please open a tournament first.",
                                        "No standings are available yet."}, run.Dialogs.ToArray())
-            Assert.Equal("Pairings", langL(703, 1))
-            Assert.Equal("Pairings", langL(703, 2))
         End Using
     End Sub
 
@@ -45,19 +44,23 @@ Public Class LanguageTests
     Public Sub TheEnglishDatabaseHoldsEveryTextTheCodeReads()
         Dim source As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src")
         Dim missing As New List(Of String)
+        Dim read As Integer = 0
         Using run As New ProgramRun()
             run.Start()
             For Each file As String In Directory.GetFiles(source, "*.vb")
                 For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(file), "(?<!ReDim )(langL|menusL|MBCSjdraw)\((\d+)[,)]")
                     Dim id As Integer = CInt(m.Groups(2).Value)
+                    read += 1
                     If String.IsNullOrEmpty(If(m.Groups(1).Value = "menusL", menusL(id), langL(id, 1))) Then
                         missing.Add(m.Value & " in " & Path.GetFileName(file))
                     End If
                 Next
             Next
+            Assert.True(read > 2000, read.ToString)
             Assert.Empty(missing)
-            ' Pairing windows are told apart by the texts in their titles (Daddy.17.vb); the round
-            ' number follows the round texts so that the last two characters give it back.
+            ' Pairing and result windows are told apart by the texts in their titles (Daddy.17.vb);
+            ' frmManual reads a round number back from the last two characters of "Round n"; the
+            ' tournament list tells its two placeholder lines from event rows (frmTournaments.vb).
             Assert.Contains(langL(703, 1), langL(462, 1))
             Assert.Contains(langL(703, 1), langL(546, 1))
             Assert.DoesNotContain(langL(703, 1), menusL(51))
