@@ -2,6 +2,7 @@
 -- SQLite file that the program opens as its Jet database (stubs/OleDb.vb).
 -- Menus: ID is the index of menusL(); Name, where set, is the main window's menu item that
 -- SetMenus (Daddy.27.vb) gives this caption. Dialogs: ID is the first index of langL(id, 1).
+-- A line break inside a text is written as char(13, 10), the vbCrLf that the program uses.
 CREATE TABLE Menus (ID INTEGER, Name TEXT, Caption TEXT);
 CREATE TABLE Dialogs (ID INTEGER PRIMARY KEY, Caption TEXT);
 INSERT INTO Menus VALUES (1, 'mnuFile', '&File');
