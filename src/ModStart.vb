@@ -30,10 +30,11 @@ Module ModStart
     Public Sub SaveCoord()
         Dim f As Integer = FreeFile()
         FileOpen(f, KoordFile, OpenMode.Output)
+        ' A string field never set is Nothing, which WriteLine would write as an error value.
         With koord
-            WriteLine(f, .lv, .lpColumns, .lpFileName, .Pin, .Name, .CountryCode, .Region, .Address1, _
-                      .Address2, .City, .Zip, .TurnOrder, .ConnectPriority, .pin_dbname, .BarCodeFont, _
-                      .ProxyServ, .ProxyUser)
+            WriteLine(f, .lv, .lpColumns, "" & .lpFileName, .Pin, "" & .Name, "" & .CountryCode, "" & .Region, _
+                      "" & .Address1, "" & .Address2, "" & .City, "" & .Zip, .TurnOrder, .ConnectPriority, _
+                      "" & .pin_dbname, "" & .BarCodeFont, "" & .ProxyServ, "" & .ProxyUser)
         End With
         FileClose(f)
     End Sub
