@@ -116,7 +116,17 @@ Partial Public Class Daddy
     Private Sub ClientServerBackup()
     End Sub
 
+    ''' <summary>
+    ''' Writes the penalties (317) that LoadPlayers reads: one a line, its fields in the order of the
+    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out.
+    ''' </summary>
     Private Sub SavePenalties()
+        Dim f As Integer = FreeFile()
+        FileOpen(f, filewarn(nx), OpenMode.Output)
+        For i As Integer = 1 To UBound(Warning)
+            If Warning(i).PlayerNo > 0 Then PrintLine(f, RecordLine(Warning(i)))
+        Next
+        FileClose(f)
     End Sub
 
     Private Sub PlayoffPairing()

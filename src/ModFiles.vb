@@ -435,7 +435,10 @@ Module ModFiles
         Return fs
     End Function
 
-    Private Function RecordLine(ByVal rec As Object) As String
+    ''' <summary>
+    ''' A record's fields joined by tabs, in their declared order (SavePenalties uses it too).
+    ''' </summary>
+    Friend Function RecordLine(ByVal rec As Object) As String
         Dim fs() As Reflection.FieldInfo = RecordFields(rec.GetType())
         Dim v(UBound(fs)) As String
         For i As Integer = 0 To UBound(fs)

@@ -288,9 +288,27 @@ Public Class frmMultiFormat
 		If fSetup Is Nothing = False Then fSetup.Button2.PerformClick()
 		
 	End Sub
+    ''' <summary>
+    ''' The lines of the play-off bracket file as frmPlayoff writes it: selimasp on the first, then
+    ''' 32 rows of 15 values separated by commas.
+    ''' </summary>
+    Private selimLines() As String
+
     Private Sub LoadSelim()
+        selimLines = System.IO.File.ReadAllLines(fileselim(nx))
     End Sub
 
+    ''' <summary>
+    ''' Puts the bracket read by LoadSelim into selimasp(nx) and selim(nx, 1 to 32, 1 to 15).
+    ''' </summary>
     Private Sub PopulateSelim()
+        Dim v() As String
+        selimasp(nx) = CInt(Val(selimLines(0)))
+        For ms As Integer = 1 To Math.Min(32, UBound(selimLines))
+            v = selimLines(ms).Split(","c)
+            For z As Integer = 1 To Math.Min(15, v.Length)
+                selim(nx, ms, z) = CInt(Val(v(z - 1)))
+            Next
+        Next
     End Sub
 End Class

@@ -669,6 +669,18 @@ Public Class frmPrizes
         End With
     End Sub
 
+    ''' <summary>
+    ''' Writes the prizes of EvPrizes that belong to a player to the event's prize file, which
+    ''' LoadEventPrizes reads.
+    ''' </summary>
     Private Sub SaveEventPrizes()
+        Dim f As Integer = FreeFile()
+        FileOpen(f, fileEvPrizes(nx), OpenMode.Output)
+        For i As Integer = 1 To UBound(EvPrizes)
+            With EvPrizes(i)
+                If .pnr > 0 Then WriteLine(f, .pin, .code, .PrizeName, .pnr, .RankingValue, .Round)
+            End With
+        Next
+        FileClose(f)
     End Sub
 End Class
