@@ -273,7 +273,7 @@ Partial Public Class frmPlayerEntry
     ''' <summary>
     ''' Resets the character position so every print job starts at the beginning of the text.
     ''' </summary>
-    Private Sub labelreceipt_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
+    Private Sub labelreceipt_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles LabelReceipt.BeginPrint
         checkPrint = 0
 
     End Sub
@@ -283,7 +283,7 @@ Partial Public Class frmPlayerEntry
     ''' checkPrint carries the character position from page to page. More pages are requested while
     ''' it is still below TextLength.
     ''' </summary>
-    Private Sub LabelReceipt_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub LabelReceipt_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles LabelReceipt.PrintPage
         With H1.RichTextBoxPrintCtrl1
             checkPrint = .Print(checkPrint, .TextLength, e)
             If checkPrint < .TextLength Then

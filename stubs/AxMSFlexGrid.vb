@@ -136,6 +136,7 @@ Namespace Global.AxMSFlexGridLib
         Public Event DblClick As EventHandler
         Public Event EnterCell As EventHandler
         Public Event LeaveCell As EventHandler
+        Public Event RowColChange As EventHandler
         Public Event Scroll As EventHandler
         Public Event KeyDownEvent As EventHandler(Of DMSFlexGridEvents_KeyDownEvent)
         Public Event KeyPressEvent As EventHandler(Of DMSFlexGridEvents_KeyPressEvent)
@@ -378,7 +379,9 @@ Namespace Global.AxMSFlexGridLib
             KeepInside()
         End Sub
 
+        ''' <summary>A fixed row cannot be removed: the grid raises an error, as the ActiveX one does.</summary>
         Public Sub RemoveItem(ByVal index As Integer)
+            If index < nFixedRows Then Throw New ArgumentOutOfRangeException("index")
             gridRows.RemoveAt(index)
             KeepInside()
         End Sub
@@ -541,6 +544,7 @@ Namespace Global.AxMSFlexGridLib
             curRow = r : curCol = c : selRow = r : selCol = c
             Changed()
             If moved Then RaiseEvent EnterCell(Me, EventArgs.Empty)
+            If moved Then RaiseEvent RowColChange(Me, EventArgs.Empty)
         End Sub
 
         ' After rows or columns were added or dropped: keeps Row, Col and the selection inside.
