@@ -116,12 +116,33 @@ Partial Public Class Daddy
     Private Sub ClientServerBackup()
     End Sub
 
-    Private Sub SavePenalties()
-    End Sub
-
     Private Sub PlayoffPairing()
     End Sub
 
+    ''' <summary>
+    ''' Edit > Import > Pro DCI Numbers: every player of the event whose DCI number begins a line of
+    ''' the chosen text file gets the Pro flag. Flags already set stay.
+    ''' </summary>
     Private Sub ProFlagUpdate()
+        Dim f, n As Integer
+        Dim pros As New HashSet(Of Long)
+        Using d As New OpenFileDialog
+            d.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
+            If d.ShowDialog() <> DialogResult.OK Then Exit Sub
+            f = FreeFile()
+            FileOpen(f, d.FileName, OpenMode.Input)
+            Do Until EOF(f)
+                pros.Add(CLng(Val(LineInput(f).Split(New Char() {vbTab, ","c, " "c})(0))))
+            Loop
+            FileClose(f)
+        End Using
+        For i As Integer = 1 To asp(nx)
+            If Players(i).Sanct > 1 AndAlso Players(i).ProFlag <> 1 AndAlso pros.Contains(Players(i).Sanct) Then
+                Players(i).ProFlag = 1
+                n += 1
+            End If
+        Next
+        SavePlayers()
+        MsgBox(langL(501, 1) & ": " & n, MsgBoxStyle.Information)
     End Sub
 End Class

@@ -929,6 +929,44 @@ slut:
             Button1.PerformClick()
         End If
     End Sub
+    ''' <summary>
+    ''' Row 1 of the grid is the head judge of the event (or side event); rows 2 on are the judges
+    ''' of the judge file, a number and a name each, as FormClosing writes them.
+    ''' </summary>
     Private Sub frmJudges_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim f, i As Integer
+        Dim pin As Long
+        Dim navn As String = ""
+        Dim fil As String
+        On Error Resume Next
+        Me.Left = 10 : Me.Top = 10
+        With AxMSFlexGrid1
+            .Redraw = False
+            .Cols = 3 : .Rows = 101 : .FixedRows = 1 : .FixedCols = 1
+            .ColWidth(0) = 400 : .ColWidth(1) = 1500 : .ColWidth(2) = 3000
+            .Row = 0 : .Col = 1 : .Text = langL(44, 1) : .Col = 2 : .Text = langL(34, 1)
+            For i = 1 To .Rows - 1
+                .Row = i : .Col = 0 : .Text = i.ToString
+            Next i
+            .Row = 1
+            If Not SEActive Then
+                pin = FO(nx).HeadJudgePin : navn = FO(nx).HeadJudgeName : fil = filejudge(nx)
+            Else
+                pin = FOL.HeadJudgePin : navn = FOL.HeadJudgeName : fil = fileSEjudge
+            End If
+            If pin > 0 Then .Col = 1 : .Text = pin.ToString : .Col = 2 : .Text = navn
+            If File.Exists(fil) Then
+                f = FreeFile()
+                FileOpen(f, fil, OpenMode.Input)
+                i = 2
+                Do Until EOF(f) OrElse i > .Rows - 1
+                    Input(f, pin) : Input(f, navn)
+                    If pin > 0 Then .Row = i : .Col = 1 : .Text = pin.ToString : .Col = 2 : .Text = navn : i += 1
+                Loop
+                FileClose(f)
+            End If
+            .Row = 1 : .Col = 1
+            .Redraw = True
+        End With
     End Sub
 End Class
