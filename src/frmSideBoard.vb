@@ -707,9 +707,21 @@ DriveErr:
             Command3.PerformClick()
         End If
     End Sub
+    ''' <summary>The team pairings (frmM1) of round SBround.</summary>
     Private Sub vis_mp3()
+        If M1 Is Nothing Then
+            M1 = New frmM1
+            M1.MdiParent = H1
+        End If
+        M1.TeamPairings(SBround)
     End Sub
 
+    ''' <summary>The results by table (frmM1) of round SBround.</summary>
     Private Sub vis_mp5()
+        If M1 Is Nothing Then
+            M1 = New frmM1
+            M1.MdiParent = H1
+        End If
+        M1.ResultsByTable(SBround)
     End Sub
 End Class

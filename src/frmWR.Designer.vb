@@ -13,16 +13,50 @@ Partial Class frmWR
     End Sub
     Private components As System.ComponentModel.IContainer
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.ListBox1 = New System.Windows.Forms.ListBox
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
-        Me.ListBox1.Name = "ListBox1"
+        '
+        'ListBox1
+        '
         Me.ListBox1.Location = New System.Drawing.Point(8, 8)
-        Me.ListBox1.Size = New System.Drawing.Size(360, 200)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(176, 160)
+        Me.ListBox1.TabIndex = 0
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(109, 176)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(75, 23)
+        Me.Button1.TabIndex = 1
+        Me.Button1.Text = "&OK"
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(8, 176)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(75, 23)
+        Me.Button2.TabIndex = 2
+        Me.Button2.Text = "&Cancel"
+        '
+        'frmWR
+        '
+        Me.AcceptButton = Me.Button1
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(192, 208)
         Me.Controls.Add(Me.ListBox1)
-        Me.ClientSize = New System.Drawing.Size(376, 224)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button2)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
         Me.Name = "frmWR"
-        Me.Text = "frmWR"
+        Me.Text = "Round"
         Me.ResumeLayout(False)
     End Sub
 End Class
