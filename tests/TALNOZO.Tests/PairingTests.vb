@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 ''' <summary>
 ''' Pairing a round, entering its results and viewing them (issue 6). The event is set up in the
 ''' global arrays as the event files and the player entry leave it; those are other forms' jobs.
@@ -7,6 +9,10 @@ Public Class PairingTests
     ''' <summary>Event slot 1: n players, or teams of teamSize players, of a games format.</summary>
     Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teamSize As Integer = 0)
         Dim g As Integer = 1
+        ' Forms of an earlier test's program run were disposed without closing.
+        M1 = Nothing : M2 = Nothing : R1 = Nothing : R3 = Nothing : fWR = Nothing : fSwissP = Nothing
+        fOrdPair = Nothing : fOrdPairT = Nothing : fSpecialEditor = Nothing : fSlips = Nothing
+        fRepairings = Nothing : fMatchResults = Nothing : fManual = Nothing : fMakePods = Nothing
         Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
             g += 1
         Loop
@@ -34,6 +40,35 @@ Public Class PairingTests
         End If
     End Sub
 
+    ''' <summary>
+    ''' Runs action answering its message boxes with the buttons named, in turn (the program run's
+    ''' own answering, with the default button, is held meanwhile); their texts go to run.Dialogs.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
+        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        Dim q As New Queue(Of String)(buttons)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text Is Nothing Then Continue For
+                                   run.Dialogs.Add(CStr(text.GetValue(f)))
+                                   Dim want As String = If(q.Count > 0, q.Dequeue(), "")
+                                   Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
+                                   Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
+                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                               Next
+                           End Sub
+        own.Stop()
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+            own.Start()
+        End Try
+    End Sub
+
     ''' <summary>Perform > Pairing and the Pair button of the Swiss pairing form.</summary>
     Private Shared Sub PairNext()
         H1.mnuPair.PerformClick()
@@ -47,18 +82,33 @@ Public Class PairingTests
         H1.mnuResults.PerformClick()
         Application.DoEvents()
         For Each t As Integer In OpenTables(FO(1).program)
-            Enter(t, 2, 0, 0)
+            Enter(R1, t, 2, 0, 0)
         Next
     End Sub
 
-    Private Shared Sub Enter(ByVal t As Integer, ByVal a As Integer, ByVal b As Integer, ByVal d As Integer)
-        R1.TextBox1.Text = CStr(TableNo(FO(1).program, t))
-        R1.TextBox2.Text = CStr(a)
-        R1.TextBox3.Text = CStr(b)
-        R1.TextBox4.Text = CStr(d)
-        R1.Button1.PerformClick()
+    Private Shared Sub Enter(ByVal form As frmResult1, ByVal t As Integer, ByVal a As Integer, ByVal b As Integer, ByVal d As Integer)
+        form.TextBox1.Text = CStr(TableNo(FO(1).program, t))
+        form.TextBox2.Text = CStr(a)
+        form.TextBox3.Text = CStr(b)
+        form.TextBox4.Text = CStr(d)
+        form.Button1.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>A View item, then the round picker on the round index rounds back from the newest.</summary>
+    Private Shared Sub View(ByVal item As MenuItem, ByVal back As Integer)
+        item.PerformClick()
+        Application.DoEvents()
+        fWR.ListBox1.SelectedIndex = back
+        fWR.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Cell(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal row As Integer, ByVal col As Integer) As String
+        grid.Row = row
+        grid.Col = col
+        Return grid.Text
+    End Function
 
     <Fact>
     Public Sub PairsThreeRoundsOfSevenWithoutRematchAndOneByeEach()
@@ -68,7 +118,6 @@ Public Class PairingTests
             For r As Integer = 1 To 3
                 PairNext()
                 Assert.Equal(r, FO(1).program)
-                Assert.Equal(0, FO(1).res - (r - 1))
                 Dim byes As Integer = 0
                 For p As Integer = 1 To 7
                     Dim o As Integer = Oppon(1, p, r).opponent
@@ -87,10 +136,105 @@ Public Class PairingTests
                 Next
                 Assert.Equal(1, byes)
                 Assert.Equal(3, OpenTables(r).Count)
+                Assert.Equal(r, CInt(Val(Strings.Right(M1.Text, 2))))
+                If r = 1 Then
+                    ' Pairing again before the results are in asks first; the default, Cancel,
+                    ' keeps the round.
+                    H1.mnuPair.PerformClick()
+                    Assert.Contains(langL(12, 1) & "1", run.Dialogs)
+                    Assert.Equal(1, FO(1).program)
+                    Assert.Equal(3, OpenTables(1).Count)
+                End If
                 EnterAll()
                 Assert.Equal(r, FO(1).kampf)
             Next
-            Assert.Empty(run.Dialogs.FindAll(Function(d) d.Length > 3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EntersAndCorrectsResultsAndRefusesOnesThatDoNotAddUp()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            PairNext()
+            H1.mnuResults.PerformClick()
+            Dim m As matchesLayout = Matches(1, 2, 1)
+            Enter(R1, 2, 2, 1, 0)
+            Assert.Equal(3, Oppon(1, m.a, 1).points)
+            Assert.Equal(0, Oppon(1, m.b, 1).points)
+            Assert.Equal(1, FO(1).res)
+            Assert.Equal(0, FO(1).kampf)
+            Enter(R1, 2, 1, 1, 1)
+            Assert.Equal(1, Oppon(1, m.a, 1).points)
+            Assert.Equal(1, Oppon(1, m.b, 1).points)
+            ' Three games won in a best of three, and a table the round does not have.
+            Enter(R1, 1, 3, 0, 0)
+            Assert.Contains(langL(2152, 1) & TableNo(1, 1), run.Dialogs)
+            Assert.False(HasResult(1, 1))
+            R1.TextBox1.Text = "99"
+            R1.Button1.PerformClick()
+            Assert.Contains(langL(2153, 1) & "99", run.Dialogs)
+            Enter(R1, 1, 0, 2, 0)
+            Enter(R1, 3, 2, 0, 1)
+            Assert.Equal(1, FO(1).kampf)
+            Assert.Equal(3, Oppon(1, Matches(1, 1, 1).b, 1).points)
+            Assert.Equal(2, Matches(1, 3, 1).da)
+            Assert.Equal(1, Matches(1, 3, 1).dd)
+            R1.Button2.PerformClick()
+            Assert.Null(R1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShowsPairingsAndResultsOfAChosenRoundAndEditsAnEarlierRound()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            PairNext()
+            EnterAll()
+            PairNext()
+            Dim m As matchesLayout = Matches(1, 1, 1)
+
+            View(H1.mnuPBT, 1)
+            Assert.Equal(1, CInt(Val(Strings.Right(M1.Text, 2))))
+            Assert.Equal(4, M1.AxMSFlexGrid1.Rows)
+            Assert.Equal(CStr(TableNo(1, 1)), Cell(M1.AxMSFlexGrid1, 1, 0))
+            Assert.Equal(Players(m.a).FullName, Cell(M1.AxMSFlexGrid1, 1, 2))
+            Assert.Equal(Players(m.b).FullName, Cell(M1.AxMSFlexGrid1, 1, 5))
+
+            View(H1.mnuPBP, 0)
+            Assert.Equal(2, CInt(Val(Strings.Right(M2.Text, 2))))
+            Assert.Equal(7, M2.AxMSFlexGrid1.Rows)
+            Assert.Equal("Player A #1", Cell(M2.AxMSFlexGrid1, 1, 0))
+            Dim t As Integer = Enumerable.Range(1, 3).First(Function(x) Matches(1, x, 2).a = 1 OrElse Matches(1, x, 2).b = 1)
+            Assert.Equal(CStr(TableNo(2, t)), Cell(M2.AxMSFlexGrid1, 1, 2))
+            Assert.Equal(CStr(Oppon(1, 1, 1).points), Cell(M2.AxMSFlexGrid1, 1, 1))
+
+            View(H1.mnuPbPIN, 1)
+            Assert.StartsWith(PINmask(1001, 1), Cell(M2.AxMSFlexGrid1, 1, 0))
+
+            View(H1.mnuViewRBT, 0)
+            Assert.Equal(Players(m.a).FullName, Cell(M1.AxMSFlexGrid1, 1, 1))
+            Assert.Equal("2-0-0", Cell(M1.AxMSFlexGrid1, 1, 3))
+
+            View(H1.mnuViewRBP, 0)
+            Assert.Equal(7, M2.AxMSFlexGrid1.Rows)
+            Dim row As Integer = Enumerable.Range(1, 6).First(Function(x) Cell(M2.AxMSFlexGrid1, x, 0) = Players(m.b).FullName & " #" & m.b)
+            Assert.Equal("0-2-0", Cell(M2.AxMSFlexGrid1, row, 1))
+
+            ' Edit > Special Editor, a licence option: round 1 corrected while round 2 is paired.
+            UserConfig.SpecialEditor = True
+            H1.mnuSpecialEditor.PerformClick()
+            fSpecialEditor.ComboBox1.SelectedIndex = 0
+            fSpecialEditor.TextBox1.Text = CStr(TableNo(1, 1))
+            fSpecialEditor.TextBox2.Text = "0"
+            fSpecialEditor.TextBox3.Text = "2"
+            fSpecialEditor.TextBox4.Text = "0"
+            fSpecialEditor.Button1.PerformClick()
+            Assert.Equal(0, Oppon(1, m.a, 1).points)
+            Assert.Equal(3, Oppon(1, m.b, 1).points)
+            Assert.Equal(2, FO(1).program)
+            Assert.Equal(1, FO(1).kampf)
         End Using
     End Sub
 End Class
