@@ -6,10 +6,72 @@ Option Explicit On
 ''' </summary>
 Module ModStandings
 
+    ''' <summary>
+    ''' Shows the standings window (fStandings) of the open event as ComputePT last ranked it, in the
+    ''' form the flags ask: Provi (provisional, computed here over the round being entered), mpswitch
+    ''' 88 (after an earlier round), SelRange (a range of rounds), Amateur, swGroupStand (by age group
+    ''' or clan).
+    ''' </summary>
     Public Sub DisplayStandings()
+        If nx = 0 Then Exit Sub
+        If Provi Then
+            ' The totals then hold the round being entered: the next standings make them anew.
+            mpswitch = 1
+            ComputePT()
+            CalcSwitch = True
+        End If
+        If fStandings Is Nothing Then
+            fStandings = New frmStandings
+            fStandings.MdiParent = H1
+        End If
+        fStandings.ShowStandings()
     End Sub
 
+    ''' <summary>
+    ''' Puts the playoff's entries (selim) at the top of the standings (SMA) in the order the playoff
+    ''' gave: the winner of the final, its loser, the winner and loser of an 8-player event's third
+    ''' place match, then those who lost in each earlier playoff round, later rounds first; entries
+    ''' out in the same round keep their order of the Swiss standings, as do all the others after
+    ''' them. ComputePT must have ranked the Swiss rounds first.
+    ''' </summary>
     Public Sub FinalStandings()
+        Dim size As Integer = selimasp(nx)
+        Dim count, m, k, rounds, a, b As Integer
+        Dim reached As New Dictionary(Of Integer, Integer)
+        If size < 2 Then Exit Sub
+        Do While 2 ^ rounds < size
+            rounds += 1
+        Loop
+        ' reached: the playoff rounds an entry won; a final's winner has won them all.
+        For k = 1 To rounds
+            For m = 1 To size \ (2 ^ (k - 1))
+                If selim(nx, m, 3 * k - 1) > 0 AndAlso Not reached.ContainsKey(selim(nx, m, 3 * k - 1)) Then reached(selim(nx, m, 3 * k - 1)) = 0
+            Next
+            For m = 1 To size \ (2 ^ (k - 1)) - 1 Step 2
+                a = selim(nx, m, 3 * k - 1) : b = selim(nx, m + 1, 3 * k - 1)
+                If selim(nx, m, 3 * k) > selim(nx, m + 1, 3 * k) AndAlso a > 0 Then reached(a) = k * 2
+                If selim(nx, m + 1, 3 * k) > selim(nx, m, 3 * k) AndAlso b > 0 Then reached(b) = k * 2
+            Next
+        Next
+        If size = 8 AndAlso FO(nx).POthird Then
+            a = selim(nx, 3, 8) : b = selim(nx, 4, 8)
+            If selim(nx, 3, 9) > selim(nx, 4, 9) AndAlso a > 0 Then reached(a) = 5
+            If selim(nx, 4, 9) > selim(nx, 3, 9) AndAlso b > 0 Then reached(b) = 5
+        End If
+        If FO(nx).Team Then count = FO(nx).teams Else count = asp(nx)
+        Dim order As New List(Of Integer)
+        For m = 1 To count
+            order.Add(m)
+        Next
+        ' A stable sort: the playoff entries by rounds won, everyone else (-1) after them.
+        Dim ranked As List(Of Integer) = order.OrderByDescending(Function(i) If(reached.ContainsKey(CInt(SMA(nx, i, 3))), reached(CInt(SMA(nx, i, 3))), -1)).ToList()
+        Dim pts(count), ent(count) As Double
+        For m = 1 To count
+            pts(m) = SMA(nx, ranked(m - 1), 1) : ent(m) = SMA(nx, ranked(m - 1), 3)
+        Next
+        For m = 1 To count
+            SMA(nx, m, 1) = pts(m) : SMA(nx, m, 3) = ent(m)
+        Next
     End Sub
 
     Public Sub WorldsTeamTotalIndiv()

@@ -18,11 +18,11 @@ Partial Class frmStandings
         CType(Me.AxMSFlexGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         Me.AxMSFlexGrid1.Name = "AxMSFlexGrid1"
-        Me.AxMSFlexGrid1.Location = New System.Drawing.Point(8, 8)
-        Me.AxMSFlexGrid1.Size = New System.Drawing.Size(560, 300)
+        Me.AxMSFlexGrid1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Controls.Add(Me.AxMSFlexGrid1)
         CType(Me.AxMSFlexGrid1, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.ClientSize = New System.Drawing.Size(576, 324)
+        Me.ClientSize = New System.Drawing.Size(760, 480)
+        Me.KeyPreview = True
         Me.Name = "frmStandings"
         Me.Text = "frmStandings"
         Me.ResumeLayout(False)

@@ -39,7 +39,8 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        ' Drawn at its top left corner: Mono's printer graphics draw no text into a rectangle.
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.Left, box.Top)
                     End If
                     y += h
                     If fitted >= line.Length Then
