@@ -51,7 +51,7 @@ Partial Public Class Daddy
             Else
                 If SB_switch = True Then
                     Pfad = fSideBoard.DirListBox1.Path
-                    If Strings.Right(Pfad, 1) <> "\" Then Pfad = Pfad & "\"
+                    If Strings.Right(Pfad, 1) <> IO.Path.DirectorySeparatorChar Then Pfad = Pfad & IO.Path.DirectorySeparatorChar
                     Pfad = Pfad & FO(nx).ident & "r"
                     ' Uses the lower of the sideboard round and the current round, e.g. kampf 5
                     ' with SBround 7 gives "05".

@@ -112,9 +112,9 @@ Partial Public Class Daddy
             k = fSideBoard.SBround
             If Not autoSB Then
                 Datz = fSideBoard.DirListBox1.Path
-                ' DirListBox1.Path may lack a trailing backslash. Without adding it, the file name
+                ' DirListBox1.Path may lack a trailing separator. Without adding it, the file name
                 ' would be glued onto the folder name.
-                If VB.Right(Datz, 1) <> "\" Then Datz = Datz & "\"
+                If VB.Right(Datz, 1) <> IO.Path.DirectorySeparatorChar Then Datz = Datz & IO.Path.DirectorySeparatorChar
                 Datz = Datz & FO(nx).ident & "r" & VB6.Format(k, "00")
             Else
                 Datz = swissdir & FO(nx).ident & "r" & VB6.Format(k, "00")
@@ -138,7 +138,7 @@ Partial Public Class Daddy
                         End If
                     Else
                         Datz = fSideBoard.DirListBox1.Path
-                        If VB.Right(Datz, 1) <> "\" Then Datz = Datz & "\"
+                        If VB.Right(Datz, 1) <> IO.Path.DirectorySeparatorChar Then Datz = Datz & IO.Path.DirectorySeparatorChar
                         Datz = Datz & FO(nx).ident & "r" & VB6.Format(k, "00")
                         If Not FO(nx).Team Then
                             Datz = Datz & "resp.txt"
@@ -171,7 +171,7 @@ Partial Public Class Daddy
                                 Datz = Datz & "res.txt"
                             Else
                                 Datz = fSideBoard.DirListBox1.Path
-                                If VB.Right(Datz, 1) <> "\" Then Datz = Datz & "\"
+                                If VB.Right(Datz, 1) <> IO.Path.DirectorySeparatorChar Then Datz = Datz & IO.Path.DirectorySeparatorChar
                                 Datz = Datz & FO(nx).ident & "r" & VB6.Format(k, "00")
                                 Datz = Datz & "res.txt"
                             End If

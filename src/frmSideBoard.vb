@@ -10,7 +10,7 @@ Public Class frmSideBoard
     ''' L2. Team events jump to L1.
     ''' </summary>
     Public Sub MakeSBFiles()
-        Dim nLast, ntot, CtryN, nx, kk, nn2, nn22, nn3, nn33, fnr, uni As Integer, tc(,) As String, stmp As String, fDir As String
+        Dim nLast, ntot, CtryN, kk, nn2, nn22, nn3, nn33, fnr, uni As Integer, tc(,) As String, stmp As String, fDir As String
         Dim HTML1, s As String
         Dim p As MsgBoxResult
         Dim nIsPair As Integer
@@ -75,9 +75,9 @@ Public Class frmSideBoard
                     ' zero.
                     If SBround >= Pod(nx, 1, PodSize) And Pod(nx, 1, PodSize) > 0 Then
                         fDir = DirListBox1.Path
-                        ' The DirListBox path has a trailing backslash only at a drive root such
-                        ' as "A:\", so one is added before file names are appended.
-                        If Microsoft.VisualBasic.Right(fDir, 1) <> "\" Then fDir = fDir + "\"
+                        ' The DirListBox path has a trailing separator only at a drive root such
+                        ' as "A:\", so the system's separator is added before file names are appended.
+                        If Microsoft.VisualBasic.Right(fDir, 1) <> IO.Path.DirectorySeparatorChar Then fDir = fDir + IO.Path.DirectorySeparatorChar
                         ' When the chosen folder is swissdir itself, source and target are the
                         ' same file, so nothing is copied. Otherwise an existing copy is
                         ' overwritten.
@@ -278,7 +278,7 @@ L0:
 
                     fnr = FreeFile()
                     fDir = DirListBox1.Path
-                    If Microsoft.VisualBasic.Right(fDir, 1) <> "\" Then fDir = fDir + "\"
+                    If Microsoft.VisualBasic.Right(fDir, 1) <> IO.Path.DirectorySeparatorChar Then fDir = fDir + IO.Path.DirectorySeparatorChar
                     stmp = fDir + FO(nx).ident + "r" + Format(SBround, "00") + "CtryBreak.txt"
                     ' A file with the same name is replaced, as Label1 tells the user.
                     If System.IO.File.Exists(stmp) Then System.IO.File.Delete(stmp)
@@ -319,7 +319,7 @@ L0:
                 End If
                 If nn3 = 1 Then
                     fDir = DirListBox1.Path
-                    If Microsoft.VisualBasic.Right(fDir, 1) <> "\" Then fDir = fDir + "\"
+                    If Microsoft.VisualBasic.Right(fDir, 1) <> IO.Path.DirectorySeparatorChar Then fDir = fDir + IO.Path.DirectorySeparatorChar
                     stmp = fDir + FO(nx).ident + "r" + Format(SBround, "00") + "playerlist.txt"
                     If System.IO.File.Exists(stmp) Then System.IO.File.Delete(stmp)
                     fnr = FreeFile()
@@ -401,7 +401,7 @@ L1:
         If Check2.CheckState = 1 Then ' Laglista
             fnr = FreeFile()
             fDir = DirListBox1.Path
-            If Microsoft.VisualBasic.Right(fDir, 1) <> "\" Then fDir = fDir + "\"
+            If Microsoft.VisualBasic.Right(fDir, 1) <> IO.Path.DirectorySeparatorChar Then fDir = fDir + IO.Path.DirectorySeparatorChar
             ' The team list name has no round number, so each export replaces the previous one.
             stmp = fDir + FO(nx).ident + "playerlist.txt"
             If System.IO.File.Exists(stmp) Then System.IO.File.Delete(stmp)
