@@ -1,7 +1,7 @@
 ' Stands in for System.Data.OleDb with the Jet 4.0 provider (Microsoft.Jet.OLEDB.4.0), which Mono
 ' does not have. The .mdb file named by "Data Source=" in the connection string is an SQLite file
-' here, read through Mono.Data.Sqlite. The program's SQL (plain SELECTs, "?" parameters, LIKE with
-' % wildcards) runs in SQLite unchanged, so nothing is translated.
+' here, read through Mono.Data.Sqlite. The program's SQL (plain SELECTs, UPDATE and INSERT, "?"
+' parameters, LIKE with % wildcards) runs in SQLite unchanged, so nothing is translated.
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -48,6 +48,10 @@ Namespace Global.System.Data.OleDb
 
         Public Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
             Return New OleDbDataReader(command.ExecuteReader(behavior))
+        End Function
+
+        Public Function ExecuteNonQuery() As Integer
+            Return command.ExecuteNonQuery()
         End Function
     End Class
 
