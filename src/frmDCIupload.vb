@@ -51,9 +51,9 @@ Partial Public Class frmDCIupload : Inherits System.Windows.Forms.Form
     ' Upload
     Private Sub UploadFile()
         ' The primary URL is tried first. The backup is used only when opening or writing the
-        ' request to the primary throws.
-        Const url1 As String = "https://webapp.upload.example/api/uploadevent.aspx"
-        Const url2 As String = "https://webapp2.upload.example/api/uploadevent.aspx"
+        ' request to the primary throws. Both are settings of the program's config file.
+        Dim url1 As String = System.Configuration.ConfigurationManager.AppSettings("UploadUrl1")
+        Dim url2 As String = System.Configuration.ConfigurationManager.AppSettings("UploadUrl2")
         '
         Dim req As System.Net.WebRequest
         Dim req2 As System.Net.WebRequest
