@@ -30,6 +30,10 @@ Partial Class frmCreateA
     Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -51,6 +55,10 @@ Partial Class frmCreateA
         Me.TextBox6 = New System.Windows.Forms.TextBox
         Me.Label10 = New System.Windows.Forms.Label
         Me.TextBox7 = New System.Windows.Forms.TextBox
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton
+        Me.RadioButton3 = New System.Windows.Forms.RadioButton
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
@@ -165,19 +173,44 @@ Partial Class frmCreateA
         Me.TextBox7.TabIndex = 17
         Me.TextBox7.Text = ""
         Me.Controls.Add(Me.TextBox7)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Location = New System.Drawing.Point(8, 259)
+        Me.Label11.Size = New System.Drawing.Size(156, 20)
+        Me.Label11.TabIndex = 18
+        Me.Label11.Text = "Pairing"
+        Me.Controls.Add(Me.Label11)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Location = New System.Drawing.Point(168, 256)
+        Me.RadioButton1.Size = New System.Drawing.Size(200, 20)
+        Me.RadioButton1.TabIndex = 19
+        Me.RadioButton1.Text = "Swiss"
+        Me.RadioButton1.Checked = True
+        Me.Controls.Add(Me.RadioButton1)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Location = New System.Drawing.Point(168, 278)
+        Me.RadioButton2.Size = New System.Drawing.Size(200, 20)
+        Me.RadioButton2.TabIndex = 20
+        Me.RadioButton2.Text = "Single elimination"
+        Me.Controls.Add(Me.RadioButton2)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Location = New System.Drawing.Point(168, 300)
+        Me.RadioButton3.Size = New System.Drawing.Size(200, 20)
+        Me.RadioButton3.TabIndex = 21
+        Me.RadioButton3.Text = "Double elimination"
+        Me.Controls.Add(Me.RadioButton3)
         Me.Button1.Name = "Button1"
-        Me.Button1.Location = New System.Drawing.Point(168, 264)
+        Me.Button1.Location = New System.Drawing.Point(168, 332)
         Me.Button1.Size = New System.Drawing.Size(96, 26)
-        Me.Button1.TabIndex = 18
+        Me.Button1.TabIndex = 22
         Me.Button1.Text = "Create"
         Me.Controls.Add(Me.Button1)
         Me.Button2.Name = "Button2"
-        Me.Button2.Location = New System.Drawing.Point(272, 264)
+        Me.Button2.Location = New System.Drawing.Point(272, 332)
         Me.Button2.Size = New System.Drawing.Size(96, 26)
-        Me.Button2.TabIndex = 19
+        Me.Button2.TabIndex = 23
         Me.Button2.Text = "Cancel"
         Me.Controls.Add(Me.Button2)
-        Me.ClientSize = New System.Drawing.Size(440, 300)
+        Me.ClientSize = New System.Drawing.Size(440, 368)
         Me.KeyPreview = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

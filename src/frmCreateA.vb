@@ -48,6 +48,16 @@ Public Class frmCreateA
         Return DateSerial(2000 + CInt(Val(Mid(s, 7, 2))), CInt(Val(Mid(s, 1, 2))), CInt(Val(Mid(s, 4, 2))))
     End Function
 
+    ''' <summary>
+    ''' The chosen game decides whether its events may be single or double elimination.
+    ''' </summary>
+    Private Sub Label7_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Label7.TextChanged
+        Dim g As Integer = FindGameIndex(CInt(Val(Label7.Text)))
+        RadioButton2.Enabled = g > 0 AndAlso Games(g).SingleElim
+        RadioButton3.Enabled = g > 0 AndAlso Games(g).DoubleElim
+        If Not RadioButton2.Enabled AndAlso RadioButton2.Checked OrElse Not RadioButton3.Enabled AndAlso RadioButton3.Checked Then RadioButton1.Checked = True
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim g, i, slot, rounds As Integer
         Dim id As String
@@ -98,7 +108,7 @@ Public Class frmCreateA
             .Miniature = (Games(g).Type = 2) : .BoardGame = (Games(g).Type = 3)
             .pc = Games(g).PointsConversion : .RT = Games(g).ResultType
             .Team = Games(g).Team : .team_size = Games(g).TeamSize : .Draft = Games(g).Draft
-            .Selim = Games(g).SingleElim : .DoubleElim = Games(g).DoubleElim : .Clan = Games(g).Clan
+            .Selim = RadioButton2.Checked : .DoubleElim = RadioButton3.Checked : .Clan = Games(g).Clan
             .AdjudicatedScoring = Games(g).AdjudicatedScoring
             .pover = Games(g).ByePoints : .pmwon = Games(g).MatchWinPoints
             .pmdrawn = Games(g).MatchDrawPoints : .pmlost = Games(g).MatchLossPoints

@@ -92,6 +92,25 @@ Public Class EventFileTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Runs an action whose confirmation box is answered with its OK button (ProgramRun's answer
+    ''' is Cancel there).
+    ''' </summary>
+    Private Shared Sub ClickOK(ByVal action As Action)
+        Using t As New Timer With {.Interval = 10}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance) Is Nothing Then Continue For
+                                       For Each b As Button In f.Controls.OfType(Of Button)()
+                                           If b.Text = "OK" Then b.PerformClick()
+                                       Next
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
+
     Private Shared Sub Invoke(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {target, If(e, EventArgs.Empty)})
         Application.DoEvents()
@@ -156,6 +175,193 @@ Public Class EventFileTests
             Assert.True(FO(nx).MultiFormat)
             Assert.Equal(16, dciFormat(nx, 2))
             Assert.Equal(8, dciFormat(nx, 3))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub SwitchesByTheStatusBarAndClosesEvents()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 16, "Saturday", "03/15/24", "03/15/24")
+            Dim a As Integer = nx
+            Players(1).FullName = "Ann Lee" : Players(1).Enrolled = 1 : asp(nx) = 1
+            Create(main, 19, "Sunday", "03/16/24", "03/16/24")
+            Dim b As Integer = nx
+            Assert.Equal(0, asp(b))
+
+            ' The status bar has a panel for each open event; a click on Saturday's switches to it,
+            ' saving Sunday's players and loading Saturday's.
+            Dim p As StatusBarPanel = main.StatusBar1.Panels.Cast(Of StatusBarPanel).First(Function(x) x.Text.EndsWith(FO(a).ident))
+            Invoke(main, "StatusBar1_PanelClick", New StatusBarPanelClickEventArgs(p, MouseButtons.Left, 1, 0, 0))
+            Assert.Equal(a, nx)
+            Assert.Contains("Saturday", main.Text)
+
+            main.mnuThisEv.PerformClick()
+            Application.DoEvents()
+            Invoke(fThisEvent, "frmThisEvent_Activated")
+            Assert.Equal(FO(a).ident, fThisEvent.Label21.Text)
+            Assert.Equal("Saturday", fThisEvent.Label22.Text)
+
+            ' Closing Saturday makes Sunday current; closing Sunday leaves none and shows the list.
+            main.mnuClose.PerformClick()
+            Assert.Equal(b, nx)
+            Assert.Equal(1, nTourns)
+            Assert.Contains("Sunday", main.Text)
+            main.mnuClose.PerformClick()
+            Assert.Equal(0, nx)
+            Assert.Equal(0, nTourns)
+            Assert.False(main.mnuSetup.Enabled)
+            Assert.True(H2.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A finished event with three players, one deleted, as player entry and the rounds leave it.
+    ''' </summary>
+    Private Shared Sub Finish()
+        Dim names() As String = {"Ann Lee", "Bo Kim", "Cy Ray"}
+        For i As Integer = 1 To 3
+            Players(i).id = i : Players(i).FullName = names(i - 1) : Players(i).Enrolled = 1
+            Players(i).Points = 3 * i : Players(i).Sanct = 1000000000 + i
+        Next
+        Players(2).Status = 99
+        asp(nx) = 3
+        SavePlayers()
+        FO(nx).kampf = FO(nx).ar : FO(nx).program = FO(nx).ar
+        SaveFO()
+    End Sub
+
+    <Fact>
+    Public Sub ProlongsAFinishedEventIntoADayTwoEventWithItsPlayersCarried()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 16, "Grand Prix", "03/15/24", "03/16/24", "2")
+            Dim day1 As String = FO(nx).ident
+            Finish()
+
+            ' Number of rounds in a GP counts the enrolled players (under 50: its message).
+            Dim n As Integer = run.Dialogs.Count
+            main.mnuGPRounds.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("2", fGProunds.TextBox1.Text)
+            Assert.Equal(langL(1872, 1), run.Dialogs(n))
+            fGProunds.Close()
+
+            main.mnuProlong.PerformClick()
+            Application.DoEvents()
+            Dim pf As frmProlong = fProlong
+            Invoke(pf, "frmProlong_Activated")
+            Dim day2 As String = pf.Label2.Text
+            pf.TextBox1.Text = "Grand Prix Day 2"
+            pf.Button1.PerformClick()
+            Assert.Null(fProlong)
+            ' The open event is still day 1, reloaded.
+            Assert.Equal(day1, FO(nx).ident)
+            Assert.Equal(3, asp(nx))
+
+            main.mnuClose.PerformClick()
+            Open(main, day2)
+            Assert.Equal(day2, FO(nx).ident)
+            Assert.Equal("Grand Prix Day 2", FO(nx).event_name)
+            Assert.True(FO(nx).Prolong)
+            Assert.Equal(0, FO(nx).kampf)
+            Assert.Equal(2, asp(nx))
+            Assert.Equal("Cy Ray", Players(2).FullName)
+            Assert.Equal(9, Players(2).Carried)
+            Assert.Equal(0, Players(2).Points)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BacksUpIntoAChosenFolderAndCleansUpTheFolder()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 16, "Kept", "03/15/24", "03/15/24")
+            Dim kept As String = FO(nx).ident
+            Create(main, 16, "Old", "03/15/23", "03/15/23")
+            Dim old As String = FO(nx).ident
+            Dim target As String = Path.Combine(Environment.CurrentDirectory, "backup")
+            Directory.CreateDirectory(target)
+
+            main.mnuBackUp.PerformClick()
+            Application.DoEvents()
+            Assert.Contains(old & "301.dat", fBackUp.ListBox1.Items.Cast(Of Object).Select(Function(x) x.ToString))
+            fBackUp.DirListBox1.Path = target
+            fBackUp.Button2.PerformClick()
+            Assert.True(File.Exists(Path.Combine(target, old & "301.dat")))
+            Assert.True(File.Exists(Path.Combine(target, old & "302.dat")))
+            Assert.False(File.Exists(Path.Combine(target, kept & "301.dat")))
+            Assert.Equal(target, FO(nx).BackupFolder)
+
+            ' Clean-up is offered in the tournaments window once no event is open.
+            main.mnuClose.PerformClick()
+            main.mnuClose.PerformClick()
+            H2.Button1.PerformClick()
+            Application.DoEvents()
+            Dim c As frmCleanup = fCleanup
+            Assert.Equal(2, c.CheckedListBox1.Items.Count)
+            For i As Integer = 0 To 1
+                c.CheckedListBox1.SetItemChecked(i, c.CheckedListBox1.Items(i).ToString.StartsWith(old))
+            Next
+            ClickOK(AddressOf c.Button1.PerformClick)
+            Assert.False(File.Exists(old & "301.dat"))
+            Assert.False(File.Exists(old & "302.dat"))
+            Assert.True(File.Exists(kept & "301.dat"))
+            Assert.Equal(1, H2.ListView1.Items.Count)
+            Assert.Equal(kept, H2.ListView1.Items(0).SubItems(6).Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' What the rounds, pods, penalties and prizes keep comes back exactly from the files, the
+    ''' rounds also for entrants who joined late, in the layout frmMatchResults reads.
+    ''' </summary>
+    <Fact>
+    Public Sub MatchesOpponentsPodsPenaltiesAndPrizesComeBackFromTheFiles()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 116, "Two Headed", "03/15/24", "03/15/24")
+            asp(nx) = 5 : FO(nx).teams = 3 : FO(nx).pods = 2
+            Players(5).FullName = "Late"
+            Team(3).TeamName = "Third" : Team(3).p1 = 5 : Team(3).enrolled = 1
+            Matches(nx, 1, 1) = New matchesLayout With {.match = 1, .a = 1, .b = 2, .da = 2, .db = 1}
+            Matches(nx, 3, 2) = New matchesLayout With {.match = 3, .a = 5, .b = 4, .dd = 1}
+            Oppon(nx, 5, 2).opponent = 4 : Oppon(nx, 5, 2).points = 1
+            TMatches(nx, 2, 1) = New tmatchesLayout With {.match = 2, .a = 3, .b = 1, .ma = 2}
+            Toppon(nx, 3, 1).opponent = 1 : Toppon(nx, 3, 1).points = 3
+            Pod(nx, 2, 1) = 4 : Pod(nx, 2, 5) = 5 : Pod(nx, 1, PodSize) = 1
+            ReDim Warning(3)
+            Warning(2) = New penalty With {.PlayerNo = 5, .Round = 2, .Infraction = "Slow, play", .PointLoss = 1, .JudgePIN = 1234567890}
+            ReDim EvPrizes(2)
+            EvPrizes(1) = New Pprizes With {.pin = 1000000005, .code = "TP", .PrizeName = "Top, player", .pnr = 5, .Round = 2}
+            SavePlayers() : SaveTeams() : SaveMatches() : SaveOpponents() : SavePods()
+            main.GetType().GetMethod("SavePenalties", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
+            Dim pr As New frmPrizes
+            pr.GetType().GetMethod("SaveEventPrizes", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pr, Nothing)
+            pr.Dispose()
+
+            ' Round 2 of every player follows round 1, as frmMatchResults reads them.
+            Assert.Equal("2,4,1", File.ReadAllLines(fileskem(nx))(9))
+            Dim keep As Integer = nx
+            ResetEverything()
+            FO(nx).Team = True : FO(nx).pods = 2
+            LoadPlayers() : LoadTeams() : LoadMatches() : LoadOpponents() : LoadPods() : LoadEventPrizes()
+            Assert.Equal(5, asp(nx))
+            Assert.Equal("Late", Players(5).FullName)
+            Assert.Equal(3, FO(nx).teams)
+            Assert.Equal(5, Team(3).p1)
+            Assert.Equal(2, Matches(nx, 1, 1).da)
+            Assert.Equal(5, Matches(nx, 3, 2).a)
+            Assert.Equal(1, Matches(nx, 3, 2).dd)
+            Assert.Equal(4, Oppon(nx, 5, 2).opponent)
+            Assert.Equal(3, TMatches(nx, 2, 1).a)
+            Assert.Equal(3, Toppon(nx, 3, 1).points)
+            Assert.Equal(5, Pod(nx, 2, 5))
+            Assert.Equal(1, Pod(nx, 1, PodSize))
+            Assert.Equal(2, UBound(Warning))
+            Assert.Equal("Slow, play", Warning(1).Infraction)
+            Assert.Equal(1234567890L, Warning(1).JudgePIN)
+            Assert.Equal("Top, player", EvPrizes(1).PrizeName)
+            Assert.Equal(5, EvPrizes(1).pnr)
         End Using
     End Sub
 End Class
