@@ -17,7 +17,9 @@ Public Class frmThisEvent
             Label21.Text = .ident : Label22.Text = .event_name
             Label23.Text = format_name2(.format) & " (" & .format & ")"
             Label24.Text = .event_date : Label25.Text = .EventEndDate : Label26.Text = .event_sanct
-            Label27.Text = .OrganizerName & " " & .OrganizerPin : Label28.Text = .HeadJudgeName & " " & .HeadJudgePin
+            Label27.Text = .OrganizerName : Label28.Text = .HeadJudgeName
+            If .OrganizerPin > 0 Then Label27.Text &= " " & .OrganizerPin
+            If .HeadJudgePin > 0 Then Label28.Text &= " " & .HeadJudgePin
             Label29.Text = .kampf & " / " & .ar
             Label30.Text = Aktive(nx) & " / " & Enrolled(nx)
             If .Team Then Label31.Text = Taktive(nx) & " / " & .teams Else Label31.Text = "-"
