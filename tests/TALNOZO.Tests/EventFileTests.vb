@@ -93,10 +93,12 @@ Public Class EventFileTests
     End Sub
 
     ''' <summary>
-    ''' Runs an action whose confirmation box is answered with its OK button (ProgramRun's answer
-    ''' is Cancel there).
+    ''' Runs an action whose confirmation box is answered with its OK button; ProgramRun's own
+    ''' answering, which gives Cancel there, pauses meanwhile.
     ''' </summary>
-    Private Shared Sub ClickOK(ByVal action As Action)
+    Private Shared Sub ClickOK(ByVal run As ProgramRun, ByVal action As Action)
+        Dim answer As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        answer.Stop()
         Using t As New Timer With {.Interval = 10}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -109,6 +111,7 @@ Public Class EventFileTests
             t.Start()
             action()
         End Using
+        answer.Start()
     End Sub
 
     Private Shared Sub Invoke(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
@@ -302,7 +305,7 @@ Public Class EventFileTests
             For i As Integer = 0 To 1
                 c.CheckedListBox1.SetItemChecked(i, c.CheckedListBox1.Items(i).ToString.StartsWith(old))
             Next
-            ClickOK(AddressOf c.Button1.PerformClick)
+            ClickOK(run, AddressOf c.Button1.PerformClick)
             Assert.False(File.Exists(old & "301.dat"))
             Assert.False(File.Exists(old & "302.dat"))
             Assert.True(File.Exists(kept & "301.dat"))
