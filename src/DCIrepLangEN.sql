@@ -1377,3 +1377,13 @@ INSERT INTO Dialogs VALUES (2099, 'This is an old file format; some fields are e
 INSERT INTO Dialogs VALUES (2101, 'Please close the results window first.');
 INSERT INTO Dialogs VALUES (2103, 'First Name');
 INSERT INTO Dialogs VALUES (2104, 'Last Name');
+INSERT INTO Dialogs VALUES (2110, 'Round');
+INSERT INTO Dialogs VALUES (2111, 'paired');
+INSERT INTO Dialogs VALUES (2112, 'Active players');
+INSERT INTO Dialogs VALUES (2113, 'Enrolled');
+INSERT INTO Dialogs VALUES (2114, 'Pre-registered');
+INSERT INTO Dialogs VALUES (2115, 'Teams');
+INSERT INTO Dialogs VALUES (2116, 'Please enter the tournament name.');
+INSERT INTO Dialogs VALUES (2117, 'The end date cannot be before the start date.');
+INSERT INTO Dialogs VALUES (2118, 'Delete all files of the ticked tournaments?');
+INSERT INTO Dialogs VALUES (2119, 'Certified by');

@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' Runs the program's own start (Daddy and its Load handler) in a fresh working folder, where the
 ''' program keeps its C:\DCIReporterUser\... files under Mono. Every message box that it shows is
-''' answered with its default button, and its text is kept in Dialogs.
+''' closed (which answers Cancel where it has one), and its text is kept in Dialogs.
 ''' </summary>
 Friend NotInheritable Class ProgramRun
     Implements IDisposable
