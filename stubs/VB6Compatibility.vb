@@ -154,12 +154,12 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
     End Class
 
     ' Normalises a folder path the way the three list boxes take it: "\" is read as the
-    ' separator where that is "/", and the path is made full, without a trailing separator
-    ' except at a root.
+    ' separator where that is "/" (unless a folder has that very name), and the path is made
+    ' full, without a trailing separator except at a root.
     Friend NotInheritable Class FolderPath
         Public Shared Function Normalise(ByVal value As String) As String
             Dim p As String = value
-            If Path.DirectorySeparatorChar = "/"c Then p = p.Replace("\"c, "/"c)
+            If Path.DirectorySeparatorChar = "/"c AndAlso Not Directory.Exists(p) Then p = p.Replace("\"c, "/"c)
             p = Path.GetFullPath(p)
             If p.Length > Path.GetPathRoot(p).Length Then p = p.TrimEnd(Path.DirectorySeparatorChar)
             If Not Directory.Exists(p) Then Throw New DirectoryNotFoundException("Path not found")
