@@ -1303,6 +1303,22 @@ ShowRadioButtons:
 
     Delegate Sub CStransUpdater(ByVal t As String)
 
+    ''' <summary>
+    ''' Reads the event's rating file (327, one player a line: number, Ratings Set 1 and Set 2 by
+    ''' tabs, as frmImportRatings writes it) into Ratings 1 to n, two empty slots after them.
+    ''' </summary>
     Private Sub PopulateRatings2()
+        Dim n As Integer
+        Dim v() As String
+        Dim lines() As String = File.ReadAllLines(fileRatings(nx))
+        ReDim Ratings(lines.Length + 2)
+        For Each s As String In lines
+            If Len(s) = 0 Then Continue For
+            v = (s & vbTab & vbTab).Split(CChar(vbTab))
+            n += 1
+            Ratings(n).pin = CLng(Val(v(0)))
+            Ratings(n).Rating1 = CInt(Val(v(1)))
+            Ratings(n).Rating2 = CInt(Val(v(2)))
+        Next
     End Sub
 End Class

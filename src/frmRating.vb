@@ -16,7 +16,9 @@ Public Class frmRating
     Dim dlgPS As New PageSetupDialog
     Dim dlgFD As New FontDialog
     Dim dlgPD As New PrintDialog
-    Dim mat(,) As Double
+    ' Row i is player number i, column 1 holds the start rating and column K+1 the rating after
+    ' round K; Compute fills it and the progress window (frmRating2) reads it.
+    Friend mat(,) As Double
     Dim rbox As New RichTextBox
     Dim linie As String
     Private WithEvents Rreport As PrintDocument
@@ -639,10 +641,6 @@ Public Class frmRating
         Dim M As Double
         Dim D As Double
         Dim Ea As Double
-        ' This local array hides the form-level mat of the same name, and everything in this
-        ' procedure uses the local one. Row i is player number i, column 1 holds the start rating
-        ' and column K+1 the rating after round K.
-        Dim mat(,) As Double
         Dim tiril As Integer
         Dim test2 As Boolean
 

@@ -100,10 +100,85 @@ Public Class PinDatabaseTests
         Return Path.Combine(Environment.CurrentDirectory, name)
     End Function
 
+    ''' <summary>
+    ''' Starts the program as a new process does, with no event open and no window left from an
+    ''' earlier main window of this process, and with the events folder in the test's folder.
+    ''' </summary>
+    Private Shared Function StartIn(run As ProgramRun) As Daddy
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
+        Next
+        nx = 0 : Goodbye = False
+        Dim main As Daddy = run.Start()
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        H2.Close()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' File > Create Tournament with Magic - Standard (16): a sanctioned event (sanction number
+    ''' 1234567) with an organizer, and the number of rounds given.
+    ''' </summary>
+    Private Shared Sub Create(main As Daddy, rounds As Integer)
+        main.mnuCreate.PerformClick()
+        Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fGameSelection.AxMSFlexGrid2
+        grid.Col = 1
+        For r As Integer = 1 To grid.Rows - 1
+            grid.Row = r
+            If grid.Text = "16" Then Exit For
+        Next
+        grid.Col = 0
+        grid.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New KeyEventArgs(Keys.Enter)})
+        fGameSelection.Button1.PerformClick()
+        Dim f As frmCreateA = fCreate
+        f.TextBox1.Text = "Spring Open" : f.TextBox2.Text = "03/15/24" : f.TextBox3.Text = "03/16/24"
+        f.TextBox4.Text = "1234567" : f.CheckBox1.Checked = True
+        f.TextBox5.Text = "Olga Organizer" : f.TextBox6.Text = Pin(900) : f.TextBox7.Text = rounds.ToString
+        f.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A valid DCI number for player i (its check digit first).</summary>
+    Private Shared Function Pin(i As Integer) As String
+        Return MakeDigit2(30000000 + i).ToString()
+    End Function
+
+    ''' <summary>Players 1 to n, enrolled, each with a valid DCI number, as player entry leaves them.</summary>
+    Private Shared Sub AddPlayers(n As Integer)
+        For i As Integer = 1 To n
+            Players(i).id = i : Players(i).Enrolled = 1
+            Players(i).FirstName = "First" & i : Players(i).LastName = "Last" & i
+            Players(i).FullName = Players(i).FirstName & " " & Players(i).LastName
+            Players(i).Sanct = CLng(Pin(i))
+        Next
+        asp(nx) = n
+        SavePlayers()
+        Count_Players()
+    End Sub
+
+    ''' <summary>
+    ''' Round k as pairing and result entry leave it: tables of {player a, player b, games a, games
+    ''' b, draws}, the opponents and match points, and the bye (0 for none).
+    ''' </summary>
+    Private Shared Sub Play(k As Integer, bye As Integer, ParamArray tables As Integer()())
+        For t As Integer = 1 To tables.Length
+            Dim m() As Integer = tables(t - 1)
+            Matches(nx, t, k).match = t : Matches(nx, t, k).a = m(0) : Matches(nx, t, k).b = m(1)
+            Matches(nx, t, k).da = m(2) : Matches(nx, t, k).db = m(3) : Matches(nx, t, k).dd = m(4)
+            Oppon(nx, m(0), k).opponent = m(1) : Oppon(nx, m(1), k).opponent = m(0)
+            Oppon(nx, m(0), k).points = If(m(2) > m(3), FO(nx).pmwon, If(m(2) = m(3), FO(nx).pmdrawn, FO(nx).pmlost))
+            Oppon(nx, m(1), k).points = If(m(3) > m(2), FO(nx).pmwon, If(m(2) = m(3), FO(nx).pmdrawn, FO(nx).pmlost))
+        Next
+        If bye > 0 Then Oppon(nx, bye, k).opponent = ByeNb : Oppon(nx, bye, k).points = FO(nx).pover
+        TimeStampPair(nx, k) = "2024-03-15T1" & k & ":00:00"
+        FO(nx).kampf = k : FO(nx).program = k
+        SaveMatches() : SaveOpponents() : SaveFO()
+    End Sub
+
     <Fact>
     Public Sub ConnectsAPinDatabaseAndLooksPlayersUpByNameAndNumber()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
+            Dim main As Daddy = StartIn(run)
             Dim ann As String = MakeDigit2(12345678).ToString()
             Dim bob As String = MakeDigit2(87654321).ToString()
             MakePinDatabase(FullPath("pin.mdb"),
@@ -161,7 +236,7 @@ Public Class PinDatabaseTests
     <Fact>
     Public Sub UpdatesThePinDatabaseFromAFile()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
+            Dim main As Daddy = StartIn(run)
             Dim ann As String = MakeDigit2(12345678).ToString()
             Dim dan As String = MakeDigit2(20000001).ToString()
             MakePinDatabase(FullPath("pin.mdb"), {ann, "Ann", "", "Smith", "2100", "Copenhagen", "DK"})
@@ -183,6 +258,103 @@ Public Class PinDatabaseTests
             Assert.Equal("Ann|B|Smith|8000|Aarhus|DK", RunSqlite(FullPath("pin.mdb"), "select FirstName, MiddleName, LastName, Zip, City, Country from PIN" & ann(0) & " where PIN = 12345678;"))
             Assert.Equal("Dan||Brown|||", RunSqlite(FullPath("pin.mdb"), "select FirstName, MiddleName, LastName, Zip, City, Country from PIN" & dan(0) & " where PIN = 20000001;"))
             Assert.Equal("0", RunSqlite(FullPath("pin.mdb"), "select count(*) from PIN1;"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportsRatingsAndCalculatesAwardedByes()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            UserConfig.UseRatings = True : UserConfig.AwardedByes = True
+            Create(main, 5)
+            AddPlayers(5)
+            ' Player 5's byes were entered by hand.
+            Players(5).Byes = 2 : Players(5).PreRegByes = 2
+            Dim wrong As String = (CInt(Pin(4).Substring(0, 1)) Mod 9 + 1).ToString() & Pin(4).Substring(1)
+            File.WriteAllLines(FullPath("ratings.txt"), {
+                Pin(1) & vbTab & "2100" & vbTab & "35", Pin(2) & ",1950,10", Pin(3) & vbTab & "1700",
+                wrong & vbTab & "1800", MakeDigit2(777).ToString() & vbTab & "1750", "", Pin(5) & vbTab & "2200" & vbTab & "50"})
+
+            main.mnuImportRatings.PerformClick()
+            Dim f As frmImportRatings = fImportRatings
+            ClickWithFile(f.Button1, FullPath("ratings.txt"))
+            Assert.Equal("4" & langL(1949, 1) & vbCrLf & "5" & langL(1950, 1) & vbCrLf & "1" & langL(1951, 1), run.Dialogs.Last())
+            Assert.Equal({2100, 1950, 1700, 0, 2200}, Players.Skip(1).Take(5).Select(Function(p) p.Rating1))
+            Assert.Equal({35, 10, 0, 0, 50}, Players.Skip(1).Take(5).Select(Function(p) p.Rating2))
+            ' The event keeps the file read (327) and the ratings stay loaded for new players.
+            Assert.Equal(Pin(2) & vbTab & "1950" & vbTab & "10", File.ReadAllLines(fileRatings(nx))(1))
+            Assert.Equal(7, UBound(Ratings))
+            Assert.Equal(CLng(Pin(5)), Ratings(5).pin)
+
+            ' No lowest rating given: nothing is calculated.
+            f.Button2.PerformClick()
+            Assert.Equal(2, Players(5).Byes)
+            Assert.Equal("", f.Label2.Text)
+            f.TextBox1.Text = "1900" : f.TextBox2.Text = "2000" : f.TextBox3.Text = "2100" : f.TextBox6.Text = "30"
+            f.Button2.PerformClick()
+            ' Byes entered by hand stay; either set of ratings can earn them.
+            Assert.Equal({3, 1, 0, 0, 2}, Players.Skip(1).Take(5).Select(Function(p) p.Byes))
+            Assert.Equal(langL(342, 1) & ": 2", f.Label2.Text)
+            f.Button3.PerformClick()
+
+            ' After the first pairings neither can be done.
+            FO(nx).program = 1
+            main.mnuCalcAwardByes.PerformClick()
+            Assert.Equal(langL(1204, 1), run.Dialogs.Last())
+            Assert.Null(fImportRatings)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CalculatesRatingAdjustmentsFromStartRatingsAndShowsTheirProgress()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 2)
+            AddPlayers(4)
+            For i As Integer = 1 To 3
+                Players(i).Rating1 = 1600
+            Next
+            SavePlayers()
+            Play(1, 0, {1, 2, 2, 0, 0}, {3, 4, 2, 1, 0})
+            Play(2, 0, {1, 3, 2, 0, 0}, {2, 4, 1, 1, 0})
+
+            main.mnuRatings.PerformClick()
+            Dim r As frmRating = fRating
+            ' Player 4 has no start rating: the start ratings window opens.
+            r.Command1.PerformClick()
+            Assert.Equal(langL(1938, 1), run.Dialogs.Last())
+            Dim r3 As frmRating3 = fRating3
+            Assert.NotNull(r3)
+            File.WriteAllLines(FullPath("start.txt"), {Pin(4) & vbTab & "1500", "x" & vbTab & "1500", Pin(3) & vbTab & "999"})
+            ClickWithFile(r3.Command3, FullPath("start.txt"))
+            Assert.Equal("1" & langL(1949, 1) & vbCrLf & "1" & langL(1950, 1) & vbCrLf & "2" & langL(1951, 1), run.Dialogs.Last())
+            Assert.Equal(1500, Players(4).Rating1)
+            ' Closing it brings the rating window back.
+            r3.Command2.PerformClick()
+            r = fRating
+            Assert.NotNull(r)
+
+            ' K 20 is not a K-value: 16 is used.
+            r.TextBox1.Text = "20"
+            r.Command1.PerformClick()
+            Assert.Equal("16", r.TextBox1.Text)
+            ' Largest gain first: number, name, start, change, new.
+            Dim expected()() As String = {
+                New String() {"1", "First1 Last1", "1600", "16", "1616"},
+                New String() {"3", "First3 Last3", "1600", "-2", "1598"},
+                New String() {"4", "First4 Last4", "1500", "-4", "1496"},
+                New String() {"2", "First2 Last2", "1600", "-10", "1590"}}
+            For row As Integer = 0 To 3
+                Assert.Equal(expected(row), Enumerable.Range(0, 5).Select(Function(c) Cell(r.AxMSFlexGrid1, row + 2, c)))
+            Next
+
+            r.Command3.PerformClick()
+            Dim r2 As frmRating2 = fRating2
+            Assert.Equal({"1", "First1 Last1", "1600", "1608", "1616"}, Enumerable.Range(0, 5).Select(Function(c) Cell(r2.AxMSFlexGrid1, 1, c)))
+            Assert.Equal({"4", "First4 Last4", "1500", "1494", "1496"}, Enumerable.Range(0, 5).Select(Function(c) Cell(r2.AxMSFlexGrid1, 3, c)))
+            ' Another K-value discards the results and their progress.
+            r.TextBox1.Text = "32"
+            Assert.Null(fRating2)
         End Using
     End Sub
 End Class
