@@ -84,8 +84,12 @@ Public Class PinDatabaseTests
 
     ''' <summary>Clicks a button whose handler shows a file dialog, answering it with fileName.</summary>
     Friend Shared Sub ClickWithFile(button As Button, fileName As String)
+        ClickWithFile(AddressOf button.PerformClick, fileName)
+    End Sub
+
+    Friend Shared Sub ClickWithFile(click As Action, fileName As String)
         Using answer As New FileDialogAnswer(fileName)
-            button.PerformClick()
+            click()
             Assert.True(answer.Answered, "no file dialog")
         End Using
     End Sub
@@ -355,6 +359,153 @@ Public Class PinDatabaseTests
             ' Another K-value discards the results and their progress.
             r.TextBox1.Text = "32"
             Assert.Null(fRating2)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs an action whose questions are answered with their OK button; ProgramRun's own
+    ''' answering, which gives Cancel there, pauses meanwhile.
+    ''' </summary>
+    Private Shared Sub ClickOK(run As ProgramRun, action As Action)
+        Dim answer As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        answer.Stop()
+        Using t As New Timer With {.Interval = 10}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                       If text Is Nothing Then Continue For
+                                       run.Dialogs.Add(CStr(text.GetValue(f)))
+                                       Dim ok As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
+                                       If ok IsNot Nothing Then ok.PerformClick() Else f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        answer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' A finished, sanctioned event of five players and three rounds, with a bye and a draw.
+    ''' </summary>
+    Private Shared Sub FinishedEvent(main As Daddy)
+        Create(main, 3)
+        AddPlayers(5)
+        Play(1, 5, {1, 2, 2, 0, 0}, {3, 4, 2, 1, 0})
+        Play(2, 4, {1, 3, 2, 1, 0}, {2, 5, 1, 1, 1})
+        Play(3, 1, {3, 2, 2, 0, 0}, {4, 5, 0, 2, 0})
+        main.mnuSetup.PerformClick()
+        fSetup.TextBox5.Text = "Main Street 1" : fSetup.TextBox7.Text = "Aarhus" : fSetup.TextBox10.Text = "DK"
+        fSetup.Button1.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ListsTheRatingAdjustingMatchesOfASanctionedEvent()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            FinishedEvent(main)
+            FO(nx).sanct = False
+            main.mnuDCIreport.PerformClick()
+            Assert.Equal(langL(21, 1), run.Dialogs.Last())
+            Assert.Null(fDCImatches)
+            FO(nx).sanct = True
+            main.mnuDCIreport.PerformClick()
+            Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fDCImatches.AxMSFlexGrid1
+            ' Round by round: the winner first, a draw as played, then the bye.
+            Dim expected()() As String = {
+                New String() {"16", Pin(1), Pin(2), "1", langL(1334, 1)},
+                New String() {"16", Pin(3), Pin(4), "1", langL(1334, 1)},
+                New String() {"16", Pin(5), "", "1", langL(577, 1)},
+                New String() {"16", Pin(1), Pin(3), "2", langL(1334, 1)},
+                New String() {"16", Pin(2), Pin(5), "2", langL(26, 1)},
+                New String() {"16", Pin(4), "", "2", langL(577, 1)},
+                New String() {"16", Pin(3), Pin(2), "3", langL(1334, 1)},
+                New String() {"16", Pin(5), Pin(4), "3", langL(1334, 1)},
+                New String() {"16", Pin(1), "", "3", langL(577, 1)}}
+            Assert.Equal(expected.Length + 1, grid.Rows)
+            For row As Integer = 1 To expected.Length
+                Assert.Equal(expected(row - 1), Enumerable.Range(0, 5).Select(Function(c) Cell(grid, row, c)))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportsAFinishedEventToAFileAndToTheUploadService()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            FinishedEvent(main)
+            ' No head judge: the setup opens instead.
+            ClickOK(run, Sub() main.mnuDCIupload.PerformClick())
+            Assert.Equal(langL(305, 1), run.Dialogs.Last())
+            Assert.Null(fDCIupload)
+            fSetup.TextBox13.Text = "Hugo Head" : fSetup.TextBox14.Text = Pin(901)
+            fSetup.Button1.PerformClick()
+            ' The question whether the playoff should be run first is answered OK.
+            ClickOK(run, Sub() main.mnuDCIupload.PerformClick())
+            Dim up As frmDCIupload = fDCIupload
+            Assert.NotNull(up)
+            Assert.Equal(Pin(900), up.Text8.Text)
+
+            ' Make File: the report saved where the user says.
+            ClickWithFile(up.Button4, FullPath("report.xml"))
+            Assert.Equal(langL(1132, 1) & FullPath("report.xml") & vbNewLine & "6" & langL(237, 1), run.Dialogs.Last())
+            Dim report As New Xml.XmlDocument
+            report.Load(FullPath("report.xml"))
+            Dim ev As Xml.XmlElement = CType(report.SelectSingleNode("/eventupload/event"), Xml.XmlElement)
+            Assert.Equal("1234567", ev.GetAttribute("sanctionnumber"))
+            Assert.Equal(Pin(901), ev.GetAttribute("headjudge"))
+            Assert.Equal(7, ev.SelectNodes("participation/person").Count)
+            Assert.Equal(3, ev.SelectNodes("matches/round").Count)
+            Assert.Equal(Pin(5), CType(ev.SelectSingleNode("matches/round[@number='1']/match[@outcome='3']"), Xml.XmlElement).GetAttribute("person"))
+            Assert.Equal(Pin(2), CType(ev.SelectSingleNode("matches/round[@number='2']/match[@outcome='2']"), Xml.XmlElement).GetAttribute("person"))
+            Assert.Empty(ev.SelectNodes("log/entry[@operation='UPL']").Cast(Of Xml.XmlNode))
+
+            ' Upload: a password is needed; with no service at either address it fails.
+            up.Button1.PerformClick()
+            Assert.Equal("", up.Text4.Text)
+            up.Text9.Text = "secret"
+            up.Button1.PerformClick()
+            Assert.Equal({langL(509, 1), langL(61, 1)}, run.Dialogs.Skip(run.Dialogs.Count - 2))
+            Assert.Null(FO(nx).MadeUpload)
+            ' With the first address down the second takes the report.
+            Using backup As Net.HttpListener = UploadService.UploadService.Start("http://127.0.0.1:8733/", FullPath("backup"))
+                up.Button1.PerformClick()
+            End Using
+            Assert.Equal(langL(1606, 1), up.Text4.Text)
+            Assert.Equal(langL(91, 1), run.Dialogs.Last())
+            report.Load(FullPath("backup/report-1.xml"))
+            Assert.Equal(1, report.SelectNodes("/eventupload/event/log/entry[@operation='UPL']").Count)
+            Assert.Equal(Now.ToString("yyyy-MM-dd"), FO(nx).MadeUpload)
+            Using primary As Net.HttpListener = UploadService.UploadService.Start("http://127.0.0.1:8732/", FullPath("primary"))
+                up.Button1.PerformClick()
+            End Using
+            Assert.True(File.Exists(FullPath("primary/report-1.xml")))
+            Assert.False(File.Exists(FullPath("backup/report-2.xml")))
+            ' The report sent is not left in the events folder.
+            Assert.False(File.Exists(swissdir & "REP-1234567.xml"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MakesTheCheckRequestFileOfAFinishedEvent()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            UserConfig.DCIutilities = True
+            FinishedEvent(main)
+            ' Not all rounds played yet.
+            FO(nx).ar = 4
+            main.mnuCheckRequest.PerformClick()
+            Assert.Equal(langL(48, 1), run.Dialogs.Last())
+            FO(nx).ar = 3
+            ClickWithFile(AddressOf main.mnuCheckRequest.PerformClick, FullPath("check.txt"))
+            Assert.Equal(langL(110, 1) & FullPath("check.txt"), run.Dialogs.Last())
+            ' By points: 9, 7, 6, 3 and 1.
+            Assert.Equal({"Rank" & vbTab & "Player" & vbTab & "MELVATIA #" & vbTab & "Points",
+                          "1" & vbTab & "First1 Last1" & vbTab & Pin(1) & vbTab & "9",
+                          "2" & vbTab & "First5 Last5" & vbTab & Pin(5) & vbTab & "7",
+                          "3" & vbTab & "First3 Last3" & vbTab & Pin(3) & vbTab & "6",
+                          "4" & vbTab & "First4 Last4" & vbTab & Pin(4) & vbTab & "3",
+                          "5" & vbTab & "First2 Last2" & vbTab & Pin(2) & vbTab & "1"}, File.ReadAllLines(FullPath("check.txt")))
         End Using
     End Sub
 End Class
