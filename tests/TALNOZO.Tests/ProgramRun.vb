@@ -30,6 +30,11 @@ Friend NotInheritable Class ProgramRun
     ''' (Application.Exit) leaves it closed and disposed.
     ''' </summary>
     Public Function Start() As Daddy
+        ' As in a new process: no window of an earlier start held in Module1, no event open.
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
+        Next
+        nx = 0 : nTourns = 0 : Goodbye = False : SEActive = False : ActiveSideEvent = False
         Dim main As New Daddy
         Try
             main.Show()
