@@ -635,6 +635,7 @@ Public Class frmCellPhone
                                     If FO(nx).CellPhoneAlert Then
                                         AP(i).Carrier = carrier
                                         AP(i).Phone = crP
+                                        AP(i).id = i
                                         nogot += 1
                                     End If
                                     where = i
@@ -779,9 +780,56 @@ fejl:
         Me.Close()
     End Sub
 
-    Private Sub SaveAP()
+    ''' <summary>
+    ''' Writes the alert list of the open event to its file (filealert): one line for each player
+    ''' with a registration, his number first.
+    ''' </summary>
+    Friend Shared Sub SaveAP()
+        Dim fnr As Integer = FreeFile()
+        FileOpen(fnr, filealert(nx), OpenMode.Output)
+        For i As Integer = 1 To asp(nx)
+            If AP(i).id > 0 OrElse Len(AP(i).carrier) > 0 OrElse Len(AP(i).email) > 0 Then
+                WriteLine(fnr, i, AP(i).id, AP(i).carrier, AP(i).phone, AP(i).email)
+            End If
+        Next
+        FileClose(fnr)
     End Sub
 
-    Private Sub SMessage(ByVal mailTo As String, ByVal subject As String, ByVal body As String)
+    ''' <summary>
+    ''' Reads the open event's alert list back (what SaveAP wrote) in place of the one in memory.
+    ''' </summary>
+    Friend Shared Sub LoadAP()
+        Dim i As Integer
+        ReDim AP(UBound(AP))
+        If Not File.Exists(filealert(nx)) Then Exit Sub
+        Dim fnr As Integer = FreeFile()
+        FileOpen(fnr, filealert(nx), OpenMode.Input)
+        Do While Not EOF(fnr)
+            Input(fnr, i)
+            Input(fnr, AP(i).id) : Input(fnr, AP(i).carrier) : Input(fnr, AP(i).phone) : Input(fnr, AP(i).email)
+        Loop
+        FileClose(fnr)
+    End Sub
+
+    ''' <summary>
+    ''' Sends one e-mail through the main window's MAPI controls (the mail system). swMAPIerror
+    ''' tells the caller whether it failed.
+    ''' </summary>
+    Friend Shared Sub SMessage(ByVal mailTo As String, ByVal subject As String, ByVal body As String)
+        swMAPIerror = False
+        Try
+            H1.AxMAPISession1.SignOn()
+            With H1.AxMAPIMessages1
+                .SessionID = H1.AxMAPISession1.SessionID
+                .Compose()
+                .RecipAddress = mailTo
+                .MsgSubject = subject
+                .MsgNoteText = body
+                .Send(False)
+            End With
+            H1.AxMAPISession1.SignOff()
+        Catch ex As Exception
+            swMAPIerror = True
+        End Try
     End Sub
 End Class

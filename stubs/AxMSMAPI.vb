@@ -1,7 +1,9 @@
 ' Stands in for AxMSMAPI (the ActiveX wrappers AxMAPISession and AxMAPIMessages of the MAPI
 ' controls, msmapi32.ocx), which need COM and a Windows mail system that this machine does not
-' have. Only the main form's designer makes them, hidden; nothing else in the program uses
-' them, so they are plain invisible controls that keep the designer's settings.
+' have. The main form's designer makes them, hidden, and the e-mail alerts (frmCellPhone.SMessage)
+' send through them: Send hands the message by SMTP to the mail system that the program's
+' configuration names (system.net/mailSettings in TALNOZO.exe.config; here the stand-in of
+' stubs/AlertHosts on 127.0.0.1).
 Namespace Global.AxMSMAPI
 
     Public Class AxMAPISession
@@ -25,6 +27,17 @@ Namespace Global.AxMSMAPI
 
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
+
+        ''' <summary>Nonzero while signed on to the mail system.</summary>
+        Public Property SessionID() As Integer
+
+        Public Sub SignOn()
+            SessionID = 1
+        End Sub
+
+        Public Sub SignOff()
+            SessionID = 0
+        End Sub
     End Class
 
     Public Class AxMAPIMessages
@@ -47,6 +60,30 @@ Namespace Global.AxMSMAPI
         End Sub
 
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+
+        Public Property SessionID() As Integer
+        Public Property RecipAddress() As String
+        Public Property MsgSubject() As String
+        Public Property MsgNoteText() As String
+
+        ''' <summary>Starts a new message in the compose buffer.</summary>
+        Public Sub Compose()
+            RecipAddress = ""
+            MsgSubject = ""
+            MsgNoteText = ""
+        End Sub
+
+        ''' <summary>Sends the composed message (no dialog here); throws when there is no session
+        ''' or the mail system refuses it.</summary>
+        Public Sub Send(Optional ByVal vDialog As Object = Nothing)
+            If SessionID = 0 Then Throw New InvalidOperationException("Not signed on to the mail system.")
+            Using client As New System.Net.Mail.SmtpClient(), message As New System.Net.Mail.MailMessage()
+                message.To.Add(RecipAddress)
+                message.Subject = MsgSubject
+                message.Body = MsgNoteText
+                client.Send(message)
+            End Using
         End Sub
     End Class
 
