@@ -20,7 +20,7 @@ Public Class frmCellPhoneDisclaimer
             If(FO(nx).CellPhoneAlert, "Your cell phone provider's usual charges for text messages apply." & vbCrLf, "") & _
             "The alerts are a service: the pairings posted at the event are the official ones, and the organizer is not responsible for alerts that are late, wrong or not received." & vbCrLf & _
             "Your registration is used for the alerts of this event only." & vbCrLf & vbCrLf & _
-            "- - - - - - - - - - - - - - - - cut here - - - - - - - - - - - - - - - -" & vbCrLf & vbCrLf & _
+            "- - - - - - - - - - - cut here - - - - - - - - - - -" & vbCrLf & vbCrLf & _
             "ALERT REGISTRATION - " & FO(nx).event_name & vbCrLf & vbCrLf & _
             "Name:                 ______________________________" & vbCrLf & vbCrLf & _
             "DCI number:           ______________________________" & vbCrLf & vbCrLf

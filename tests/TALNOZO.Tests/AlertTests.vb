@@ -1,0 +1,237 @@
+Imports AlertHosts
+
+''' <summary>
+''' Alerts to players' phones and e-mail (Perform > Alert Service, Cell Phone Provider, Print > Alert
+''' Disclaimer and Slip), sent to the stand-ins of the provider's FTP server and of the mail system.
+''' </summary>
+Public Class AlertTests
+    ' The mail system of the tests' configuration (App.config): 127.0.0.1:2526.
+    Private Shared ReadOnly MailFolder As String = Path.Combine(Path.GetTempPath(), "talnozo-mail-" & Guid.NewGuid().ToString("N"))
+    Private Shared ReadOnly MailSystem As New MailStandIn(MailFolder, 2526)
+
+    ''' <summary>
+    ''' Round 2 of a five-player event: tables 1 (players 1 and 2) and 2 (3 and 4), and a bye for
+    ''' player 5; phone and e-mail alerts on, as the licence and the event's setup turn them on.
+    ''' </summary>
+    Private Shared Sub OpenEventWithPairings()
+        ' An earlier run's windows are disposed, not closed, so nothing has cleared these.
+        fCellPhone = Nothing : fCellPhone2 = Nothing : fCellPhone3 = Nothing : fCellPhoneDisclaimer = Nothing
+        nx = 1
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        filealert(1) = swissdir & "ALRT309.dat"
+        filelog(1) = swissdir & "ALRT.log"
+        With FO(1)
+            .event_name = "Alert Open"
+            .event_sanct = "10-1234567"
+            .sanct = True
+            .CellPhoneAlert = True
+            .CellEmailAlert = True
+            .program = 2
+            .kampf = 1
+        End With
+        asp(1) = 5
+        Dim names() As String = {"Ann Able", "Bo Baker", "Cy Cole", "Di Dunn", "Ed Eton"}
+        For i As Integer = 1 To 5
+            Players(i).FirstName = names(i - 1).Split(" "c)(0)
+            Players(i).LastName = names(i - 1).Split(" "c)(1)
+            Players(i).Sanct = 1000000000 + i
+            Players(i).Enrolled = 1
+        Next
+        Matches(1, 1, 2).match = 1 : Matches(1, 1, 2).a = 1 : Matches(1, 1, 2).b = 2
+        Matches(1, 2, 2).match = 2 : Matches(1, 2, 2).a = 3 : Matches(1, 2, 2).b = 4
+        Oppon(1, 5, 2).opponent = ByeNb
+    End Sub
+
+    ''' <summary>Registers the player on line row of the registration window with these boxes.</summary>
+    Private Shared Sub Register(ByVal row As Integer, ByVal phone As String, ByVal provider As String, ByVal mail As String)
+        With fCellPhone2
+            .ListView1.Items(row).Selected = True
+            .TextBox1.Text = phone
+            .ComboBox1.SelectedIndex = .ComboBox1.FindStringExact(provider)
+            .TextBox2.Text = mail
+            .Button1.PerformClick()
+        End With
+    End Sub
+
+    Private Shared Function PdfText(ByVal file As String) As String
+        Dim info As New ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(info)
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+    Private Shared Function MailsSent() As String()
+        Return Directory.GetFiles(MailFolder, "*.eml").OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub RegistersPlayersThenSendsTheRoundsPairingsByPhoneAndEMail()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            UserConfig.PhoneAlerts = True
+            UserConfig.EmailAlerts = True
+            OpenEventWithPairings()
+            For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
+            Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
+
+            main.mnuAlert.PerformClick()
+            Dim alert As frmCellPhone = fCellPhone
+            alert.Button3.PerformClick()
+            ' A phone number of the wrong length is refused with its message.
+            Register(0, "206555123", "Verizon", "ann@example.org")
+            Assert.Contains(run.Dialogs, Function(d) d.StartsWith("A cell phone number has 10 digits"))
+            Assert.Equal(0L, AP(1).phone)
+            Register(0, "(206) 555-1234", "Verizon", "ann@example.org")
+            Register(1, "2065550002", "Sprint", "")
+            Register(2, "", "", "cy@example.org")
+            Register(4, "2065550005", "TMobile", "")
+            Assert.Equal("2065551234", fCellPhone2.ListView1.Items(0).SubItems(4).Text)
+            fCellPhone2.Close()
+            ' The list is kept in the event's alert file.
+            ReDim AP(UBound(AP))
+            frmCellPhone.LoadAP()
+            Assert.Equal(2065551234L, AP(1).phone)
+            Assert.Equal("Verizon", AP(1).carrier)
+            Assert.Equal("cy@example.org", AP(3).email)
+            Assert.Equal(0L, AP(3).phone)
+
+            ' The provider's account: the stand-in on this machine.
+            main.mnuCellProvider.PerformClick()
+            With fCellPhone3
+                .TextBox1.Text = "127.0.0.1:" & provider.Port
+                .TextBox2.Text = "organizer"
+                .TextBox3.Text = "secret"
+                .Button1.PerformClick()
+            End With
+            Assert.Equal("organizer", txtUserName)
+
+            alert.RadioButton1.Checked = True
+            alert.CheckBox1.Checked = True
+            alert.CheckBox2.Checked = True
+            alert.Button1.PerformClick()
+
+            ' The batch reached the provider: one message for each registered phone.
+            Dim batches() As String = Directory.GetFiles("provider")
+            Assert.Equal("wizards-" & Format(Now, "yyyy-MM-dd") & ".xml", Path.GetFileName(Assert.Single(batches)))
+            Dim batch As String = File.ReadAllText(batches(0))
+            Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-8""?><batch>", batch)
+            Assert.EndsWith("</batch>" & vbCrLf, batch)
+            Assert.Equal(3, batch.Split(New String() {"<message "}, StringSplitOptions.None).Length - 1)
+            Assert.Contains("carrier=""Verizon"" phone=""2065551234"" userid=""1000000001"" username=""Ann Able""", batch)
+            Assert.Contains(langL(2025, 1) & "1 " & langL(2052, 1) & "Bo Baker.</message>", batch)
+            Assert.Contains("phone=""2065550005""", batch)
+            Assert.Contains(langL(2026, 1) & "</message>", batch)
+            Assert.Contains(run.Dialogs, Function(d) d = "3 cell phone alerts successfully uploaded.")
+            Assert.True(File.Exists(swissdir & "CPAtime.txt"))
+            Assert.False(File.Exists(batches(0).Replace("provider" & Path.DirectorySeparatorChar, "")))
+
+            ' The e-mails reached the mail system: Ann's and Cy's pairings.
+            Dim mails() As String = MailsSent()
+            Assert.Equal(2, mails.Length)
+            Assert.Contains("To: ann@example.org", mails(0))
+            Assert.Contains("Subject: " & langL(2024, 1) & "2", mails(0))
+            Assert.Contains("To: cy@example.org", mails(1))
+            Assert.Contains("Di Dunn", mails(1))
+            Assert.Contains(run.Dialogs, Function(d) d = "2" & langL(2029, 1))
+            Dim log As String = File.ReadAllText(filelog(1))
+            Assert.Contains("3 Cell Phone pairing alerts round 2", log)
+            Assert.Contains("2 e-mail pairing alerts round 2", log)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' An upload with no provider account opens the account window instead; a provider that cannot
+    ''' be reached is reported and starts no two-minute wait; an upload within two minutes of the
+    ''' last one is refused; an e-mail that the mail system refuses stops the e-mails.
+    ''' </summary>
+    <Fact>
+    Public Sub AsksForTheAccountReportsWhatFailsAndKeepsTwoMinutesBetweenUploads()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            UserConfig.PhoneAlerts = True
+            UserConfig.EmailAlerts = True
+            OpenEventWithPairings()
+            For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
+            Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
+            AP(1).carrier = "Verizon" : AP(1).phone = 2065551234 : AP(1).id = 1
+            AP(3).email = "not an address"
+            Dim send = Sub(phone As Boolean, mail As Boolean)
+                           main.mnuAlert.PerformClick()
+                           fCellPhone.RadioButton1.Checked = True
+                           fCellPhone.CheckBox1.Checked = phone
+                           fCellPhone.CheckBox2.Checked = mail
+                           fCellPhone.Button1.PerformClick()
+                       End Sub
+
+            send(True, False)
+            Assert.NotNull(fCellPhone3)
+            fCellPhone3.Close()
+            fCellPhone.Close()
+
+            Dim gone As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            gone.Start()
+            txtServer = "127.0.0.1:" & CType(gone.LocalEndpoint, Net.IPEndPoint).Port
+            gone.Stop()
+            txtUserName = "organizer"
+            txtPassword = "secret"
+            send(True, False)
+            Assert.Contains(run.Dialogs, Function(d) d.StartsWith("InternetConnect Err: "))
+            Assert.False(File.Exists(swissdir & "CPAtime.txt"))
+            Assert.False(File.Exists(filelog(1)))
+
+            txtServer = "127.0.0.1:" & provider.Port
+            File.WriteAllText(swissdir & "CPAtime.txt", (DateAndTime.Timer - 100).ToString(Globalization.CultureInfo.InvariantCulture))
+            run.Dialogs.Clear()
+            send(True, False)
+            Assert.Contains(langL(309, 1), run.Dialogs)
+            Assert.Empty(Directory.GetFiles("provider"))
+
+            send(False, True)
+            Assert.Contains(langL(1229, 1), run.Dialogs)
+            Assert.False(fCellPhone.CheckBox2.Checked)
+            Assert.Empty(MailsSent())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintsTheDisclaimerAndSlipForTheAlertsTheEventUses()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            UserConfig.PhoneAlerts = True
+            UserConfig.EmailAlerts = True
+            OpenEventWithPairings()
+            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+            Dim started As Date = Now.AddSeconds(-1)
+
+            main.mnupAlertSlip.PerformClick()
+            Dim slip As String = fCellPhoneDisclaimer.TextBox1.Text
+            Assert.StartsWith("Alert Open", slip)
+            Assert.Contains("Cell phone provider:", slip)
+            Assert.Contains("E-mail address:", slip)
+            fCellPhoneDisclaimer.Button1.PerformClick()
+            Assert.Empty(run.Dialogs)
+            ' The page that the PDF printer made, read back as text.
+            Dim page As String = ""
+            Dim waited As Stopwatch = Stopwatch.StartNew()
+            Do Until page.Contains("Signature:") OrElse waited.ElapsedMilliseconds > 30000
+                Threading.Thread.Sleep(500)
+                page = ""
+                If Directory.Exists(pdf) Then
+                    For Each f As String In Directory.GetFiles(pdf, "*.pdf").Where(Function(x) File.GetLastWriteTime(x) >= started)
+                        page &= PdfText(f)
+                    Next
+                End If
+            Loop
+            Assert.Contains("ALERT REGISTRATION - Alert Open", page)
+            Assert.Contains("Cell phone provider:", page)
+            fCellPhoneDisclaimer.Close()
+
+            FO(1).CellEmailAlert = False
+            main.mnupAlertSlip.PerformClick()
+            Assert.DoesNotContain("E-mail", fCellPhoneDisclaimer.TextBox1.Text)
+            Assert.Contains("Cell phone number:", fCellPhoneDisclaimer.TextBox1.Text)
+        End Using
+    End Sub
+End Class
