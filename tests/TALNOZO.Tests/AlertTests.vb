@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports AlertHosts
 
 ''' <summary>
@@ -10,37 +11,53 @@ Public Class AlertTests
     Private Shared ReadOnly MailSystem As New MailStandIn(MailFolder, 2526)
 
     ''' <summary>
-    ''' Round 2 of a five-player event: tables 1 (players 1 and 2) and 2 (3 and 4), and a bye for
-    ''' player 5; phone and e-mail alerts on, as the licence and the event's setup turn them on.
+    ''' A five-player event with phone and e-mail alerts (as the licence and the event's setup turn
+    ''' them on), set up in the global arrays as the event files and the player entry leave it, and
+    ''' its first round paired by Perform > Pairing: two tables and a bye.
     ''' </summary>
     Private Shared Sub OpenEventWithPairings()
-        ' An earlier run's windows are disposed, not closed, so nothing has cleared these.
-        fCellPhone = Nothing : fCellPhone2 = Nothing : fCellPhone3 = Nothing : fCellPhoneDisclaimer = Nothing
+        ' An earlier program run's windows were disposed without closing, so nothing cleared these.
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) AndAlso fi.FieldType IsNot GetType(Daddy) Then fi.SetValue(Nothing, Nothing)
+        Next
+        UserConfig.PhoneAlerts = True
+        UserConfig.EmailAlerts = True
+        Dim g As Integer = 1
+        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
+            g += 1
+        Loop
         nx = 1
+        strTourns(1) = "ALRT"
+        Gfmtix = g
         swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
-        filealert(1) = swissdir & "ALRT309.dat"
-        filelog(1) = swissdir & "ALRT.log"
-        With FO(1)
-            .event_name = "Alert Open"
-            .event_sanct = "10-1234567"
-            .sanct = True
-            .CellPhoneAlert = True
-            .CellEmailAlert = True
-            .program = 2
-            .kampf = 1
-        End With
+        FO(1) = New EventData With {.ident = "ALRT", .event_name = "Alert Open", .event_sanct = "10-1234567", .sanct = True,
+            .event_date = Format(Now, "MM/dd/yy"), .EventEndDate = Format(Now, "MM/dd/yy"),
+            .CellPhoneAlert = True, .CellEmailAlert = True, .format = Games(g).format, .ar = 5, .RT = 1, .pc = True,
+            .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
+        first()
         asp(1) = 5
         Dim names() As String = {"Ann Able", "Bo Baker", "Cy Cole", "Di Dunn", "Ed Eton"}
         For i As Integer = 1 To 5
-            Players(i).FirstName = names(i - 1).Split(" "c)(0)
-            Players(i).LastName = names(i - 1).Split(" "c)(1)
-            Players(i).Sanct = 1000000000 + i
-            Players(i).Enrolled = 1
+            Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = names(i - 1).Split(" "c)(0),
+                .LastName = names(i - 1).Split(" "c)(1), .FullName = names(i - 1), .Sanct = 1000000000 + i}
         Next
-        Matches(1, 1, 2).match = 1 : Matches(1, 1, 2).a = 1 : Matches(1, 1, 2).b = 2
-        Matches(1, 2, 2).match = 2 : Matches(1, 2, 2).a = 3 : Matches(1, 2, 2).b = 4
-        Oppon(1, 5, 2).opponent = ByeNb
+        H1.mnuPair.PerformClick()
+        fSwissP.Button1.PerformClick()
+        Application.DoEvents()
     End Sub
+
+    ''' <summary>Player p's alert for round 1 as the pairing left it: table and opponent, or the bye.</summary>
+    Private Shared Function PairingOf(ByVal p As Integer) As String
+        If Oppon(1, p, 1).opponent = ByeNb Then Return langL(2026, 1)
+        For t As Integer = 1 To 2
+            Dim m As matchesLayout = Matches(1, t, 1)
+            If m.a = p OrElse m.b = p Then
+                Dim o As Integer = If(m.a = p, m.b, m.a)
+                Return langL(2025, 1) & (t + sTable(1, 1)) & " " & langL(2052, 1) & Players(o).FirstName & " " & Players(o).LastName
+            End If
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>Registers the player on line row of the registration window with these boxes.</summary>
     Private Shared Sub Register(ByVal row As Integer, ByVal phone As String, ByVal provider As String, ByVal mail As String)
@@ -70,8 +87,6 @@ Public Class AlertTests
     Public Sub RegistersPlayersThenSendsTheRoundsPairingsByPhoneAndEMail()
         Using run As New ProgramRun()
             Dim main As Daddy = run.Start()
-            UserConfig.PhoneAlerts = True
-            UserConfig.EmailAlerts = True
             OpenEventWithPairings()
             For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
             Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
@@ -120,24 +135,26 @@ Public Class AlertTests
             Assert.EndsWith("</batch>" & vbCrLf, batch)
             Assert.Equal(3, batch.Split(New String() {"<message "}, StringSplitOptions.None).Length - 1)
             Assert.Contains("carrier=""Verizon"" phone=""2065551234"" userid=""1000000001"" username=""Ann Able""", batch)
-            Assert.Contains(langL(2025, 1) & "1 " & langL(2052, 1) & "Bo Baker.</message>", batch)
-            Assert.Contains("phone=""2065550005""", batch)
-            Assert.Contains(langL(2026, 1) & "</message>", batch)
+            For Each p As Integer In New Integer() {1, 2, 5}
+                Assert.Contains(PairingOf(p), batch)
+            Next
             Assert.Contains(run.Dialogs, Function(d) d = "3 cell phone alerts successfully uploaded.")
             Assert.True(File.Exists(swissdir & "CPAtime.txt"))
-            Assert.False(File.Exists(batches(0).Replace("provider" & Path.DirectorySeparatorChar, "")))
+            Assert.False(File.Exists(swissdir & Path.GetFileName(batches(0))))
 
-            ' The e-mails reached the mail system: Ann's and Cy's pairings.
+            ' The e-mails reached the mail system: Ann's and Cy's pairings. The welcome mail that the
+            ' first round offers first is declined (the question's default answer).
+            Assert.Contains(langL(2020, 1), run.Dialogs)
             Dim mails() As String = MailsSent()
             Assert.Equal(2, mails.Length)
-            Assert.Contains("To: ann@example.org", mails(0))
-            Assert.Contains("Subject: " & langL(2024, 1) & "2", mails(0))
-            Assert.Contains("To: cy@example.org", mails(1))
-            Assert.Contains("Di Dunn", mails(1))
+            Dim toAnn As String = Assert.Single(mails, Function(m) m.Contains("To: ann@example.org"))
+            Assert.Contains("Subject: " & langL(2024, 1) & "1", toAnn)
+            Assert.Contains(PairingOf(1), toAnn)
+            Assert.Contains(PairingOf(3), Assert.Single(mails, Function(m) m.Contains("To: cy@example.org")))
             Assert.Contains(run.Dialogs, Function(d) d = "2" & langL(2029, 1))
             Dim log As String = File.ReadAllText(filelog(1))
-            Assert.Contains("3 Cell Phone pairing alerts round 2", log)
-            Assert.Contains("2 e-mail pairing alerts round 2", log)
+            Assert.Contains("3 Cell Phone pairing alerts round 1", log)
+            Assert.Contains("2 e-mail pairing alerts round 1", log)
         End Using
     End Sub
 
@@ -150,8 +167,6 @@ Public Class AlertTests
     Public Sub AsksForTheAccountReportsWhatFailsAndKeepsTwoMinutesBetweenUploads()
         Using run As New ProgramRun()
             Dim main As Daddy = run.Start()
-            UserConfig.PhoneAlerts = True
-            UserConfig.EmailAlerts = True
             OpenEventWithPairings()
             For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
             Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
@@ -179,7 +194,7 @@ Public Class AlertTests
             send(True, False)
             Assert.Contains(run.Dialogs, Function(d) d.StartsWith("InternetConnect Err: "))
             Assert.False(File.Exists(swissdir & "CPAtime.txt"))
-            Assert.False(File.Exists(filelog(1)))
+            Assert.DoesNotContain("Cell Phone", File.ReadAllText(filelog(1)))
 
             txtServer = "127.0.0.1:" & provider.Port
             File.WriteAllText(swissdir & "CPAtime.txt", (DateAndTime.Timer - 100).ToString(Globalization.CultureInfo.InvariantCulture))
@@ -199,8 +214,6 @@ Public Class AlertTests
     Public Sub PrintsTheDisclaimerAndSlipForTheAlertsTheEventUses()
         Using run As New ProgramRun()
             Dim main As Daddy = run.Start()
-            UserConfig.PhoneAlerts = True
-            UserConfig.EmailAlerts = True
             OpenEventWithPairings()
             Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim started As Date = Now.AddSeconds(-1)
