@@ -39,40 +39,40 @@ Partial Class frmCellPhone2
         Me.ListView1.Location = New System.Drawing.Point(6, 6)
         Me.ListView1.MultiSelect = False
         Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(660, 260)
+        Me.ListView1.Size = New System.Drawing.Size(660, 180)
         Me.ListView1.TabIndex = 0
         Me.ListView1.View = System.Windows.Forms.View.Details
         '
         'Label1
         '
-        Me.Label1.Location = New System.Drawing.Point(6, 274)
+        Me.Label1.Location = New System.Drawing.Point(6, 194)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(660, 18)
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(6, 298)
+        Me.Label2.Location = New System.Drawing.Point(6, 218)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(130, 18)
         Me.Label2.Text = "Cell &phone (10 digits)"
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(142, 298)
+        Me.Label3.Location = New System.Drawing.Point(142, 218)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 18)
         Me.Label3.Text = "P&rovider"
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(268, 298)
+        Me.Label4.Location = New System.Drawing.Point(268, 218)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(200, 18)
         Me.Label4.Text = "&E-mail"
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(6, 318)
+        Me.TextBox1.Location = New System.Drawing.Point(6, 238)
         Me.TextBox1.MaxLength = 14
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(130, 20)
@@ -82,14 +82,14 @@ Partial Class frmCellPhone2
         '
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.Items.AddRange(New Object() {"Sprint", "Virgin", "Nextel", "Verizon", "ATT", "Cingular", "TMobile", "USCellular", "AllTell"})
-        Me.ComboBox1.Location = New System.Drawing.Point(142, 317)
+        Me.ComboBox1.Location = New System.Drawing.Point(142, 237)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(120, 21)
         Me.ComboBox1.TabIndex = 2
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(268, 318)
+        Me.TextBox2.Location = New System.Drawing.Point(268, 238)
         Me.TextBox2.MaxLength = 100
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(398, 20)
@@ -98,7 +98,7 @@ Partial Class frmCellPhone2
         'Button1
         '
         Me.Button1.BackColor = System.Drawing.Color.Yellow
-        Me.Button1.Location = New System.Drawing.Point(6, 348)
+        Me.Button1.Location = New System.Drawing.Point(6, 268)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(120, 30)
         Me.Button1.TabIndex = 4
@@ -107,7 +107,7 @@ Partial Class frmCellPhone2
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(132, 348)
+        Me.Button2.Location = New System.Drawing.Point(132, 268)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(120, 30)
         Me.Button2.TabIndex = 5
@@ -116,7 +116,7 @@ Partial Class frmCellPhone2
         'Button3
         '
         Me.Button3.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button3.Location = New System.Drawing.Point(546, 348)
+        Me.Button3.Location = New System.Drawing.Point(546, 268)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(120, 30)
         Me.Button3.TabIndex = 6
@@ -126,7 +126,7 @@ Partial Class frmCellPhone2
         '
         Me.AcceptButton = Me.Button1
         Me.CancelButton = Me.Button3
-        Me.ClientSize = New System.Drawing.Size(672, 386)
+        Me.ClientSize = New System.Drawing.Size(672, 306)
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label2)

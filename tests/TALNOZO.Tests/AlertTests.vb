@@ -6,6 +6,7 @@ Imports AlertHosts
 ''' Disclaimer and Slip), sent to the stand-ins of the provider's FTP server and of the mail system.
 ''' </summary>
 Public Class AlertTests
+    Implements IDisposable
     ' The mail system of the tests' configuration (App.config): 127.0.0.1:2526.
     Private Shared ReadOnly MailFolder As String = Path.Combine(Path.GetTempPath(), "talnozo-mail-" & Guid.NewGuid().ToString("N"))
     Private Shared ReadOnly MailSystem As New MailStandIn(MailFolder, 2526)
@@ -246,5 +247,10 @@ Public Class AlertTests
             Assert.DoesNotContain("E-mail", fCellPhoneDisclaimer.TextBox1.Text)
             Assert.Contains("Cell phone number:", fCellPhoneDisclaimer.TextBox1.Text)
         End Using
+    End Sub
+
+    ''' <summary>Leaves no event open for the next test's program run.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nx = 0
     End Sub
 End Class
