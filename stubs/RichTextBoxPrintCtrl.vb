@@ -39,7 +39,9 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        ' Drawn from its corner: Mono's printer draws nothing that is clipped by a
+                        ' box only as high as the lines measure on it.
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, area.Left, y)
                     End If
                     y += h
                     If fitted >= line.Length Then
