@@ -120,16 +120,16 @@ Public Class PinDatabaseTests
     End Function
 
     ''' <summary>
-    ''' File > Create Tournament with Magic - Standard (16): a sanctioned event (sanction number
-    ''' 1234567) with an organizer, and the number of rounds given.
+    ''' File > Create Tournament, Magic - Standard (16) unless told: a sanctioned event (sanction
+    ''' number 1234567) with an organizer, and the number of rounds given.
     ''' </summary>
-    Private Shared Sub Create(main As Daddy, rounds As Integer)
+    Private Shared Sub Create(main As Daddy, rounds As Integer, Optional format As Integer = 16)
         main.mnuCreate.PerformClick()
         Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fGameSelection.AxMSFlexGrid2
         grid.Col = 1
         For r As Integer = 1 To grid.Rows - 1
             grid.Row = r
-            If grid.Text = "16" Then Exit For
+            If grid.Text = format.ToString Then Exit For
         Next
         grid.Col = 0
         grid.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New KeyEventArgs(Keys.Enter)})
@@ -506,6 +506,48 @@ Public Class PinDatabaseTests
                           "3" & vbTab & "First3 Last3" & vbTab & Pin(3) & vbTab & "6",
                           "4" & vbTab & "First4 Last4" & vbTab & Pin(4) & vbTab & "3",
                           "5" & vbTab & "First2 Last2" & vbTab & Pin(2) & vbTab & "1"}, File.ReadAllLines(FullPath("check.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlayerTeamAndJudgeEntryFillInTheNameOfANumberFromThePinDatabase()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Dim ann As String = MakeDigit2(12345678).ToString()
+            Dim wrong As String = (CInt(ann.Substring(0, 1)) Mod 9 + 1).ToString() & ann.Substring(1)
+            ' The database holds the number with a wrong check digit too, as a typing slip gives it.
+            MakePinDatabase(FullPath("pin.mdb"), {ann, "Ann", "Marie", "Smith", "2100", "Copenhagen", "DK"}, {wrong, "Wrong", "", "Digit", "", "", ""})
+            koord.pin_dbname = FullPath("pin.mdb")
+            Create(main, 3)
+
+            main.mnuPlayers.PerformClick()
+            Assert.True(F2.Label1.Visible)
+            F2.TextBox3.Text = ann
+            Assert.Equal("Ann Marie", F2.TextBox2.Text)
+            Assert.Equal("Smith", F2.TextBox10.Text)
+            ' A wrong check digit looks nothing up.
+            F2.TextBox3.Text = ""
+            F2.TextBox3.Text = wrong
+            Assert.Equal("", F2.TextBox10.Text)
+            F2.Close()
+
+            main.mnuJudges.PerformClick()
+            Application.DoEvents()
+            Dim judges As frmJudges = fJudges
+            judges.AxMSFlexGrid1.Row = 2 : judges.AxMSFlexGrid1.Col = 1
+            judges.TextBox2.Text = ann
+            judges.TextBox2.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(judges.TextBox2, New Object() {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Ann Marie Smith", Cell(judges.AxMSFlexGrid1, 2, 2))
+            judges.AxMSFlexGrid1.Row = 2 : judges.AxMSFlexGrid1.Col = 1 : judges.AxMSFlexGrid1.Text = ""
+            judges.AxMSFlexGrid1.Col = 2 : judges.AxMSFlexGrid1.Text = ""
+            judges.Button1.PerformClick()
+
+            Create(main, 3, 116)
+            main.mnuTeam.PerformClick()
+            Application.DoEvents()
+            fTeam.TextBox1.Text = ann
+            Assert.Equal("Ann Marie", fTeam.TextBox2.Text)
+            Assert.Equal("Smith", fTeam.TextBox3.Text)
         End Using
     End Sub
 End Class
