@@ -123,49 +123,49 @@ Partial Class frmTeam
         Me.SuspendLayout()
         Me.Label10.Name = "Label10"
         Me.Label10.Location = New System.Drawing.Point(8, 4)
-        Me.Label10.Size = New System.Drawing.Size(240, 18)
+        Me.Label10.Size = New System.Drawing.Size(180, 18)
         Me.Label10.Text = "Enrolled teams"
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Location = New System.Drawing.Point(8, 22)
-        Me.ListBox1.Size = New System.Drawing.Size(240, 390)
+        Me.ListBox1.Size = New System.Drawing.Size(180, 390)
         Me.Label22.Name = "Label22"
         Me.Label22.Location = New System.Drawing.Point(8, 418)
-        Me.Label22.Size = New System.Drawing.Size(240, 18)
+        Me.Label22.Size = New System.Drawing.Size(180, 18)
         Me.Label22.Text = "Players without a team"
         Me.ListBox2.Name = "ListBox2"
         Me.ListBox2.Location = New System.Drawing.Point(8, 436)
-        Me.ListBox2.Size = New System.Drawing.Size(240, 134)
+        Me.ListBox2.Size = New System.Drawing.Size(180, 134)
         Me.Button3.Name = "Button3"
         Me.Button3.Location = New System.Drawing.Point(8, 578)
-        Me.Button3.Size = New System.Drawing.Size(60, 24)
+        Me.Button3.Size = New System.Drawing.Size(44, 24)
         Me.Button3.Text = "&Enter"
         Me.Button5.Name = "Button5"
-        Me.Button5.Location = New System.Drawing.Point(70, 578)
-        Me.Button5.Size = New System.Drawing.Size(60, 24)
+        Me.Button5.Location = New System.Drawing.Point(53, 578)
+        Me.Button5.Size = New System.Drawing.Size(44, 24)
         Me.Button5.Text = "&Close"
         Me.Button8.Name = "Button8"
-        Me.Button8.Location = New System.Drawing.Point(132, 578)
-        Me.Button8.Size = New System.Drawing.Size(60, 24)
+        Me.Button8.Location = New System.Drawing.Point(98, 578)
+        Me.Button8.Size = New System.Drawing.Size(44, 24)
         Me.Button8.Text = "&Help"
         Me.Button21.Name = "Button21"
-        Me.Button21.Location = New System.Drawing.Point(194, 578)
-        Me.Button21.Size = New System.Drawing.Size(54, 24)
+        Me.Button21.Location = New System.Drawing.Point(143, 578)
+        Me.Button21.Size = New System.Drawing.Size(45, 24)
         Me.Button21.Text = "Clear"
         Me.RadioButton1.Name = "RadioButton1"
-        Me.RadioButton1.Location = New System.Drawing.Point(256, 4)
+        Me.RadioButton1.Location = New System.Drawing.Point(196, 4)
         Me.RadioButton1.Size = New System.Drawing.Size(150, 20)
         Me.RadioButton1.Text = "Players"
         Me.RadioButton1.Checked = True
         Me.RadioButton2.Name = "RadioButton2"
-        Me.RadioButton2.Location = New System.Drawing.Point(410, 4)
+        Me.RadioButton2.Location = New System.Drawing.Point(350, 4)
         Me.RadioButton2.Size = New System.Drawing.Size(160, 20)
         Me.RadioButton2.Text = "Teams"
         Me.CheckBox2.Name = "CheckBox2"
-        Me.CheckBox2.Location = New System.Drawing.Point(256, 26)
+        Me.CheckBox2.Location = New System.Drawing.Point(196, 26)
         Me.CheckBox2.Size = New System.Drawing.Size(310, 20)
         Me.CheckBox2.Text = "Only active teams"
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Location = New System.Drawing.Point(256, 48)
+        Me.GroupBox4.Location = New System.Drawing.Point(196, 48)
         Me.GroupBox4.Size = New System.Drawing.Size(320, 74)
         Me.GroupBox4.Text = "Search"
         Me.Label14.Name = "Label14"
@@ -187,7 +187,7 @@ Partial Class frmTeam
         Me.Button10.Size = New System.Drawing.Size(76, 24)
         Me.Button10.Text = "Find"
         Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Location = New System.Drawing.Point(256, 124)
+        Me.GroupBox3.Location = New System.Drawing.Point(196, 124)
         Me.GroupBox3.Size = New System.Drawing.Size(320, 146)
         Me.GroupBox3.Text = "Player"
         Me.CheckBox1.Name = "CheckBox1"
@@ -243,7 +243,7 @@ Partial Class frmTeam
         Me.TextBox5.Size = New System.Drawing.Size(30, 20)
         Me.TextBox5.MaxLength = 1
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Location = New System.Drawing.Point(256, 274)
+        Me.GroupBox1.Location = New System.Drawing.Point(196, 274)
         Me.GroupBox1.Size = New System.Drawing.Size(320, 146)
         Me.GroupBox1.Text = "Team"
         Me.Label12.Name = "Label12"
@@ -303,7 +303,7 @@ Partial Class frmTeam
         Me.TextBox17.Size = New System.Drawing.Size(30, 20)
         Me.TextBox17.Text = "0"
         Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.Location = New System.Drawing.Point(256, 424)
+        Me.GroupBox6.Location = New System.Drawing.Point(196, 424)
         Me.GroupBox6.Size = New System.Drawing.Size(320, 52)
         Me.GroupBox6.Text = "Pre-registered teams"
         Me.Button11.Name = "Button11"
@@ -323,7 +323,7 @@ Partial Class frmTeam
         Me.Button6.Size = New System.Drawing.Size(76, 24)
         Me.Button6.Text = "Clean up"
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Location = New System.Drawing.Point(256, 480)
+        Me.GroupBox5.Location = New System.Drawing.Point(196, 480)
         Me.GroupBox5.Size = New System.Drawing.Size(384, 52)
         Me.GroupBox5.Text = "Teams"
         Me.Button4.Name = "Button4"
@@ -347,7 +347,7 @@ Partial Class frmTeam
         Me.Button16.Size = New System.Drawing.Size(64, 24)
         Me.Button16.Text = "New"
         Me.Label16.Name = "Label16"
-        Me.Label16.Location = New System.Drawing.Point(256, 536)
+        Me.Label16.Location = New System.Drawing.Point(196, 536)
         Me.Label16.Size = New System.Drawing.Size(320, 36)
         Me.Label16.Visible = False
         Me.Label20.Name = "Label20"
@@ -384,6 +384,12 @@ Partial Class frmTeam
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Name = "frmTeam"
         Me.Text = "Teams"
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox6.ResumeLayout(False)
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -160,4 +160,50 @@ Public Class PlayerTests
             Assert.Contains(langL(1043, 1) & " " & bad, run.Dialogs)
         End Using
     End Sub
+
+    ''' <summary>Fills in a new team on the new-team window and adds it.</summary>
+    Private Shared Sub NewTeam(ByVal name As String, ByVal pinA As Long, ByVal pinB As Long)
+        fTeamN.TextBox1.Text = name
+        fTeamN.TextBox2.Text = "US"
+        fTeamN.TextBox5.Text = pinA.ToString : fTeamN.TextBox6.Text = name & "A" : fTeamN.TextBox7.Text = "First"
+        fTeamN.TextBox8.Text = pinB.ToString : fTeamN.TextBox9.Text = name & "B" : fTeamN.TextBox10.Text = "Second"
+        fTeamN.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub MakesTeamsOfPlayersEnrolsThemAndListsThemInTheTeamMasterList()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartWithEvent(run, 116)
+            Assert.True(FO(nx).Team)
+            main.mnuTeam.PerformClick()
+            Application.DoEvents()
+            fTeam.Button16.PerformClick()
+            NewTeam("Reds", Pin(21), Pin(22))
+            ' The same DCI number on both seats is refused.
+            NewTeam("Blues", Pin(23), Pin(23))
+            Assert.Contains(langL(361, 1), run.Dialogs)
+            Assert.Equal(1, FO(nx).teams)
+            NewTeam("Blues", Pin(23), Pin(24))
+            Assert.Equal(2, FO(nx).teams)
+            Assert.Equal(2, Pteams(nx))
+            Assert.Equal(4, asp(nx))
+            Assert.Equal(New Integer() {3, 4}, New Integer() {Team(2).p1, Team(2).p2})
+            fTeamN.Close()
+
+            ' The pre-registered Reds are chosen in their list and enrolled.
+            Assert.Equal("Reds", fTeam.ListBox3.GetItemText(fTeam.ListBox3.Items(0)))
+            fTeam.ListBox3.SelectedIndex = 0
+            Raise(fTeam.ListBox3, "OnDoubleClick", EventArgs.Empty)
+            fTeam.Button11.PerformClick()
+            Assert.Equal(1, Team(1).enrolled)
+            Assert.Equal(1, Players(2).Enrolled)
+            Assert.Equal(0, Team(2).enrolled)
+            Assert.Equal(New String() {"1 Reds", " A RedsA First", " B RedsB Second"}, fTeam.ListBox1.Items.Cast(Of Object).Take(3).Select(Function(o) fTeam.ListBox1.GetItemText(o)).ToArray())
+
+            main.mnuTeamMaster.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(New String() {"Reds", "RedsA First", "RedsB Second"}, fTeamMaster.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
+        End Using
+    End Sub
 End Class
