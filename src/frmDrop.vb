@@ -19,20 +19,20 @@ Public Class frmDrop
         fDrop = Nothing
     End Sub
 
-    ''' <summary>Each row is the player's name and, after a tab, his number.</summary>
+    ''' <summary>Each row is the player's name and, in brackets, his number.</summary>
     Private Sub FillLists()
         ListBox1.Items.Clear() : ListBox2.Items.Clear()
         For i As Integer = 1 To asp(nx)
             With Players(i)
-                If .Enrolled = 1 AndAlso .Status = 0 Then ListBox1.Items.Add(.FullName & vbTab & i)
-                If .Enrolled = 1 AndAlso .Status = 1 AndAlso .Drop = FO(nx).program Then ListBox2.Items.Add(.FullName & vbTab & i)
+                If .Enrolled = 1 AndAlso .Status = 0 Then ListBox1.Items.Add(.FullName & " (" & i & ")")
+                If .Enrolled = 1 AndAlso .Status = 1 AndAlso .Drop = FO(nx).program Then ListBox2.Items.Add(.FullName & " (" & i & ")")
             End With
         Next
     End Sub
 
     Private Function Chosen(ByVal l As ListBox) As Integer
         If l.SelectedIndex < 0 Then Return 0
-        Return Val(Mid(l.Text, InStrRev(l.Text, vbTab) + 1))
+        Return Val(Mid(l.Text, InStrRev(l.Text, "(") + 1))
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

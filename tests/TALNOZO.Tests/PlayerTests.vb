@@ -206,4 +206,85 @@ Public Class PlayerTests
             Assert.Equal(New String() {"Reds", "RedsA First", "RedsB Second"}, fTeamMaster.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub KeepsJudgesGivesChangesAndDeletesPenaltiesAndDropsAndUndrops()
+        Using run As New ProgramRun()
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Penalties.txt"), "C:\DCIReporterUser\Penalties.txt")
+            Dim main As Daddy = StartWithEvent(run, 16)
+            main.mnuPlayers.PerformClick()
+            Enter(Pin(31).ToString, "Ann", "Lee")
+            Enter(Pin(32).ToString, "Bob", "Ray")
+            F2.Close()
+
+            ' Judges: the head judge in row 1, the others below; a wrong check digit keeps the
+            ' window open until it is mended.
+            main.mnuJudges.PerformClick()
+            Application.DoEvents()
+            With fJudges.AxMSFlexGrid1
+                .Row = 1 : .Col = 1 : .Text = Pin(41).ToString : .Col = 2 : .Text = "Head Judge"
+                .Row = 2 : .Col = 1 : .Text = Pin(42).ToString : .Col = 2 : .Text = "Floor Judge"
+                .Row = 3 : .Col = 1 : .Text = ((Pin(43) + 1000000000) Mod 10000000000).ToString : .Col = 2 : .Text = "Wrong Number"
+            End With
+            fJudges.Button1.PerformClick()
+            Assert.NotNull(fJudges)
+            Assert.Contains(langL(1043, 1) & " " & ((Pin(43) + 1000000000) Mod 10000000000), run.Dialogs)
+            fJudges.AxMSFlexGrid1.Row = 3 : fJudges.AxMSFlexGrid1.Col = 1 : fJudges.AxMSFlexGrid1.Text = ""
+            fJudges.Button1.PerformClick()
+            Assert.Null(fJudges)
+            Assert.Equal(Pin(41), FO(nx).HeadJudgePin)
+            main.mnuJudges.PerformClick()
+            fJudges.AxMSFlexGrid1.Row = 2 : fJudges.AxMSFlexGrid1.Col = 2
+            Assert.Equal("Floor Judge", fJudges.AxMSFlexGrid1.Text)
+            fJudges.Button1.PerformClick()
+
+            ' Penalties: give one, change it, refuse one for a player who is not there, delete it.
+            main.mnuPenalties.PerformClick()
+            Application.DoEvents()
+            With fPenalties
+                Assert.Equal(9, .ComboBox1.Items.Count)
+                Assert.Equal(2, .ComboBox3.Items.Count)
+                .TextBox1.Text = "2"
+                .ComboBox1.SelectedIndex = 1
+                Assert.Equal("Warning", .ComboBox2.Text)
+                .ComboBox3.SelectedIndex = 1
+                .Button1.PerformClick()
+                Assert.Equal(2, Warning(1).PlayerNo)
+                Assert.Equal("Slow play", Warning(1).Infraction)
+                Assert.Equal(Pin(42), Warning(1).JudgePIN)
+                .ListView1.Items(0).Selected = True
+                Application.DoEvents()
+                .ComboBox2.SelectedIndex = 1
+                .TextBox3.Text = "3"
+                .Button3.PerformClick()
+                Assert.Equal(2, Warning(1).PenaltyCode)
+                Assert.Equal(3, Warning(1).PointLoss)
+                Assert.Equal(1, File.ReadAllLines(filewarn(nx)).Length)
+                .TextBox1.Text = "9"
+                .Button1.PerformClick()
+                Assert.Equal(1, .ListView1.Items.Count)
+                .ListView1.Items(0).Selected = True
+                .Button4.PerformClick()
+                Assert.Equal(0, .ListView1.Items.Count)
+                Assert.Empty(File.ReadAllLines(filewarn(nx)))
+            End With
+
+            ' Drops, once a round is being played (pairing it is another screen's job).
+            FO(nx).program = 1
+            main.mnuDrops.PerformClick()
+            Application.DoEvents()
+            With fDrop
+                .ListBox1.SelectedIndex = .ListBox1.FindString("Bob Ray")
+                .Button1.PerformClick()
+                Assert.Equal(1, Players(2).Drop)
+                Assert.Equal(1, Players(2).Status)
+                Assert.Equal(1, .ListBox2.Items.Count)
+                .ListBox2.SelectedIndex = 0
+                .Button3.PerformClick()
+                Assert.Equal(0, Players(2).Drop)
+                Assert.Equal(0, Players(2).Status)
+                Assert.Equal(2, .ListBox1.Items.Count)
+            End With
+        End Using
+    End Sub
 End Class
