@@ -287,4 +287,47 @@ Public Class PlayerTests
             End With
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog with this file, as a user who picks it and clicks Open.
+    ''' </summary>
+    Private Shared Function AnswerFileDialog(ByVal fileName As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        Dim inside As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name <> "DialogForm" OrElse Not f.Visible Then Continue For
+                                   t.Stop()
+                                   Dim owner As FileDialog = CType(f.GetType().GetField("owner", inside).GetValue(f), FileDialog)
+                                   owner.FileName = fileName
+                                   ' What Open does after it has read the name, without Mono's note of
+                                   ' recently used files, which fails when that file is damaged.
+                                   GetType(FileDialog).GetMethod("CleanupOnClose", inside).Invoke(owner, Nothing)
+                                   f.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub ImportsProDCINumbers()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartWithEvent(run, 16)
+            ' The event's Pro flag is a setting of Tournament Setup.
+            FO(nx).ProFlag = True
+            main.mnuPlayers.PerformClick()
+            For n As Integer = 51 To 53
+                F2.TextBox12.Text = "0"
+                Enter(Pin(n).ToString, "P" & n, "Player")
+            Next
+            F2.Close()
+            File.WriteAllLines("pros.txt", New String() {Pin(52) & vbTab & "P52 Player", Pin(60).ToString, Pin(53).ToString})
+            Using answer As Timer = AnswerFileDialog(Path.GetFullPath("pros.txt"))
+                main.MenuProPins.PerformClick()
+            End Using
+            Assert.Equal(New Integer() {0, 1, 1}, Enumerable.Range(1, 3).Select(Function(i) Players(i).ProFlag).ToArray())
+            Assert.Contains(langL(501, 1) & ": 2", run.Dialogs)
+        End Using
+    End Sub
 End Class
