@@ -5,6 +5,21 @@ Imports System.Reflection
 ''' made with File > Create Tournament.
 ''' </summary>
 Public Class PlayerTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' A new process has no window yet: the window variables that an earlier program run left
+    ''' behind are cleared, before a test and after it.
+    ''' </summary>
+    Private Shared Sub ForgetWindows()
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ForgetWindows()
+    End Sub
 
     ''' <summary>A ten-digit DCI number whose first digit is its check digit (ValidPin).</summary>
     Private Shared Function Pin(ByVal n As Long) As Long
@@ -16,10 +31,7 @@ Public Class PlayerTests
     ''' sanctioned event of this format, which is then the open one.
     ''' </summary>
     Private Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal format As Integer) As Daddy
-        ' A new process has no window yet: the window variables of an earlier test are cleared.
-        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
-        Next
+        ForgetWindows()
         Goodbye = False
         Dim main As Daddy = run.Start()
         swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
@@ -68,7 +80,7 @@ Public Class PlayerTests
     End Function
 
     <Fact>
-    Public Sub EnrolsPlayersAndRefusesABadCheckDigitOrTheSameNumberTwice()
+    Public Sub EnrolsChangesListsLooksUpAndWithdrawsPlayers()
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
             main.mnuPlayers.PerformClick()
@@ -115,6 +127,27 @@ Public Class PlayerTests
             main.mnuF12.PerformClick()
             F12.TextBox1.Text = "Anna"
             Assert.Contains(F12.ListBox2.Items.Cast(Of String), Function(l) l.EndsWith("Anna Young"))
+
+            ' File > Local Players: a player of the local file, marked, is enrolled through F2.
+            File.WriteAllLines("C:\MELVATIAReporterUser\LocalPlayers.txt", New String() {Pin(5) & vbTab & "Cleo" & vbTab & "Ford" & vbTab & "US"})
+            main.mnuLocalPlayers.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(1, lasp)
+            With fLocalPlayers2.AxMSFlexGrid1
+                .Row = 1 : .Col = 4 : .Text = "X"
+            End With
+            fLocalPlayers2.Button1.PerformClick()
+            Assert.Equal(3, asp(nx))
+            Assert.Equal("Cleo Ford", Players(3).FullName)
+            Assert.Equal(Pin(5), Players(3).Sanct)
+
+            ' Drop player, before the first round, withdraws him.
+            F2.RadioButton2.PerformClick()
+            F2.TextBox1.Text = "2"
+            F2.Button1.PerformClick()
+            Assert.Equal(99, Players(2).Status)
+            Assert.Equal(0, Players(2).Enrolled)
+            Assert.Equal(2, Aktive(nx))
         End Using
     End Sub
 
