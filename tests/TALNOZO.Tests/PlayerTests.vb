@@ -17,8 +17,10 @@ Public Class PlayerTests
         Next
     End Sub
 
+    ''' <summary>The options a test turned on go with its program run, as a new process has none.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         ForgetWindows()
+        UserConfig = New UserC
     End Sub
 
     ''' <summary>A ten-digit DCI number whose first digit is its check digit (ValidPin).</summary>
@@ -60,10 +62,11 @@ Public Class PlayerTests
     End Sub
 
     ''' <summary>Enters one player on the Players screen (F2) in its current mode.</summary>
-    Private Shared Sub Enter(ByVal pin As String, ByVal first As String, ByVal last As String)
+    Private Shared Sub Enter(ByVal pin As String, ByVal first As String, ByVal last As String, Optional ByVal country As String = "")
         F2.TextBox3.Text = pin
         F2.TextBox2.Text = first
         F2.TextBox10.Text = last
+        F2.TextBox11.Text = country
         F2.Button1.PerformClick()
         Application.DoEvents()
     End Sub
@@ -83,15 +86,21 @@ Public Class PlayerTests
     Public Sub EnrolsChangesListsLooksUpAndWithdrawsPlayers()
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
+            ' Players' countries are an option of the event's setup.
+            FO(nx).PlayerCountryCode = True
             main.mnuPlayers.PerformClick()
             Application.DoEvents()
             Assert.True(F2.Visible)
             Assert.True(F2.RadioButton4.Checked)
-            Enter(Pin(0).ToString, "Zoe", "Young")
-            Enter(Pin(1).ToString, "Adam", "Baker")
+            Enter(Pin(0).ToString, "Zoe", "Young", "gb")
+            ' A country code that does not exist, with no default country, is not taken.
+            Enter(Pin(1).ToString, "Adam", "Baker", "QQ")
+            Assert.Equal(1, asp(nx))
+            Enter(Pin(1).ToString, "Adam", "Baker", "US")
             Assert.Equal(2, asp(nx))
             Assert.Equal("Adam Baker", Players(2).FullName)
             Assert.Equal(Pin(1), Players(2).Sanct)
+            Assert.Equal("GB", Players(1).CountryCode)
             ' The enrolled grid lists them by name.
             Assert.Equal(New String() {"Adam Baker", "Zoe Young"}, Column(F2.AxMSFlexGrid1, 0))
             Assert.Equal("2", F2.TextBox6.Text)
@@ -128,7 +137,9 @@ Public Class PlayerTests
             F12.TextBox1.Text = "Anna"
             Assert.Contains(F12.ListBox2.Items.Cast(Of String), Function(l) l.EndsWith("Anna Young"))
 
-            ' File > Local Players: a player of the local file, marked, is enrolled through F2.
+            ' File > Local Players: a player of the local file, marked, is enrolled through F2 with
+            ' the file's country.
+            UserConfig.UseCountryCode = True
             File.WriteAllLines("C:\MELVATIAReporterUser\LocalPlayers.txt", New String() {Pin(5) & vbTab & "Cleo" & vbTab & "Ford" & vbTab & "US"})
             main.mnuLocalPlayers.PerformClick()
             Application.DoEvents()
@@ -140,6 +151,7 @@ Public Class PlayerTests
             Assert.Equal(3, asp(nx))
             Assert.Equal("Cleo Ford", Players(3).FullName)
             Assert.Equal(Pin(5), Players(3).Sanct)
+            Assert.Equal("US", Players(3).CountryCode)
 
             ' Drop player, before the first round, withdraws him.
             F2.RadioButton2.PerformClick()
