@@ -283,7 +283,8 @@ Public Class PlayerTests
             Assert.Equal("Floor Judge", fJudges.AxMSFlexGrid1.Text)
             fJudges.Button1.PerformClick()
 
-            ' Penalties: give one, change it, refuse one for a player who is not there, delete it.
+            ' Penalties: one for each player, one changed, one refused for a player who is not
+            ' there, one deleted.
             main.mnuPenalties.PerformClick()
             Application.DoEvents()
             With fPenalties
@@ -294,6 +295,10 @@ Public Class PlayerTests
                 Assert.Equal("Warning", .ComboBox2.Text)
                 .ComboBox3.SelectedIndex = 1
                 .Button1.PerformClick()
+                .TextBox1.Text = "1"
+                .ComboBox1.SelectedIndex = 0
+                .Button1.PerformClick()
+                Assert.Equal(New String() {"Bob Ray", "Ann Lee"}, .ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).ToArray())
                 Assert.Equal(2, Warning(1).PlayerNo)
                 Assert.Equal("Slow play", Warning(1).Infraction)
                 Assert.Equal(Pin(42), Warning(1).JudgePIN)
@@ -304,31 +309,36 @@ Public Class PlayerTests
                 .Button3.PerformClick()
                 Assert.Equal(2, Warning(1).PenaltyCode)
                 Assert.Equal(3, Warning(1).PointLoss)
-                Assert.Equal(1, File.ReadAllLines(filewarn(nx)).Length)
+                Assert.Equal(2, File.ReadAllLines(filewarn(nx)).Length)
                 .TextBox1.Text = "9"
                 .Button1.PerformClick()
-                Assert.Equal(1, .ListView1.Items.Count)
+                Assert.Equal(2, .ListView1.Items.Count)
                 .ListView1.Items(0).Selected = True
                 .Button4.PerformClick()
-                Assert.Equal(0, .ListView1.Items.Count)
-                Assert.Empty(File.ReadAllLines(filewarn(nx)))
+                Assert.Equal(New String() {"Ann Lee"}, .ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).ToArray())
+                Assert.Single(File.ReadAllLines(filewarn(nx)))
             End With
 
-            ' Drops, once a round is being played (pairing it is another screen's job).
+            ' Drops, once a round is being played (pairing it is another screen's job): both
+            ' players are dropped, one is taken back; Undrop with nobody chosen changes nothing.
             FO(nx).program = 1
             main.mnuDrops.PerformClick()
             Application.DoEvents()
             With fDrop
-                .ListBox1.SelectedIndex = .ListBox1.FindString("Bob Ray")
-                .Button1.PerformClick()
-                Assert.Equal(1, Players(2).Drop)
+                For Each name As String In New String() {"Bob Ray", "Ann Lee"}
+                    .ListBox1.SelectedIndex = .ListBox1.FindString(name)
+                    .Button1.PerformClick()
+                Next
+                Assert.Equal(New Integer() {1, 1}, New Integer() {Players(1).Drop, Players(2).Drop})
                 Assert.Equal(1, Players(2).Status)
-                Assert.Equal(1, .ListBox2.Items.Count)
-                .ListBox2.SelectedIndex = 0
+                Assert.Equal(2, .ListBox2.Items.Count)
+                .ListBox2.SelectedIndex = .ListBox2.FindString("Bob Ray")
                 .Button3.PerformClick()
                 Assert.Equal(0, Players(2).Drop)
                 Assert.Equal(0, Players(2).Status)
-                Assert.Equal(2, .ListBox1.Items.Count)
+                .Button3.PerformClick()
+                Assert.Equal(1, Players(1).Drop)
+                Assert.Equal(1, .ListBox1.Items.Count)
             End With
         End Using
     End Sub
