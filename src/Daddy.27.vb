@@ -80,7 +80,7 @@ Partial Public Class Daddy
         For Each m As MenuItem In New MenuItem() {mnuFile2, mnuEdit2, mnuView2, mnuPerform2, mnuPrint2}
             m.Visible = False
         Next
-        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose, mnuEdit, mnuView, mnuPerform, mnuPrint}
+        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose}
             m.Enabled = False
         Next
         mnuDCIutil.Visible = False

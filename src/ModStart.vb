@@ -53,7 +53,7 @@ Module ModStart
                 m.Visible = Not SEActive
                 m.Enabled = True
             Next
-            For Each m As MenuItem In New MenuItem() {.mnuSetup, .mnuTieOptions, .mnuMultiFormat, .mnuProlong, .mnuBackUp, .mnuClose, .mnuEdit, .mnuView, .mnuPerform, .mnuPrint}
+            For Each m As MenuItem In New MenuItem() {.mnuSetup, .mnuTieOptions, .mnuMultiFormat, .mnuProlong, .mnuBackUp, .mnuClose}
                 m.Enabled = ev
             Next
             Dim team As Boolean = ev AndAlso FO(nx).Team
