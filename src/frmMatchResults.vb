@@ -98,6 +98,7 @@ Public Class frmMatchResults
             ' Nothing is saved unless at least one result was imported.
             SaveMatches()
             SaveOpponents()
+            Afslut_resultater()
             mm = langL(595, 1) & ng & langL(596, 1) '"Results correctly imported for lines " & ng & " points exchanged ok"
             If nbg > 0 Then mm = mm & vbCrLf & vbCrLf & nbg & langL(593, 1)
         Else

@@ -37,11 +37,14 @@ Public Class frmSlips
 
     Private Sub doc_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles doc.PrintPage
         Dim r As Integer = FO(nx).program
-        Dim box As Rectangle = e.MarginBounds
-        Dim h As Integer = box.Height \ 4
+        ' Drawn in points (the margins are in hundredths of an inch): Mono's printing places text
+        ' in points whatever the page unit, so text and frames share that unit.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim box As New RectangleF(e.MarginBounds.Left * 0.72F, e.MarginBounds.Top * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+        Dim h As Single = box.Height / 4
         Dim a, b As Integer
         Using f As New Font("Arial", 11), fb As New Font("Arial", 11, FontStyle.Bold)
-            Dim lh As Single = f.GetHeight(e.Graphics) * 1.4F
+            Dim lh As Single = (h - 16) / 7.0F
             For k As Integer = 0 To 3
                 If nextSlip >= tables.Count Then Exit For
                 Dim t As Integer = tables(nextSlip)

@@ -237,4 +237,172 @@ Public Class PairingTests
             Assert.Equal(1, FO(1).kampf)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PairsTeamsShowsTeamPairingsAndTakesTeamResultsAndAnOrderedTeamRound()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(10, 2)
+            PairNext()
+            Assert.Equal(1, FO(1).program)
+            Assert.Equal(2, Enumerable.Range(1, 5).Count(Function(t) TMatches(1, t, 1).match > 0))
+            Dim bye As Integer = Enumerable.Range(1, 5).Single(Function(e) Toppon(1, e, 1).opponent = ByeNb)
+            ' The players meet seat against seat; the bye team's players have a bye.
+            Dim tm As tmatchesLayout = TMatches(1, 1, 1)
+            Assert.Equal(2 * tm.b - 1, Oppon(1, 2 * tm.a - 1, 1).opponent)
+            Assert.Equal(2 * tm.b, Oppon(1, 2 * tm.a, 1).opponent)
+            Assert.Equal(ByeNb, Oppon(1, 2 * bye, 1).opponent)
+
+            View(H1.mnuTPBM, 0)
+            Assert.Equal(4, M1.AxMSFlexGrid1.Rows)
+            Assert.Equal("Team " & tm.a, Cell(M1.AxMSFlexGrid1, 1, 2))
+            Assert.Equal("Team " & tm.b, Cell(M1.AxMSFlexGrid1, 1, 5))
+            View(H1.mnuTPBT, 0)
+            Assert.Equal(6, M2.AxMSFlexGrid1.Rows)
+            Assert.Equal("Team 1 #1", Cell(M2.AxMSFlexGrid1, 1, 0))
+
+            H1.mnuResults.PerformClick()
+            Enter(R1, 1, 2, 0, 0)
+            Enter(R1, 2, 1, 1, 0)
+            Assert.Equal(3, Toppon(1, tm.a, 1).points)
+            Assert.Equal(0, Toppon(1, tm.b, 1).points)
+            Assert.Equal(1, Toppon(1, TMatches(1, 2, 1).b, 1).points)
+            Assert.Equal(1, FO(1).kampf)
+
+            PairNext()
+            For e As Integer = 1 To 5
+                Assert.NotEqual(Toppon(1, e, 1).opponent, Toppon(1, e, 2).opponent)
+            Next
+            H1.mnuResults.PerformClick()
+            Enter(R1, 1, 2, 0, 0)
+            Enter(R1, 2, 0, 2, 0)
+            Assert.Equal(2, FO(1).kampf)
+
+            ' Perform > Ordered Team Pairing: two tables and a bye, made by hand.
+            H1.mnuOrdTeamPairing.PerformClick()
+            Answering(run, Sub()
+                               fOrdPairT.ListBox1.SetSelected(0, True)
+                               fOrdPairT.ListBox1.SetSelected(1, True)
+                               fOrdPairT.Button1.PerformClick()
+                               fOrdPairT.ListBox1.SetSelected(0, True)
+                               fOrdPairT.ListBox1.SetSelected(1, True)
+                               fOrdPairT.Button1.PerformClick()
+                           End Sub, "OK", "OK")
+            fOrdPairT.ListBox1.SetSelected(0, True)
+            fOrdPairT.Button3.PerformClick()
+            fOrdPairT.Button5.PerformClick()
+            Assert.Equal(3, FO(1).program)
+            Assert.Equal(New Integer() {1, 2}, {TMatches(1, 1, 3).a, TMatches(1, 1, 3).b})
+            Assert.Equal(New Integer() {3, 4}, {TMatches(1, 2, 3).a, TMatches(1, 2, 3).b})
+            Assert.Equal(ByeNb, Toppon(1, 5, 3).opponent)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PairsARoundByHandChangesToDraftPodsShowsItsRePairingAndChangesBackToSwiss()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(4)
+            PairNext()
+            EnterAll()
+            Dim m As matchesLayout = Matches(1, 1, 1)
+            ' Perform > Ordered Pairing: round 2 repeats table 1 of round 1, once confirmed.
+            H1.mnuOrdPairing.PerformClick()
+            Assert.Contains(langL(68, 1), run.Dialogs)
+            Dim a As Integer = Math.Min(m.a, m.b), b As Integer = Math.Max(m.a, m.b)
+            fOrdPair.ListBox1.SetSelected(a - 1, True)
+            fOrdPair.ListBox1.SetSelected(b - 1, True)
+            Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
+            Assert.Contains(langL(2161, 1) & vbCrLf & Players(a).FullName & " - " & Players(b).FullName, run.Dialogs)
+            fOrdPair.Button5.PerformClick()
+            Assert.Contains(langL(2159, 1) & "2", run.Dialogs)
+            fOrdPair.ListBox1.SetSelected(0, True)
+            fOrdPair.ListBox1.SetSelected(1, True)
+            Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
+            fOrdPair.Button5.PerformClick()
+            Assert.Equal(2, FO(1).program)
+            Assert.Equal(New Integer() {a, b}, {Matches(1, 1, 2).a, Matches(1, 1, 2).b})
+            EnterAll()
+
+            ' Perform > Change to Draft Pods, then View > Re-Pairings, then back to Swiss.
+            Answering(run, Sub() H1.mnuChTD.PerformClick(), "OK", "OK", "OK", "OK")
+            Assert.True(FO(1).Draft)
+            H1.mnuRepair.PerformClick()
+            Assert.Equal(2, fRepairings.ListBox1.Items.Count)
+            Assert.StartsWith(langL(41, 1) & "2  " & langL(2150, 1) & " " & TableNo(2, 1) & ":", CStr(fRepairings.ListBox1.Items(0)))
+            fRepairings.Close()
+            Answering(run, Sub() H1.mnuChTS.PerformClick(), "OK", "OK", "OK")
+            Assert.False(FO(1).Draft)
+            Assert.Equal(2, FO(1).kampf)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportsTheMatchResultsOfTheRoundFromTheFloppyFiles()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            PairNext()
+            ' The round's files as another computer saved them with the results: per player
+            ' round, opponent, points; per table round, table, a, b, games a, games b, drawn.
+            Dim l305 As New List(Of String), l303 As New List(Of String)
+            For t As Integer = 1 To 3
+                Dim m As matchesLayout = Matches(1, t, 1)
+                l303.Add(String.Join(",", 1, t, m.a, m.b, 2, 1, 0))
+            Next
+            For p As Integer = 1 To 6
+                Dim o As Integer = Oppon(1, p, 1).opponent
+                l305.Add(String.Join(",", 1, o, If(Enumerable.Range(1, 3).Any(Function(t) Matches(1, t, 1).a = p), 3, 0)))
+            Next
+            File.WriteAllLines("A:\TEST303.dat", l303)
+            File.WriteAllLines("A:\TEST305.dat", l305)
+            H1.mnuMatchResults.PerformClick()
+            fMatchResults.Button1.PerformClick()
+            Assert.Equal(2, Matches(1, 2, 1).da)
+            Assert.Equal(1, Matches(1, 2, 1).db)
+            Assert.Equal(3, Oppon(1, Matches(1, 2, 1).a, 1).points)
+            Assert.Equal(1, FO(1).kampf)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegistersAManualEventsRoundAndPrintsTheResultsEntrySlips()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(4)
+            ' Edit > Manual Tournament Registration: round 1, player 1 beat 2, 3 drew with 4.
+            FO(1).Manual = True
+            H1.MenuManual.PerformClick()
+            With fManual.AxMSFlexGrid2
+                For Each row() As String In {New String() {"1", "Player A", "Player B", "", "1", "2"}, New String() {"2", "Player C", "Player D", "X", "3", "4"}}
+                    .Row = CInt(row(0))
+                    For c As Integer = 1 To 5
+                        .Col = c
+                        .Text = row(c)
+                    Next
+                Next
+            End With
+            fManual.Button1.PerformClick()
+            Assert.Equal(1, FO(1).kampf)
+            Assert.Equal(1, FO(1).program)
+            Assert.Equal(New Integer() {1, 2, 2, 0}, {Matches(1, 1, 1).a, Matches(1, 1, 1).b, Matches(1, 1, 1).da, Matches(1, 1, 1).db})
+            Assert.Equal(New Integer() {3, 4, 1, 1}, {Matches(1, 2, 1).a, Matches(1, 2, 1).b, Matches(1, 2, 1).da, Matches(1, 2, 1).db})
+            fManual.Close()
+
+            ' Print > Results Entry Slips of a paired round go to the printer.
+            NewEvent(6)
+            PairNext()
+            ' CUPS' PDF printer writes each job into $HOME/PDF (shared/NOTES.md).
+            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+            Dim start As Date = Date.Now.AddSeconds(-1)
+            H1.pmnuSlips.PerformClick()
+            fSlips.Button1.PerformClick()
+            Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start)
+            For waited As Integer = 0 To 120
+                If printed() Then Exit For
+                Threading.Thread.Sleep(250)
+            Next
+            Assert.True(printed(), String.Join(" | ", run.Dialogs))
+        End Using
+    End Sub
 End Class
