@@ -405,4 +405,26 @@ Public Class PairingTests
             Assert.True(printed(), String.Join(" | ", run.Dialogs))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TotalsTheNationalTeamsOfAnIndividualWorldsEvent()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            FO(1).tWorld = True
+            For p As Integer = 1 To 6
+                Players(p).ScCode = If(p <= 3, "DEN", "SWE")
+            Next
+            PairNext()
+            EnterAll()
+            H1.mnuStandings.PerformClick()
+            Assert.Equal(2, WorldsTeamCount)
+            Dim den As Integer = Enumerable.Range(1, 3).Sum(Function(p) Oppon(1, p, 1).points)
+            Dim first As Integer = If(den >= 9 - den, 1, 2)
+            Assert.Equal(If(first = 1, "DEN", "SWE"), WorldsMatrix(1, 1))
+            Assert.Equal(CStr(Math.Max(den, 9 - den)), WorldsMatrix(1, 2))
+            Assert.Equal(CStr(Math.Min(den, 9 - den)), WorldsMatrix(2, 2))
+            Assert.Equal(CStr(first), WorldsMatrix(1, 6))
+        End Using
+    End Sub
 End Class
