@@ -9,7 +9,7 @@ Public Class frmM2
 
     ''' <summary>Entry, points, table, opponent, points; byDci sorts and labels players by DCI number.</summary>
     Friend Sub PairingsByPlayer(ByVal r As Integer, ByVal byDci As Boolean)
-        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(422, 1), langL(2150, 1), langL(465, 1), langL(422, 1)}, {3400, 500, 700, 3000, 500})
+        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(422, 1), langL(156, 1), langL(465, 1), langL(422, 1)}, {3400, 500, 700, 3000, 500})
         Dim rows As New List(Of KeyValuePair(Of String, String))
         For Each x In RoundRows(r)
             Dim e As Integer = x(0), t As Integer = x(1), o As Integer = x(2)

@@ -56,12 +56,12 @@ Public Class frmOrdPairing
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         If ListBox1.SelectedIndices.Count <> 2 Then
             System.Media.SystemSounds.Beep.Play()
-            MsgBox(langL(2160, 1), MsgBoxStyle.Exclamation)
+            MsgBox(langL(1723, 1), MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Dim a As Integer = free(ListBox1.SelectedIndices(0)), b As Integer = free(ListBox1.SelectedIndices(1))
         If HaveMet(a, b, rnd) Then
-            If MsgBox(langL(2161, 1) & vbCrLf & EntryName(a) & " - " & EntryName(b), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) <> MsgBoxResult.Ok Then Exit Sub
+            If MsgBox(langL(438, 1) & vbCrLf & EntryName(a) & " - " & EntryName(b), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) <> MsgBoxResult.Ok Then Exit Sub
         End If
         placed.Add(New Integer() {a, b})
         free.Remove(a)
@@ -100,7 +100,7 @@ Public Class frmOrdPairing
         Dim t As Integer
         If free.Count > 0 Then
             System.Media.SystemSounds.Beep.Play()
-            MsgBox(langL(2159, 1) & free.Count, MsgBoxStyle.Exclamation)
+            MsgBox(langL(1551, 1).TrimStart(","c, " "c) & free.Count, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         ClearRound(rnd)

@@ -16,11 +16,11 @@ Public Class frmRepairings
             For t = 1 To TableCount()
                 If TableEntries(r, t, a, b) AndAlso HaveMet(a, b, r) Then
                     q = Enumerable.Range(1, r - 1).First(Function(x) Opp(a, x) = b)
-                    ListBox1.Items.Add(langL(41, 1) & r & "  " & langL(2150, 1) & " " & TableNo(r, t) & ":  " & String.Format("{0,4}", a) & " " & EntryName(a) & " - " & String.Format("{0,4}", b) & " " & EntryName(b) & "  (" & langL(41, 1) & q & ")")
+                    ListBox1.Items.Add(langL(41, 1) & r & "  " & langL(156, 1) & " " & TableNo(r, t) & ":  " & String.Format("{0,4}", a) & " " & EntryName(a) & " - " & String.Format("{0,4}", b) & " " & EntryName(b) & "  (" & langL(41, 1) & q & ")")
                 End If
             Next
         Next
-        If ListBox1.Items.Count = 0 Then ListBox1.Items.Add(langL(2158, 1))
+        If ListBox1.Items.Count = 0 Then ListBox1.Items.Add(langL(438, 1) & "0")
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -23,8 +23,8 @@ Public Class frmResult1
         Dim r As Integer = EditRound()
         Dim a, b As Integer
         Dim l As List(Of Integer) = ListedTables(r)
-        Label1.Text = langL(2151, 1) & r & "   (" & OpenTables(r).Count & ")"
-        GridSetup(AxMSFlexGrid1, {langL(2150, 1), langL(34, 1), langL(465, 1), langL(98, 1)}, {700, 2600, 2600, 800})
+        Label1.Text = langL(41, 1) & r & "   (" & OpenTables(r).Count & ")"
+        GridSetup(AxMSFlexGrid1, {langL(156, 1), langL(34, 1), langL(465, 1), langL(98, 1)}, {700, 2600, 2600, 800})
         For Each t As Integer In l
             TableEntries(r, t, a, b)
             AxMSFlexGrid1.AddItem(TableNo(r, t) & vbTab & a & " " & EntryName(a) & vbTab & b & " " & EntryName(b) & vbTab & ResultText(r, t, True))
@@ -38,14 +38,14 @@ Public Class frmResult1
         t = CInt(Val(TextBox1.Text)) - sTable(nx, r)
         If r < 1 OrElse t < 1 OrElse t > TableCount() OrElse Not TableEntries(r, t, a, b) Then
             System.Media.SystemSounds.Beep.Play()
-            MsgBox(langL(2153, 1) & TextBox1.Text, MsgBoxStyle.Exclamation)
+            MsgBox(langL(258, 1) & " " & TextBox1.Text, MsgBoxStyle.Exclamation)
             TextBox1.Focus()
             Exit Sub
         End If
         open = OpenTables(r).Count
         If Not StoreResult(r, t, CInt(Val(TextBox2.Text)), CInt(Val(TextBox3.Text)), CInt(Val(TextBox4.Text))) Then
             System.Media.SystemSounds.Beep.Play()
-            MsgBox(langL(2152, 1) & TextBox1.Text, MsgBoxStyle.Exclamation)
+            MsgBox(langL(129, 1) & " " & langL(156, 1) & " " & TextBox1.Text, MsgBoxStyle.Exclamation)
             TextBox2.Focus()
             Exit Sub
         End If
@@ -54,7 +54,7 @@ Public Class frmResult1
         TextBox1.Text = "" : TextBox2.Text = "" : TextBox3.Text = "" : TextBox4.Text = ""
         FillTables()
         TextBox1.Focus()
-        If open > 0 AndAlso OpenTables(r).Count = 0 Then MsgBox(langL(2154, 1) & r, MsgBoxStyle.Information)
+        If open > 0 AndAlso OpenTables(r).Count = 0 Then MsgBox(langL(6, 1) & r, MsgBoxStyle.Information)
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click

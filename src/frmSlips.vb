@@ -52,11 +52,11 @@ Public Class frmSlips
                 Dim x As Single = box.Left + 10, y As Single = box.Top + k * h + 10
                 e.Graphics.DrawRectangle(Pens.Black, box.Left, box.Top + k * h, box.Width, h - 8)
                 e.Graphics.DrawString(FO(nx).event_name, f, Brushes.Black, x, y)
-                e.Graphics.DrawString(langL(41, 1) & r & "     " & langL(2150, 1) & " " & TableNo(r, t), fb, Brushes.Black, x, y + lh)
+                e.Graphics.DrawString(langL(41, 1) & r & "     " & langL(156, 1) & " " & TableNo(r, t), fb, Brushes.Black, x, y + lh)
                 e.Graphics.DrawString("A:  " & a & "  " & EntryName(a), f, Brushes.Black, x, y + 2 * lh)
                 e.Graphics.DrawString("B:  " & b & "  " & EntryName(b), f, Brushes.Black, x, y + 3 * lh)
-                e.Graphics.DrawString(langL(2162, 1) & "   A: ____    B: ____    " & langL(2163, 1) & " ____", f, Brushes.Black, x, y + 4.3F * lh)
-                e.Graphics.DrawString(langL(2164, 1) & "   A: ____________________    B: ____________________", f, Brushes.Black, x, y + 5.6F * lh)
+                e.Graphics.DrawString(langL(98, 1) & "   A: ____    B: ____    " & langL(1689, 1) & " ____", f, Brushes.Black, x, y + 4.3F * lh)
+                e.Graphics.DrawString(langL(134, 1) & "   A: ____________________    B: ____________________", f, Brushes.Black, x, y + 5.6F * lh)
                 nextSlip += 1
             Next
         End Using

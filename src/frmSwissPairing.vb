@@ -34,19 +34,19 @@ Public Class frmSwissPairing
         If FO(nx).Prolong Then AddStartPoints()
         ClearRound(Seats)
         order = Ranking()
+        ' The event's rule: four active players, or teams, at least.
+        If order.Count < 4 Then
+            Me.Cursor = Cursors.Default
+            MsgBox(langL(50, 1), MsgBoxStyle.Exclamation)
+            Me.Close()
+            Exit Sub
+        End If
         For Each x As Integer In order.ToArray()
             If EntryByes(x) >= Seats Then
                 SetOpp(x, Seats, ByeNb, FO(nx).pover)
                 order.Remove(x)
             End If
         Next
-        If order.Count < 2 Then
-            Me.Cursor = Cursors.Default
-            ClearRound(Seats)
-            MsgBox(langL(2156, 1), MsgBoxStyle.Exclamation)
-            Me.Close()
-            Exit Sub
-        End If
 
         If order.Count Mod 2 = 1 Then
             ' Bye candidates from the bottom up, those who have had no bye first.
@@ -83,7 +83,7 @@ Public Class frmSwissPairing
         OpdatStatus()
         If swClientServer AndAlso swServer Then SharedServerUpdate()
         Me.Cursor = Cursors.Default
-        If rematches > 0 Then MsgBox(langL(2155, 1) & rematches, MsgBoxStyle.Exclamation)
+        If rematches > 0 Then MsgBox(langL(438, 1) & rematches, MsgBoxStyle.Exclamation)
         Me.Close()
         If M1 Is Nothing Then
             M1 = New frmM1
@@ -188,7 +188,7 @@ Public Class frmSwissPairing
     Private Sub frmSwissPairing_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If Goodbye Then Exit Sub
         Me.Text = menusL(67) & " - " & langL(41, 1) & (FO(nx).program + 1)
-        Label1.Text = langL(2157, 1) & Enumerable.Range(1, EntryCount()).Count(Function(x) EntryActive(x))
+        Label1.Text = If(FO(nx).Team, langL(951, 1), langL(694, 1)) & ": " & Enumerable.Range(1, EntryCount()).Count(Function(x) EntryActive(x))
         Button1.Enabled = True
         Button1.Focus()
     End Sub

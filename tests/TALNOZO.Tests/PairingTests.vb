@@ -5,6 +5,13 @@ Imports System.Reflection
 ''' global arrays as the event files and the player entry leave it; those are other forms' jobs.
 ''' </summary>
 Public Class PairingTests
+    Implements IDisposable
+
+    ''' <summary>No event open after each test, as the next test's start expects.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nx = 0
+        strTourns(1) = Nothing
+    End Sub
 
     ''' <summary>Event slot 1: n players, or teams of teamSize players, of a games format.</summary>
     Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teamSize As Integer = 0)
@@ -18,6 +25,9 @@ Public Class PairingTests
         Loop
         nx = 1
         strTourns(1) = "TEST"
+        ' The event's files in the test's working folder.
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        first()
         Gfmtix = g
         FO(1) = New EventData With {.ident = "TEST", .event_name = "Test event", .format = Games(g).format, .ar = 5,
             .RT = 1, .pc = True, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
@@ -169,11 +179,11 @@ Public Class PairingTests
             Assert.Equal(1, Oppon(1, m.b, 1).points)
             ' Three games won in a best of three, and a table the round does not have.
             Enter(R1, 1, 3, 0, 0)
-            Assert.Contains(langL(2152, 1) & TableNo(1, 1), run.Dialogs)
+            Assert.Contains(langL(129, 1) & " " & langL(156, 1) & " " & TableNo(1, 1), run.Dialogs)
             Assert.False(HasResult(1, 1))
             R1.TextBox1.Text = "99"
             R1.Button1.PerformClick()
-            Assert.Contains(langL(2153, 1) & "99", run.Dialogs)
+            Assert.Contains(langL(258, 1) & " 99", run.Dialogs)
             Enter(R1, 1, 0, 2, 0)
             Enter(R1, 3, 2, 0, 1)
             Assert.Equal(1, FO(1).kampf)
@@ -313,9 +323,9 @@ Public Class PairingTests
             fOrdPair.ListBox1.SetSelected(a - 1, True)
             fOrdPair.ListBox1.SetSelected(b - 1, True)
             Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
-            Assert.Contains(langL(2161, 1) & vbCrLf & Players(a).FullName & " - " & Players(b).FullName, run.Dialogs)
+            Assert.Contains(langL(438, 1) & vbCrLf & Players(a).FullName & " - " & Players(b).FullName, run.Dialogs)
             fOrdPair.Button5.PerformClick()
-            Assert.Contains(langL(2159, 1) & "2", run.Dialogs)
+            Assert.Contains(langL(1551, 1).TrimStart(","c, " "c) & "2", run.Dialogs)
             fOrdPair.ListBox1.SetSelected(0, True)
             fOrdPair.ListBox1.SetSelected(1, True)
             Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
@@ -329,7 +339,7 @@ Public Class PairingTests
             Assert.True(FO(1).Draft)
             H1.mnuRepair.PerformClick()
             Assert.Equal(2, fRepairings.ListBox1.Items.Count)
-            Assert.StartsWith(langL(41, 1) & "2  " & langL(2150, 1) & " " & TableNo(2, 1) & ":", CStr(fRepairings.ListBox1.Items(0)))
+            Assert.StartsWith(langL(41, 1) & "2  " & langL(156, 1) & " " & TableNo(2, 1) & ":", CStr(fRepairings.ListBox1.Items(0)))
             fRepairings.Close()
             Answering(run, Sub() H1.mnuChTS.PerformClick(), "OK", "OK", "OK")
             Assert.False(FO(1).Draft)
