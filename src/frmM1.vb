@@ -10,7 +10,7 @@ Public Class frmM1
     ''' <summary>Table, number, player, points, number, opponent, points.</summary>
     Friend Sub PairingsByTable(ByVal r As Integer)
         Dim t, a, b As Integer
-        GridSetup(AxMSFlexGrid1, {langL(156, 1), "#", langL(134, 1), langL(422, 1), "#", langL(465, 1), langL(422, 1)}, {700, 500, 3000, 500, 500, 3000, 500})
+        GridSetup(AxMSFlexGrid1, {langL(156, 1), "#", langL(134, 1), langL(422, 1), "#", langL(465, 1), langL(422, 1)}, {700, 500, 3000, 650, 500, 3000, 650})
         For t = 1 To UBound(Matches, 2)
             If Matches(nx, t, r).match > 0 AndAlso Matches(nx, t, r).a > 0 AndAlso Matches(nx, t, r).b > 0 Then
                 a = Matches(nx, t, r).a : b = Matches(nx, t, r).b
@@ -28,7 +28,7 @@ Public Class frmM1
     ''' <summary>Team matches: table, points, team, (vs), points, opposing team.</summary>
     Friend Sub TeamPairings(ByVal r As Integer)
         Dim t, a, b As Integer
-        GridSetup(AxMSFlexGrid1, {langL(156, 1), langL(422, 1), langL(51, 1), "", langL(422, 1), langL(465, 1)}, {700, 500, 3000, 400, 500, 3000})
+        GridSetup(AxMSFlexGrid1, {langL(156, 1), langL(422, 1), langL(51, 1), "", langL(422, 1), langL(465, 1)}, {700, 650, 3000, 400, 650, 3000})
         For t = 1 To UBound(TMatches, 2)
             If TableEntries(r, t, a, b) Then
                 AxMSFlexGrid1.AddItem(TableNo(r, t) & vbTab & EntryPoints(a, r) & vbTab & Team(a).TeamName & vbTab & "-" & vbTab & EntryPoints(b, r) & vbTab & Team(b).TeamName)
@@ -43,7 +43,7 @@ Public Class frmM1
     ''' <summary>Table, entry, opponent, result as seen from the entry, and its points of the round.</summary>
     Friend Sub ResultsByTable(ByVal r As Integer)
         Dim t, a, b As Integer
-        GridSetup(AxMSFlexGrid1, {langL(156, 1), langL(34, 1), langL(465, 1), langL(98, 1), langL(422, 1)}, {700, 3000, 3000, 900, 500})
+        GridSetup(AxMSFlexGrid1, {langL(156, 1), langL(34, 1), langL(465, 1), langL(98, 1), langL(422, 1)}, {700, 3000, 3000, 900, 650})
         For t = 1 To TableCount()
             If TableEntries(r, t, a, b) Then
                 AxMSFlexGrid1.AddItem(TableNo(r, t) & vbTab & EntryName(a) & vbTab & EntryName(b) & vbTab & ResultText(r, t, True) & vbTab & RoundPoints(a, r))

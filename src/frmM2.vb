@@ -9,7 +9,7 @@ Public Class frmM2
 
     ''' <summary>Entry, points, table, opponent, points; byDci sorts and labels players by DCI number.</summary>
     Friend Sub PairingsByPlayer(ByVal r As Integer, ByVal byDci As Boolean)
-        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(422, 1), langL(156, 1), langL(465, 1), langL(422, 1)}, {3400, 500, 700, 3000, 500})
+        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(422, 1), langL(156, 1), langL(465, 1), langL(422, 1)}, {3400, 650, 700, 3000, 650})
         Dim rows As New List(Of KeyValuePair(Of String, String))
         For Each x In RoundRows(r)
             Dim e As Integer = x(0), t As Integer = x(1), o As Integer = x(2)
@@ -33,7 +33,7 @@ Public Class frmM2
 
     ''' <summary>Entry, result as seen from it, opponent, points of the round.</summary>
     Friend Sub ResultsByPlayer(ByVal r As Integer)
-        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(98, 1), langL(465, 1), langL(422, 1)}, {3400, 900, 3000, 500})
+        GridSetup(AxMSFlexGrid1, {langL(34, 1), langL(98, 1), langL(465, 1), langL(422, 1)}, {3400, 900, 3000, 650})
         Dim rows As New List(Of KeyValuePair(Of String, String))
         For Each x In RoundRows(r)
             Dim e As Integer = x(0), t As Integer = x(1), o As Integer = x(2), a, b As Integer

@@ -19,7 +19,7 @@ Public Class PairingTests
         ' Forms of an earlier test's program run were disposed without closing.
         M1 = Nothing : M2 = Nothing : R1 = Nothing : R3 = Nothing : fWR = Nothing : fSwissP = Nothing
         fOrdPair = Nothing : fOrdPairT = Nothing : fSpecialEditor = Nothing : fSlips = Nothing
-        fRepairings = Nothing : fMatchResults = Nothing : fManual = Nothing : fMakePods = Nothing
+        fRepairings = Nothing : fMatchResults = Nothing : fManual = Nothing : fMakePods = Nothing : fStartingTable = Nothing
         Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
             g += 1
         Loop
@@ -125,9 +125,12 @@ Public Class PairingTests
         Using run As New ProgramRun()
             run.Start()
             NewEvent(7)
+            ' An awarded bye for round 1 (the player entry's Byes field).
+            Players(7).Byes = 1
             For r As Integer = 1 To 3
                 PairNext()
                 Assert.Equal(r, FO(1).program)
+                If r = 1 Then Assert.Equal(ByeNb, Oppon(1, 7, 1).opponent)
                 Dim byes As Integer = 0
                 For p As Integer = 1 To 7
                     Dim o As Integer = Oppon(1, p, r).opponent
@@ -166,7 +169,15 @@ Public Class PairingTests
         Using run As New ProgramRun()
             run.Start()
             NewEvent(6)
+            ' Edit > Starting Table Number 21, and player 5 on a fixed seat at the third table.
+            H1.mnuTable.PerformClick()
+            fStartingTable.TextBox2.Text = "21"
+            fStartingTable.Button1.PerformClick()
+            FO(1).FixedSeats = True
+            Players(5).FixedSeat = 3
             PairNext()
+            Assert.Equal("21", Cell(M1.AxMSFlexGrid1, 1, 0))
+            Assert.True(Matches(1, 3, 1).a = 5 OrElse Matches(1, 3, 1).b = 5)
             H1.mnuResults.PerformClick()
             Dim m As matchesLayout = Matches(1, 2, 1)
             Enter(R1, 2, 2, 1, 0)
@@ -181,9 +192,9 @@ Public Class PairingTests
             Enter(R1, 1, 3, 0, 0)
             Assert.Contains(langL(129, 1) & " " & langL(156, 1) & " " & TableNo(1, 1), run.Dialogs)
             Assert.False(HasResult(1, 1))
-            R1.TextBox1.Text = "99"
+            R1.TextBox1.Text = "1"
             R1.Button1.PerformClick()
-            Assert.Contains(langL(258, 1) & " 99", run.Dialogs)
+            Assert.Contains(langL(258, 1) & " 1", run.Dialogs)
             Enter(R1, 1, 0, 2, 0)
             Enter(R1, 3, 2, 0, 1)
             Assert.Equal(1, FO(1).kampf)
