@@ -69,7 +69,7 @@ Public Class frmM1
         AxMSFlexGrid1.Redraw = True
         AxMSFlexGrid1.TopRow = 1
         Me.Show()
-        Me.Focus()
+        Me.Activate()
     End Sub
 
     Private Sub frmM1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

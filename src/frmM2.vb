@@ -87,7 +87,7 @@ Public Class frmM2
         AxMSFlexGrid1.Redraw = True
         AxMSFlexGrid1.TopRow = 1
         Me.Show()
-        Me.Focus()
+        Me.Activate()
     End Sub
 
     Private Sub frmM2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

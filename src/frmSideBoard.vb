@@ -10,7 +10,7 @@ Public Class frmSideBoard
     ''' L2. Team events jump to L1.
     ''' </summary>
     Public Sub MakeSBFiles()
-        Dim nLast, ntot, CtryN, nx, kk, nn2, nn22, nn3, nn33, fnr, uni As Integer, tc(,) As String, stmp As String, fDir As String
+        Dim nLast, ntot, CtryN, kk, nn2, nn22, nn3, nn33, fnr, uni As Integer, tc(,) As String, stmp As String, fDir As String
         Dim HTML1, s As String
         Dim p As MsgBoxResult
         Dim nIsPair As Integer
