@@ -41,7 +41,7 @@ Public Class frmWR
                     M2 = New frmM2
                     M2.MdiParent = H1
                 End If
-                If mpswitch = 6 Then M2.ResultsByPlayer(r) Else M2.PairingsByPlayer(r, mpswitch = 9)
+                If mpswitch = 6 Then M2.ResultsByPlayer(r) Else M2.PairingsByPlayer(r, mpswitch = 9, mpswitch = 4)
             Case 11, 12
                 ' PrintJob reads sindx and closes this form.
                 PrintJob("M1Doc")

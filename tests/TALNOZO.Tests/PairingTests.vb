@@ -281,6 +281,10 @@ Public Class PairingTests
             View(H1.mnuTPBT, 0)
             Assert.Equal(6, M2.AxMSFlexGrid1.Rows)
             Assert.Equal("Team 1 #1", Cell(M2.AxMSFlexGrid1, 1, 0))
+            ' The players by name, with their boards.
+            View(H1.mnuPBP, 0)
+            Assert.Equal(11, M2.AxMSFlexGrid1.Rows)
+            Assert.Equal("Player A #1", Cell(M2.AxMSFlexGrid1, 1, 0))
 
             H1.mnuResults.PerformClick()
             Enter(R1, 1, 2, 0, 0)
