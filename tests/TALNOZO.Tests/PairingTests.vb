@@ -5,25 +5,15 @@ Imports System.Reflection
 ''' global arrays as the event files and the player entry leave it; those are other forms' jobs.
 ''' </summary>
 Public Class PairingTests
-    Implements IDisposable
-
-    ''' <summary>No event open after each test, as the next test's start expects.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        nx = 0
-        strTourns(1) = Nothing
-    End Sub
 
     ''' <summary>Event slot 1: n players, or teams of teamSize players, of a games format.</summary>
     Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teamSize As Integer = 0)
         Dim g As Integer = 1
-        ' Forms of an earlier test's program run were disposed without closing.
-        M1 = Nothing : M2 = Nothing : R1 = Nothing : R3 = Nothing : fWR = Nothing : fSwissP = Nothing
-        fOrdPair = Nothing : fOrdPairT = Nothing : fSpecialEditor = Nothing : fSlips = Nothing
-        fRepairings = Nothing : fMatchResults = Nothing : fManual = Nothing : fMakePods = Nothing : fStartingTable = Nothing
         Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
             g += 1
         Loop
         nx = 1
+        ResetEverything()
         strTourns(1) = "TEST"
         ' The event's files in the test's working folder.
         swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
