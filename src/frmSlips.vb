@@ -37,11 +37,14 @@ Public Class frmSlips
 
     Private Sub doc_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles doc.PrintPage
         Dim r As Integer = FO(nx).program
-        Dim box As Rectangle = e.MarginBounds
-        Dim h As Integer = box.Height \ 4
+        ' Drawn in points (the margins are in hundredths of an inch): Mono's printing places text
+        ' in points whatever the page unit, so text and frames share that unit.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim box As New RectangleF(e.MarginBounds.Left * 0.72F, e.MarginBounds.Top * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+        Dim h As Single = box.Height / 4
         Dim a, b As Integer
         Using f As New Font("Arial", 11), fb As New Font("Arial", 11, FontStyle.Bold)
-            Dim lh As Single = f.GetHeight(e.Graphics) * 1.4F
+            Dim lh As Single = (h - 16) / 7.0F
             For k As Integer = 0 To 3
                 If nextSlip >= tables.Count Then Exit For
                 Dim t As Integer = tables(nextSlip)
@@ -49,11 +52,11 @@ Public Class frmSlips
                 Dim x As Single = box.Left + 10, y As Single = box.Top + k * h + 10
                 e.Graphics.DrawRectangle(Pens.Black, box.Left, box.Top + k * h, box.Width, h - 8)
                 e.Graphics.DrawString(FO(nx).event_name, f, Brushes.Black, x, y)
-                e.Graphics.DrawString(langL(41, 1) & r & "     " & langL(2150, 1) & " " & TableNo(r, t), fb, Brushes.Black, x, y + lh)
+                e.Graphics.DrawString(langL(41, 1) & r & "     " & langL(156, 1) & " " & TableNo(r, t), fb, Brushes.Black, x, y + lh)
                 e.Graphics.DrawString("A:  " & a & "  " & EntryName(a), f, Brushes.Black, x, y + 2 * lh)
                 e.Graphics.DrawString("B:  " & b & "  " & EntryName(b), f, Brushes.Black, x, y + 3 * lh)
-                e.Graphics.DrawString(langL(2162, 1) & "   A: ____    B: ____    " & langL(2163, 1) & " ____", f, Brushes.Black, x, y + 4.3F * lh)
-                e.Graphics.DrawString(langL(2164, 1) & "   A: ____________________    B: ____________________", f, Brushes.Black, x, y + 5.6F * lh)
+                e.Graphics.DrawString(langL(98, 1) & "   A: ____    B: ____    " & langL(1689, 1) & " ____", f, Brushes.Black, x, y + 4.3F * lh)
+                e.Graphics.DrawString(langL(134, 1) & "   A: ____________________    B: ____________________", f, Brushes.Black, x, y + 5.6F * lh)
                 nextSlip += 1
             Next
         End Using
