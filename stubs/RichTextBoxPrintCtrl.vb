@@ -16,7 +16,12 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            Dim area As Rectangle = e.MarginBounds
+            ' Mono's printer places and sizes text in points whatever the page unit, so the page
+            ' is laid out in points (the margins' hundredths of an inch times 0.72).
+            Dim unit As GraphicsUnit = e.Graphics.PageUnit
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            Dim m As Rectangle = e.MarginBounds
+            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
@@ -39,9 +44,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        ' Drawn from its corner: Mono's printer draws nothing that is clipped by a
-                        ' box only as high as the lines measure on it.
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, area.Left, y)
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -55,6 +58,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
+            e.Graphics.PageUnit = unit
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
