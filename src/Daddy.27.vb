@@ -24,7 +24,7 @@ Partial Public Class Daddy
     ''' keeps the English one.
     ''' </summary>
     Private Sub SetMenus(ByVal language As Integer, ByVal englishDB As String, ByVal chosenDB As String)
-        Dim item As System.Reflection.FieldInfo
+        Dim item As System.Reflection.PropertyInfo
         Dim rd As OleDbDataReader
         ReDim menusL(300)
         For Each f As String In New String() {englishDB, chosenDB}
@@ -33,7 +33,7 @@ Partial Public Class Daddy
                 If rd.IsDBNull(2) Then Continue While
                 If Not rd.IsDBNull(0) Then menusL(CInt(rd.GetValue(0))) = rd.GetString(2)
                 If rd.IsDBNull(1) Then Continue While
-                item = GetType(Daddy).GetField(rd.GetString(1), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase)
+                item = GetType(Daddy).GetProperty(rd.GetString(1), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase)
                 If item IsNot Nothing Then CType(item.GetValue(Me), MenuItem).Text = rd.GetString(2)
             End While
             rd.Close()
@@ -80,7 +80,7 @@ Partial Public Class Daddy
         For Each m As MenuItem In New MenuItem() {mnuFile2, mnuEdit2, mnuView2, mnuPerform2, mnuPrint2}
             m.Visible = False
         Next
-        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose, mnuEdit, mnuView, mnuPerform, mnuPrint}
+        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose}
             m.Enabled = False
         Next
         mnuDCIutil.Visible = False
@@ -114,6 +114,20 @@ Partial Public Class Daddy
     End Sub
 
     Private Sub ClientServerBackup()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the penalties (317) that LoadPlayers reads: one a line, its fields in the order of the
+    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out. The penalties
+    ''' window saves with it too.
+    ''' </summary>
+    Friend Sub SavePenalties()
+        Dim f As Integer = FreeFile()
+        FileOpen(f, filewarn(nx), OpenMode.Output)
+        For i As Integer = 1 To UBound(Warning)
+            If Warning(i).PlayerNo > 0 Then PrintLine(f, RecordLine(Warning(i)))
+        Next
+        FileClose(f)
     End Sub
 
     Private Sub PlayoffPairing()

@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' Runs the program's own start (Daddy and its Load handler) in a fresh working folder, where the
 ''' program keeps its C:\DCIReporterUser\... files under Mono. Every message box that it shows is
-''' answered with its default button, and its text is kept in Dialogs.
+''' closed (which answers Cancel where it has one), and its text is kept in Dialogs.
 ''' </summary>
 Friend NotInheritable Class ProgramRun
     Implements IDisposable
@@ -30,6 +30,11 @@ Friend NotInheritable Class ProgramRun
     ''' (Application.Exit) leaves it closed and disposed.
     ''' </summary>
     Public Function Start() As Daddy
+        ' As in a new process: no window of an earlier start held in Module1, no event open.
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
+        Next
+        nx = 0 : nTourns = 0 : Goodbye = False : SEActive = False : ActiveSideEvent = False
         Dim main As New Daddy
         Try
             main.Show()
