@@ -44,13 +44,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        ' Drawn at its top left corner: Mono's printer graphics (the only ones whose
-                        ' visible clip is empty) draw no text into a rectangle, and draw text 100/72
-                        ' times too large, in size and place alike.
-                        Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                        If e.Graphics.VisibleClipBounds.IsEmpty Then e.Graphics.ScaleTransform(0.72F, 0.72F)
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.Left, box.Top)
-                        e.Graphics.Restore(state)
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
                     End If
                     y += h
                     If fitted >= line.Length Then
