@@ -16,12 +16,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            ' Mono's printer places and sizes text in points whatever the page unit, so the page
-            ' is laid out in points (the margins' hundredths of an inch times 0.72).
-            Dim unit As GraphicsUnit = e.Graphics.PageUnit
-            e.Graphics.PageUnit = GraphicsUnit.Point
-            Dim m As Rectangle = e.MarginBounds
-            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
+            Dim area As Rectangle = e.MarginBounds
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
@@ -44,7 +39,13 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        ' Drawn at its top left corner: Mono's printer graphics (the only ones whose
+                        ' visible clip is empty) draw no text into a rectangle, and draw text 100/72
+                        ' times too large, in size and place alike.
+                        Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
+                        If e.Graphics.VisibleClipBounds.IsEmpty Then e.Graphics.ScaleTransform(0.72F, 0.72F)
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.Left, box.Top)
+                        e.Graphics.Restore(state)
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -58,7 +59,6 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
-            e.Graphics.PageUnit = unit
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
