@@ -304,6 +304,8 @@ Partial Public Class Daddy
             Exit Sub
         End If
         swGroupStand = False
+        ' The range's rounds are counted, not those of an earlier round's standings (88).
+        mpswitch = 1
         If fStanRange Is Nothing Then
             fStanRange = New frmStanRange1
             fStanRange.MdiParent = H1
