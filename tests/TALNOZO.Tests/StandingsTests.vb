@@ -228,7 +228,11 @@ Public Class StandingsTests
             main.mnuViewRBT.PerformClick()
             fWR.Button1.PerformClick()
             Answering(run, Sub() main.mnuCTFresults.PerformClick(), "Yes")
-            Assert.Contains("2-1-0", File.ReadAllText(FO(nx).ident & "RT02.htm"))
+            page = File.ReadAllText(FO(nx).ident & "RT02.htm")
+            For t As Integer = 1 To 4
+                Dim m As matchesLayout = Matches(nx, t, 2)
+                Assert.Contains(" " & m.da & "-" & m.db & "-" & m.dd & " ", page)
+            Next
             Assert.Contains(langL(110, 1) & Path.GetFullPath(FO(nx).ident & "RT02.htm"), run.Dialogs)
         End Using
     End Sub
@@ -392,9 +396,18 @@ Public Class StandingsTests
                 Dim lines() As String = File.ReadAllLines(Path.Combine("sb", FO(nx).ident & "r01stand.txt"))
                 Assert.Contains("<td><b>" & FindTiebreakerShort(Games(Gfmtix).Tiebreaker1) & "</b></td>", lines(1))
                 Assert.Equal(11, lines.Length)
-                Dim first As Integer = Enumerable.Range(1, 8).OrderByDescending(Function(p) Points(p, 1, 1)).First()
-                Assert.Contains(Players(first).LastName & ", " & Players(first).FirstName, lines(2))
-                Assert.Contains("2-0-0", File.ReadAllText(Path.Combine("sb", FO(nx).ident & "r01res.txt")))
+                ' Each row: rank, "Last, First", points after round 1, first tiebreaker.
+                Dim before As Integer = Integer.MaxValue
+                For i As Integer = 2 To 9
+                    Dim cells() As String = lines(i).Split(New String() {"</td><td>"}, StringSplitOptions.None)
+                    Dim p As Integer = CInt(Val(Mid(cells(1), 5)))
+                    Assert.Equal("Last" & p & ", First" & p, cells(1))
+                    Assert.Equal(Points(p, 1, 1), CInt(cells(2)))
+                    Assert.True(Points(p, 1, 1) <= before)
+                    before = Points(p, 1, 1)
+                Next
+                Dim m As matchesLayout = Matches(nx, 1, 1)
+                Assert.Contains("<td>" & m.da & "-" & m.db & "-" & m.dd & "</td>", File.ReadAllText(Path.Combine("sb", FO(nx).ident & "r01res.txt")))
             Next
 
             ' File > Composite Standings needs no event open.
