@@ -130,7 +130,40 @@ Partial Public Class Daddy
         FileClose(f)
     End Sub
 
+    ''' <summary>
+    ''' Pairs the next playoff round (POProgram + 1) from the bracket: row m of the new round is
+    ''' the winner of rows 2m - 1 and 2m of the round before; an 8-entry bracket with a
+    ''' third-place match seats the losers of the semifinals in rows 3 and 4 of its final round.
+    ''' The matches go to round ar + POProgram, and the bracket file is written again.
+    ''' </summary>
     Private Sub PlayoffPairing()
+        Dim k, m, r As Integer
+        PlayoffResults()
+        k = FO(nx).POProgram + 1
+        If FO(nx).POKampf < FO(nx).POProgram OrElse k > FO(nx).POar Then Exit Sub
+        r = FO(nx).ar + k
+        ClearRound(r)
+        For m = 1 To selimasp(nx) \ CInt(2 ^ (k - 1))
+            selim(nx, m, 3 * k - 1) = PlayoffSide(2 * m - 1, k - 1, True)
+            selim(nx, m, 3 * k) = 0
+        Next
+        If PlayoffRows(k) = 4 Then
+            selim(nx, 3, 3 * k - 1) = PlayoffSide(1, k - 1, False)
+            selim(nx, 4, 3 * k - 1) = PlayoffSide(3, k - 1, False)
+        End If
+        For m = 1 To PlayoffRows(k) - 1 Step 2
+            SetTable(r, (m + 1) \ 2, selim(nx, m, 3 * k - 1), selim(nx, m + 1, 3 * k - 1))
+        Next
+        If FO(nx).Team Then PairBoards(r)
+        TimeStampPair(nx, r) = TimeStamp()
+        FO(nx).POProgram = k
+        SaveSelim()
+        SaveFO()
+        SaveMatches()
+        SaveOpponents()
+        RoundLog("Playoff round " & k & " paired")
+        OpdatStatus()
+        menu_management()
     End Sub
 
     ''' <summary>

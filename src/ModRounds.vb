@@ -58,8 +58,8 @@ Module ModRounds
     ''' <summary>
     ''' Ends result entry for the rounds paired so far: program becomes the last round that holds
     ''' a pairing or a bye, res the last round with a result, and kampf the last round up to which
-    ''' every table has its result (a bye needs none). Rounds past ar are playoff rounds and are
-    ''' left to their own counters. The counters and the round files are saved.
+    ''' every table has its result (a bye needs none). Rounds past ar are playoff rounds: their
+    ''' results go into the bracket and POKampf (PlayoffResults). The counters and the round files are saved.
     ''' </summary>
     Public Sub Afslut_resultater()
         Dim r, last, program, res, kampf As Integer
@@ -80,6 +80,7 @@ Module ModRounds
         FO(nx).program = program
         FO(nx).res = res
         FO(nx).kampf = kampf
+        PlayoffResults()
         SaveFO()
         SaveMatches()
         SaveOpponents()

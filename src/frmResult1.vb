@@ -9,8 +9,9 @@ Option Explicit On
 ''' </summary>
 Public Class frmResult1
 
-    ''' <summary>The round whose results are entered.</summary>
+    ''' <summary>The round whose results are entered: in a playoff, its current round.</summary>
     Protected Overridable Function EditRound() As Integer
+        If FO(nx).POProgram > 0 AndAlso FO(nx).kampf = FO(nx).ar Then Return FO(nx).ar + FO(nx).POProgram
         Return FO(nx).program
     End Function
 
