@@ -4,7 +4,7 @@ Option Explicit On
 ''' Pairs the next round of a single elimination event, of players or, in a team event, of teams.
 ''' The first round seats the active entries at random in a bracket of the next power of two, the
 ''' missing places being byes (ar becomes the number of rounds the bracket needs). Each later
-''' round first puts out those who lost the round before (Drop), then pairs the entries left in
+''' round first puts out those who lost the round before (dropped, Status 1), then pairs the entries left in
 ''' bracket order: the winners of neighbouring tables meet, and an entry that had a bye meets a
 ''' winner. When one entry is left, it is the winner and nothing is paired.
 ''' </summary>
@@ -76,12 +76,12 @@ Public Class frmSingleElimPairing
             o = Opp(x, q)
             If EntryActive(x) AndAlso o > 0 AndAlso o <> ByeNb AndAlso RoundPoints(x, q) < RoundPoints(o, q) Then
                 If FO(nx).Team Then
-                    Team(x).Drop = q
+                    Team(x).Drop = q : Team(x).Status = 1
                     For p = 1 To asp(nx)
-                        If Players(p).Team = x Then Players(p).Drop = q
+                        If Players(p).Team = x Then Players(p).Drop = q : Players(p).Status = 1
                     Next
                 Else
-                    Players(x).Drop = q
+                    Players(x).Drop = q : Players(x).Status = 1
                 End If
             End If
         Next
