@@ -24,7 +24,7 @@ Partial Public Class Daddy
     ''' keeps the English one.
     ''' </summary>
     Private Sub SetMenus(ByVal language As Integer, ByVal englishDB As String, ByVal chosenDB As String)
-        Dim item As System.Reflection.FieldInfo
+        Dim item As System.Reflection.PropertyInfo
         Dim rd As OleDbDataReader
         ReDim menusL(300)
         For Each f As String In New String() {englishDB, chosenDB}
@@ -33,7 +33,7 @@ Partial Public Class Daddy
                 If rd.IsDBNull(2) Then Continue While
                 If Not rd.IsDBNull(0) Then menusL(CInt(rd.GetValue(0))) = rd.GetString(2)
                 If rd.IsDBNull(1) Then Continue While
-                item = GetType(Daddy).GetField(rd.GetString(1), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase)
+                item = GetType(Daddy).GetProperty(rd.GetString(1), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase)
                 If item IsNot Nothing Then CType(item.GetValue(Me), MenuItem).Text = rd.GetString(2)
             End While
             rd.Close()
