@@ -269,8 +269,8 @@ Partial Public Class Daddy
     Private Sub mnuMakePods_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuMakePods.Click
         On Error Resume Next
 
-        ' Individual draft events leave here silently.
-        If FO(nx).Draft AndAlso Not FO(nx).Team Then Exit Sub
+        ' Only individual draft events have pods; others leave here silently.
+        If Not FO(nx).Draft OrElse FO(nx).Team Then Exit Sub
 
         If nx = 0 Then
             MsgBox(langL(1, 1), MsgBoxStyle.Information)

@@ -1129,6 +1129,23 @@ slut:
             Me.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' Moves each table of round Seats with a player on a fixed seat to that table, where the
+    ''' round has it and no fixed-seat player sits there already.
+    ''' </summary>
     Private Sub OrderFixedSeats(ByVal Seats As Integer)
+        Dim t, f, n As Integer
+        Dim m As matchesLayout
+        n = asp(nx) \ 2
+        For t = 1 To n
+            f = Math.Max(Players(Matches(nx, t, Seats).a).FixedSeat, Players(Matches(nx, t, Seats).b).FixedSeat)
+            If Matches(nx, t, Seats).match > 0 AndAlso f >= 1 AndAlso f <= n AndAlso f <> t Then
+                If Math.Max(Players(Matches(nx, f, Seats).a).FixedSeat, Players(Matches(nx, f, Seats).b).FixedSeat) <> f Then
+                    m = Matches(nx, t, Seats)
+                    Matches(nx, t, Seats) = Matches(nx, f, Seats) : Matches(nx, f, Seats) = m
+                    Matches(nx, t, Seats).match = If(Matches(nx, t, Seats).a > 0, t, 0) : Matches(nx, f, Seats).match = f
+                End If
+            End If
+        Next
     End Sub
 End Class

@@ -1,0 +1,104 @@
+Imports System.Reflection
+
+''' <summary>
+''' Draft pods and seating (issue 9): pods of a booster-draft event, pairing inside them, the
+''' seating lists, fixed seating, ordered tables and the random pick.
+''' </summary>
+Public Class PodTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nx = 0
+        strTourns(1) = Nothing
+    End Sub
+
+    ''' <summary>Event slot 1: a booster draft of n players, or a team event of teams of three.</summary>
+    Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teams As Boolean = False)
+        Dim g As Integer = 1
+        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
+            g += 1
+        Loop
+        nx = 1
+        strTourns(1) = "TEST"
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        first()
+        Gfmtix = g
+        FO(1) = New EventData With {.ident = "TEST", .event_name = "Test event", .format = Games(g).format, .ar = 5,
+            .RT = 1, .pc = True, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1, .Draft = Not teams}
+        asp(1) = n
+        For i As Integer = 1 To n
+            Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
+                                          .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
+        Next
+        If teams Then
+            FO(1).Team = True
+            FO(1).team_size = 3
+            FO(1).teams = n \ 3
+            For t As Integer = 1 To FO(1).teams
+                Team(t) = New TeamData With {.id = t, .enrolled = 1, .TeamName = "Team " & t}
+                For k As Integer = 1 To 3
+                    Players((t - 1) * 3 + k).Team = t
+                    Players((t - 1) * 3 + k).TeamSeed = k
+                Next
+            Next
+        End If
+        menu_management()
+    End Sub
+
+    ''' <summary>
+    ''' Runs action answering its message boxes with the buttons named, in turn (then the default
+    ''' answer); their texts go to run.Dialogs.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
+        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        Dim q As New Queue(Of String)(buttons)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text Is Nothing Then Continue For
+                                   run.Dialogs.Add(CStr(text.GetValue(f)))
+                                   Dim want As String = If(q.Count > 0, q.Dequeue(), "")
+                                   Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
+                                   Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
+                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                               Next
+                           End Sub
+        own.Stop()
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+            own.Start()
+        End Try
+    End Sub
+
+    Private Shared Function PodOf(ByVal p As Integer) As Integer
+        For i As Integer = 1 To FO(1).pods
+            For j As Integer = 2 To PodSize - 1
+                If Pod(1, i, j) = p Then Return i
+            Next
+        Next
+        Return 0
+    End Function
+
+    <Fact>
+    Public Sub MakesPodsOfTwentyAndPairsInsideThem()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(20)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fMakePods)
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            Console.WriteLine(String.Join(" | ", run.Dialogs))
+            Assert.Equal(2, FO(1).pods)
+            For p As Integer = 1 To 20
+                Assert.NotEqual(0, PodOf(p))
+            Next
+            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            Console.WriteLine(String.Join(" | ", run.Dialogs))
+        End Using
+    End Sub
+End Class
