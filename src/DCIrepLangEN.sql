@@ -672,7 +672,7 @@ INSERT INTO Dialogs VALUES (829, 'No player selected.');
 INSERT INTO Dialogs VALUES (832, 'Pos.');
 INSERT INTO Dialogs VALUES (834, 'Pairings for round 1 in the pods.');
 INSERT INTO Dialogs VALUES (835, 'Pairings for the next round in the pods.');
-INSERT INTO Dialogs VALUES (836, 'Some pods have an odd number of players.');
+INSERT INTO Dialogs VALUES (836, 'The players have been paired in their pods.');
 INSERT INTO Dialogs VALUES (837, 'At least 6 active players are needed for draft pods.');
 INSERT INTO Dialogs VALUES (839, 'There are no pods. Please make the pods first.');
 INSERT INTO Dialogs VALUES (840, 'The pods were made for round ');

@@ -18,9 +18,10 @@ Partial Public Class Daddy
         aPrims12 = New Integer() {43, 47, 53, 59, 61, 67, 71, 73, 79, 83, 89, 97}
         aPrims8 = New Integer() {61, 67, 71, 73, 79, 83, 89, 97}
 
-        ' Pod(nx, pod, j): j = 1 player count, 2 to PodSize - 1 seats, (1, PodSize) the round the
-        ' pods were made for, PodSize + 1 the fill counter of frmMakePods.
-        PodSize = 12
+        ' Pod(nx, pod, j): j = 1 player count, 2 to PodSize - 1 the 11 seats a pod has at most (pod
+        ' pairing draws slots 2 to 12), (1, PodSize) the round the pods were made for; column 13
+        ' is also frmMakePods's fill counter before it sets that round.
+        PodSize = 13
 
         ' Tiebreaker codes 10 to 24 (FindTiebreakerValueD/I/String), searched from index 1.
         Dim tbS() As String = {"CMWP", "CGWP", "OMWP", "OGWP", "OOMWP", "OOGWP", "DOMWP", "DCMWP", _

@@ -944,6 +944,10 @@ Nxt:
         ' From here errors are ignored, so a failed log write or screen opening does not stop the
         ' remaining steps.
         If FO(nx).FixedSeats Then OrderFixedSeats(Seats)
+        ' Each player of a table gets its opponent, as the pairing control and results read them.
+        For i = 1 To asp(nx) \ 2
+            If Matches(nx, i, Seats).match > 0 AndAlso Matches(nx, i, Seats).a > 0 AndAlso Matches(nx, i, Seats).b > 0 Then SetTable(Seats, i, Matches(nx, i, Seats).a, Matches(nx, i, Seats).b)
+        Next i
 
         Label2.Text = vbCrLf & langL(433, 1) & vbCrLf
 

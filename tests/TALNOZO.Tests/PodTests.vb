@@ -92,13 +92,24 @@ Public Class PodTests
             Application.DoEvents()
             Assert.NotNull(fMakePods)
             Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
-            Console.WriteLine(String.Join(" | ", run.Dialogs))
             Assert.Equal(2, FO(1).pods)
             For p As Integer = 1 To 20
                 Assert.NotEqual(0, PodOf(p))
             Next
             Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
-            Console.WriteLine(String.Join(" | ", run.Dialogs))
+            ' Perform > Pairing: round 1 inside the pods.
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fPodPair)
+            Answering(run, Sub() fPodPair.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            Assert.Equal(1, FO(1).program)
+            For p As Integer = 1 To 20
+                Dim o As Integer = Oppon(1, p, 1).opponent
+                Assert.True(o > 0 AndAlso o <> ByeNb)
+                Assert.Equal(PodOf(p), PodOf(o))
+            Next
+            Assert.Contains(langL(836, 1), run.Dialogs)
+            Assert.NotNull(fPodPairingControl)
         End Using
     End Sub
 End Class
