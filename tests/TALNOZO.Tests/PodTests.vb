@@ -110,6 +110,22 @@ Public Class PodTests
             Next
             Assert.Contains(langL(836, 1), run.Dialogs)
             Assert.NotNull(fPodPairingControl)
+            fPodPairingControl.Close()
+            ' Perform > Ordered Pod Pairing: the two players of table 2, left unpaired as a pod
+            ' pairing leaves them, are paired by hand at the free table.
+            Dim m As matchesLayout = Matches(1, 2, 1)
+            Matches(1, 2, 1) = Nothing
+            Oppon(1, m.a, 1).opponent = ByeNb
+            Oppon(1, m.b, 1).opponent = ByeNb
+            H1.mnuOrdPodPair.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, fOrdPodPair.ListBox1.Items.Count)
+            fOrdPodPair.ListBox1.SetSelected(0, True)
+            fOrdPodPair.ListBox1.SetSelected(1, True)
+            fOrdPodPair.Button1.PerformClick()
+            Assert.Equal(0, fOrdPodPair.ListBox1.Items.Count)
+            Assert.Equal(m.b, Oppon(1, m.a, 1).opponent)
+            Assert.Equal(m.a, Matches(1, 2, 1).a)
         End Using
     End Sub
 End Class
