@@ -29,4 +29,20 @@ Module ModPods
             Pod(nx, i, 1) = l.Count
         Next
     End Sub
+
+    ''' <summary>
+    ''' The player who sits across from side a of table t of round r at a team draft: with team
+    ''' seat 1 the b side two tables on, with seat 3 two tables back, else the table's own b side
+    ''' (as the printed team draft seating has it).
+    ''' </summary>
+    Friend Function DraftOpposite(ByVal t As Integer, ByVal r As Integer) As Integer
+        Select Case Players(Matches(nx, t, r).a).TeamSeed
+            Case 1
+                Return Matches(nx, t + 2, r).b
+            Case 3
+                Return Matches(nx, t - 2, r).b
+            Case Else
+                Return Matches(nx, t, r).b
+        End Select
+    End Function
 End Module

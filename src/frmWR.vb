@@ -28,7 +28,7 @@ Public Class frmWR
             If FO(nx).POar > 0 Then r = FO(nx).ar + FO(nx).POProgram - sindx
         End If
         Select Case mpswitch
-            Case 1, 3, 5
+            Case 1, 3, 5, 7
                 If M1 Is Nothing Then
                     M1 = New frmM1
                     M1.MdiParent = H1
@@ -36,12 +36,19 @@ Public Class frmWR
                 If mpswitch = 1 Then M1.PairingsByTable(r)
                 If mpswitch = 3 Then M1.TeamPairings(r)
                 If mpswitch = 5 Then M1.ResultsByTable(r)
-            Case 2, 4, 6, 9
+                If mpswitch = 7 Then M1.DraftSeatingByTable(r)
+            Case 2, 4, 6, 8, 9
                 If M2 Is Nothing Then
                     M2 = New frmM2
                     M2.MdiParent = H1
                 End If
-                If mpswitch = 6 Then M2.ResultsByPlayer(r) Else M2.PairingsByPlayer(r, mpswitch = 9, mpswitch = 4)
+                If mpswitch = 8 Then
+                    M2.DraftSeatingByPlayer(r)
+                ElseIf mpswitch = 6 Then
+                    M2.ResultsByPlayer(r)
+                Else
+                    M2.PairingsByPlayer(r, mpswitch = 9, mpswitch = 4)
+                End If
             Case 11, 12
                 ' PrintJob reads sindx and closes this form.
                 PrintJob("M1Doc")

@@ -128,4 +128,34 @@ Public Class PodTests
             Assert.Equal(m.a, Matches(1, 2, 1).a)
         End Using
     End Sub
+
+    ''' <summary>A View or Print item, then the round picker on the newest round.</summary>
+    Private Shared Sub Pick(ByVal item As MenuItem)
+        item.PerformClick()
+        Application.DoEvents()
+        fWR.ListBox1.SelectedIndex = 0
+        fWR.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ShowsTeamDraftSeatingByTableAndByPlayer()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(12, True)
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            fSwissP.Button1.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(1, FO(1).program)
+            Pick(H1.mnuTDSBT)
+            Assert.Equal(langL(172, 1) & "1", M1.Text)
+            M1.AxMSFlexGrid1.Row = 1
+            M1.AxMSFlexGrid1.Col = 1
+            M1.AxMSFlexGrid1.Col = 3
+            Assert.Equal(DraftOpposite(1, 1), CInt(M1.AxMSFlexGrid1.Text))
+            Pick(H1.mnuTDSBP)
+            Assert.Equal(12, M2.AxMSFlexGrid1.Rows - 1)
+        End Using
+    End Sub
 End Class
