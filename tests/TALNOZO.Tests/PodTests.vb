@@ -125,7 +125,7 @@ Public Class PodTests
             fOrdPodPair.Button1.PerformClick()
             Assert.Equal(0, fOrdPodPair.ListBox1.Items.Count)
             Assert.Equal(m.b, Oppon(1, m.a, 1).opponent)
-            Assert.Equal(m.a, Matches(1, 2, 1).a)
+            Assert.Equal(Math.Min(m.a, m.b), Matches(1, 2, 1).a)
         End Using
     End Sub
 
