@@ -129,6 +129,63 @@ Public Class PodTests
         End Using
     End Sub
 
+    ''' <summary>The mouse pressed with button b on the first column of grid row r.</summary>
+    Private Shared Sub PressRow(ByVal g As AxMSFlexGridLib.AxMSFlexGrid, ByVal r As Integer, ByVal b As MouseButtons)
+        Dim f As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim y As Integer = 0
+        Do
+            g.GetType().GetMethod("OnMouseMove", f).Invoke(g, {New MouseEventArgs(MouseButtons.None, 0, 5, y, 0)})
+            If g.MouseRow = r Then Exit Do
+            y += 2
+            Assert.True(y < g.Height)
+        Loop
+        g.GetType().GetMethod("OnMouseDown", f).Invoke(g, {New MouseEventArgs(b, 1, 5, y, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' Pod Management: a right click takes a player out of his pod into the list, a double click
+    ''' puts the list's player into the pod typed; saving keeps the pods so moved. Too few players
+    ''' for pods bring their message.
+    ''' </summary>
+    <Fact>
+    Public Sub MovesPlayersBetweenPods()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(20)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            Dim g As AxMSFlexGridLib.AxMSFlexGrid = fMakePods.AxMSFlexGrid1
+            ' Row 1 holds the first player of pod 1, row 11 the first of pod 2.
+            g.Row = 1 : g.Col = 5
+            Dim a As Integer = CInt(g.Text)
+            g.Row = 11 : g.Col = 5
+            Dim b As Integer = CInt(g.Text)
+            PressRow(g, 1, MouseButtons.Right)
+            PressRow(g, 11, MouseButtons.Right)
+            Assert.Equal(2, fMakePods.ListBox1.Items.Count)
+            For Each pr As Integer() In {New Integer() {a, 2}, New Integer() {b, 1}}
+                fMakePods.TextBox1.Text = pr(1).ToString
+                fMakePods.ListBox1.SelectedIndex = Enumerable.Range(0, 2).First(Function(i) Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fMakePods.ListBox1, i) = pr(0))
+                GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fMakePods.ListBox1, {EventArgs.Empty})
+            Next
+            Assert.Equal(0, fMakePods.ListBox1.Items.Count)
+            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            Assert.Equal(2, PodOf(a))
+            Assert.Equal(1, PodOf(b))
+            Assert.Equal(10, Pod(1, 1, 1))
+            Assert.Equal(10, Pod(1, 2, 1))
+            ' Five active players are too few for a pod.
+            For p As Integer = 6 To 20
+                Players(p).Drop = 1 : Players(p).Status = 1
+            Next
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK")
+            Assert.Contains(langL(837, 1), run.Dialogs)
+        End Using
+    End Sub
+
     ''' <summary>A View or Print item, then the round picker on the newest round.</summary>
     Private Shared Sub Pick(ByVal item As MenuItem)
         item.PerformClick()
