@@ -126,6 +126,35 @@ Public Class PodTests
             Assert.Equal(0, fOrdPodPair.ListBox1.Items.Count)
             Assert.Equal(m.b, Oppon(1, m.a, 1).opponent)
             Assert.Equal(Math.Min(m.a, m.b), Matches(1, 2, 1).a)
+            ' Perform > Ordered Table Assignment: tables 1 and 3 change places.
+            Dim t1 As matchesLayout = Matches(1, 1, 1), t3 As matchesLayout = Matches(1, 3, 1)
+            H1.mnuOrdTable.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(10, fOrdTable.ListBox1.Items.Count)
+            For Each i As Integer In {0, 2}
+                fOrdTable.ListBox1.SelectedIndex = i
+                GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fOrdTable.ListBox1, {EventArgs.Empty})
+            Next
+            Answering(run, Sub() fOrdTable.Button1.PerformClick(), "OK")
+            Assert.Contains(langL(403, 1), run.Dialogs)
+            Assert.Equal(t3.a, Matches(1, 1, 1).a)
+            Assert.Equal(t1.b, Matches(1, 3, 1).b)
+            fOrdTable.Close()
+            ' Perform > Select random player or table: a player with his opponent, then three
+            ' tables with their players.
+            H1.mnuSelect.PerformClick()
+            Application.DoEvents()
+            fSelect.RadioButton1.Checked = True
+            fSelect.Button3.PerformClick()
+            Dim r As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox1, 0)
+            Assert.Equal(Oppon(1, r, 1).opponent, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 0))
+            fSelect.RadioButton3.Checked = True
+            fSelect.TextBox2.Text = "3"
+            fSelect.Button3.PerformClick()
+            Assert.Equal(3, fSelect.ListBox3.Items.Count)
+            Dim t As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox3, 2)
+            Assert.Equal(Matches(1, t, 1).b, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 2))
+            fSelect.Close()
         End Using
     End Sub
 
