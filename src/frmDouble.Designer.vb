@@ -12,25 +12,63 @@ Partial Class frmDouble
         MyBase.Dispose(Disposing)
     End Sub
     Private components As System.ComponentModel.IContainer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.ListBox1 = New System.Windows.Forms.ListBox
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(12, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(336, 20)
+        Me.Label1.TabIndex = 0
+        '
+        'ListBox1
+        '
+        Me.ListBox1.Font = New System.Drawing.Font("Courier New", 9.0!)
+        Me.ListBox1.Location = New System.Drawing.Point(12, 36)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(336, 244)
+        Me.ListBox1.TabIndex = 1
+        '
+        'Button1
+        '
+        Me.Button1.BackColor = System.Drawing.Color.Green
+        Me.Button1.ForeColor = System.Drawing.SystemColors.ControlLightLight
+        Me.Button1.Location = New System.Drawing.Point(268, 292)
         Me.Button1.Name = "Button1"
-        Me.Button1.Location = New System.Drawing.Point(8, 8)
-        Me.Button1.Size = New System.Drawing.Size(160, 24)
-        Me.Button1.Text = "Button1"
-        Me.Controls.Add(Me.Button1)
+        Me.Button1.Size = New System.Drawing.Size(80, 23)
+        Me.Button1.TabIndex = 2
+        Me.Button1.Text = "&Pair"
+        Me.Button1.UseVisualStyleBackColor = False
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(184, 292)
         Me.Button2.Name = "Button2"
-        Me.Button2.Location = New System.Drawing.Point(8, 38)
-        Me.Button2.Size = New System.Drawing.Size(160, 24)
-        Me.Button2.Text = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(75, 23)
+        Me.Button2.TabIndex = 3
+        Me.Button2.Text = "&Close"
+        '
+        'frmDouble
+        '
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(360, 328)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.ListBox1)
+        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
-        Me.ClientSize = New System.Drawing.Size(376, 120)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
         Me.Name = "frmDouble"
-        Me.Text = "frmDouble"
+        Me.Text = "Double Elimination"
         Me.ResumeLayout(False)
     End Sub
 End Class

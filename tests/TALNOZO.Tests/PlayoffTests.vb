@@ -176,6 +176,44 @@ Public Class PlayoffTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' F7 on a double elimination event of 6 players pairs round by round until one is left: a
+    ''' player goes to the losers' bracket after one loss and is out after two; Edit > Results
+    ''' first closes the double elimination window.
+    ''' </summary>
+    <Fact>
+    Public Sub PairsADoubleEliminationEventToItsWinner()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            FO(1).DoubleElim = True
+            FO(1).ar = 0
+            Dim r, a, b As Integer
+            Dim alive As Func(Of Integer) = Function() Enumerable.Range(1, 6).Count(Function(p) Players(p).Drop = 0)
+            Do
+                H1.mnuPair.PerformClick()
+                Application.DoEvents()
+                If FO(1).program = r Then Exit Do
+                r += 1
+                Assert.Equal(r, FO(1).program)
+                For t As Integer = 1 To 6
+                    If TableEntries(r, t, a, b) AndAlso alive() > 2 Then Assert.Equal(Players(a).DoubleBracket, Players(b).DoubleBracket)
+                Next
+                EnterAll(r)
+                Assert.Contains(langL(2095, 1), run.Dialogs)
+                Assert.Null(fDouble)
+            Loop While r < 20
+            Assert.Equal(1, alive())
+            Dim losses As Func(Of Integer, Integer) = Function(p) Enumerable.Range(1, r).Count(Function(q) Oppon(1, p, q).opponent > 0 AndAlso Oppon(1, p, q).opponent <> ByeNb AndAlso Oppon(1, p, q).points < Oppon(1, Oppon(1, p, q).opponent, q).points)
+            Dim winner As Integer = Enumerable.Range(1, 6).Single(Function(p) Players(p).Drop = 0)
+            Assert.True(losses(winner) < 2)
+            For p As Integer = 1 To 6
+                If p <> winner Then Assert.Equal(2, losses(p)) : Assert.Equal(3, Players(p).DoubleBracket) : Assert.Equal(1, Players(p).Status)
+            Next
+            Assert.Contains(Players(winner).FullName, String.Join(" ", run.Dialogs))
+        End Using
+    End Sub
+
     ''' <summary>Leaves no event open for the next test's program run.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         nx = 0
