@@ -1387,3 +1387,4 @@ INSERT INTO Dialogs VALUES (2116, 'Please enter the tournament name.');
 INSERT INTO Dialogs VALUES (2117, 'The end date cannot be before the start date.');
 INSERT INTO Dialogs VALUES (2118, 'Delete all files of the ticked tournaments?');
 INSERT INTO Dialogs VALUES (2119, 'Certified by');
+INSERT INTO Dialogs VALUES (2120, 'Units');

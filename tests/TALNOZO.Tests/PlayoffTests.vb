@@ -214,6 +214,43 @@ Public Class PlayoffTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Edit > Risk 2210 on a board game event: a game with one player entered is turned away; a
+    ''' game of four is won by the most points, then units, and goes into the round and the files.
+    ''' </summary>
+    <Fact>
+    Public Sub EntersTheGamesOfARisk2210Event()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(5)
+            FO(1).BoardGame = True
+            H1.mnuRisk2210.PerformClick()
+            Dim f As frmRisk2210 = fRisk2210
+            Dim enter As Action(Of Integer, String, String) = Sub(i, pts, units)
+                                                                  f.ListBox1.SelectedIndex = i
+                                                                  f.TextBox1.Text = pts
+                                                                  f.TextBox2.Text = units
+                                                                  f.Button1.PerformClick()
+                                                              End Sub
+            enter(0, "12", "3")
+            f.Button3.PerformClick()
+            Assert.Contains(langL(1808, 1), run.Dialogs)
+            Assert.Equal(0, FO(1).kampf)
+            enter(1, "20", "4")
+            enter(2, "20", "9")
+            enter(3, "5", "1")
+            f.Button3.PerformClick()
+            Assert.Equal(1, FO(1).kampf)
+            Assert.Equal(1, Oppon(1, 3, 1).opponent)
+            Assert.Equal(0, Oppon(1, 2, 1).opponent)
+            Assert.Equal(20, Oppon(1, 2, 1).points)
+            Assert.Equal(9, Players(3).Risk2210Units)
+            Assert.Equal({"1003,1001", "1003,1002", "1003,1004"}, File.ReadAllLines(FileRisk2(1)).OrderBy(Function(x) x).ToArray())
+            Assert.Equal(4, File.ReadAllLines(FileRisk(1)).Length)
+            Assert.Equal(langL(41, 1) & "2", f.Label1.Text)
+        End Using
+    End Sub
+
     ''' <summary>Leaves no event open for the next test's program run.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         nx = 0
