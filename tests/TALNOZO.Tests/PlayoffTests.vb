@@ -176,6 +176,81 @@ Public Class PlayoffTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' F7 on a double elimination event of 6 players pairs round by round until one is left: a
+    ''' player goes to the losers' bracket after one loss and is out after two; Edit > Results
+    ''' first closes the double elimination window.
+    ''' </summary>
+    <Fact>
+    Public Sub PairsADoubleEliminationEventToItsWinner()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(6)
+            FO(1).DoubleElim = True
+            FO(1).ar = 0
+            Dim r, a, b As Integer
+            Dim alive As Func(Of Integer) = Function() Enumerable.Range(1, 6).Count(Function(p) Players(p).Drop = 0)
+            Do
+                H1.mnuPair.PerformClick()
+                Application.DoEvents()
+                If FO(1).program = r Then Exit Do
+                r += 1
+                Assert.Equal(r, FO(1).program)
+                For t As Integer = 1 To 6
+                    If TableEntries(r, t, a, b) AndAlso alive() > 2 Then Assert.Equal(Players(a).DoubleBracket, Players(b).DoubleBracket)
+                Next
+                EnterAll(r)
+                Assert.Contains(langL(2095, 1), run.Dialogs)
+                Assert.Null(fDouble)
+            Loop While r < 20
+            Assert.Equal(1, alive())
+            Dim losses As Func(Of Integer, Integer) = Function(p) Enumerable.Range(1, r).Count(Function(q) Oppon(1, p, q).opponent > 0 AndAlso Oppon(1, p, q).opponent <> ByeNb AndAlso Oppon(1, p, q).points < Oppon(1, Oppon(1, p, q).opponent, q).points)
+            Dim winner As Integer = Enumerable.Range(1, 6).Single(Function(p) Players(p).Drop = 0)
+            Assert.True(losses(winner) < 2)
+            For p As Integer = 1 To 6
+                If p <> winner Then Assert.Equal(2, losses(p)) : Assert.Equal(3, Players(p).DoubleBracket) : Assert.Equal(1, Players(p).Status)
+            Next
+            Assert.Contains(Players(winner).FullName, String.Join(" ", run.Dialogs))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Edit > Risk 2210 on a board game event: a game with one player entered is turned away; a
+    ''' game of four is won by the most points, then units, and goes into the round and the files.
+    ''' </summary>
+    <Fact>
+    Public Sub EntersTheGamesOfARisk2210Event()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(5)
+            FO(1).BoardGame = True
+            H1.mnuRisk2210.PerformClick()
+            Dim f As frmRisk2210 = fRisk2210
+            Dim enter As Action(Of Integer, String, String) = Sub(i, pts, units)
+                                                                  f.ListBox1.SelectedIndex = i
+                                                                  f.TextBox1.Text = pts
+                                                                  f.TextBox2.Text = units
+                                                                  f.Button1.PerformClick()
+                                                              End Sub
+            enter(0, "12", "3")
+            f.Button3.PerformClick()
+            Assert.Contains(langL(1808, 1), run.Dialogs)
+            Assert.Equal(0, FO(1).kampf)
+            enter(1, "20", "4")
+            enter(2, "20", "9")
+            enter(3, "5", "1")
+            f.Button3.PerformClick()
+            Assert.Equal(1, FO(1).kampf)
+            Assert.Equal(1, Oppon(1, 3, 1).opponent)
+            Assert.Equal(0, Oppon(1, 2, 1).opponent)
+            Assert.Equal(20, Oppon(1, 2, 1).points)
+            Assert.Equal(9, Players(3).Risk2210Units)
+            Assert.Equal({"1003,1001", "1003,1002", "1003,1004"}, File.ReadAllLines(FileRisk2(1)).OrderBy(Function(x) x).ToArray())
+            Assert.Equal(4, File.ReadAllLines(FileRisk(1)).Length)
+            Assert.Equal(langL(41, 1) & "2", f.Label1.Text)
+        End Using
+    End Sub
+
     ''' <summary>Leaves no event open for the next test's program run.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         nx = 0
