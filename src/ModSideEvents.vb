@@ -157,6 +157,13 @@ PROC_ERR:
 
         MsgBox(Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
     End Sub
+    ''' <summary>
+    ''' The text of Print > Event Summary, for View > Event Summary.
+    ''' </summary>
+    Friend Function SummaryText() As String
+        RsummaryList()
+        Return rbox.Text
+    End Function
     Public Sub FirstSE()
         '
         '     made at 24.02.2007 17:21:52

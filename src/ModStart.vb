@@ -50,8 +50,9 @@ Module ModStart
             Next
             For Each m As MenuItem In New MenuItem() {.mnuFile, .mnuEdit, .mnuView, .mnuPerform, .mnuPrint}
                 m.Visible = Not SEActive
-                m.Enabled = True
+                m.Enabled = Not SEActive
             Next
+            .mnuDCIutil.Enabled = Not SEActive
             For Each m As MenuItem In New MenuItem() {.mnuSetup, .mnuTieOptions, .mnuMultiFormat, .mnuProlong, .mnuBackUp, .mnuClose, .mnuEdit, .mnuView, .mnuPerform, .mnuPrint}
                 m.Enabled = ev
             Next

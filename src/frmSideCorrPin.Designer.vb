@@ -12,18 +12,84 @@ Partial Class frmSideCorrPin
         MyBase.Dispose(Disposing)
     End Sub
     Private components As System.ComponentModel.IContainer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(8, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(160, 20)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "PIN to correct:"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(176, 8)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(176, 20)
+        Me.TextBox1.TabIndex = 1
+        Me.TextBox1.MaxLength = 10
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(8, 40)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(160, 20)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Correct PIN:"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.Location = New System.Drawing.Point(176, 36)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(176, 20)
+        Me.TextBox2.TabIndex = 3
+        Me.TextBox2.MaxLength = 10
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(184, 80)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(80, 24)
+        Me.Button1.TabIndex = 4
+        Me.Button1.Text = "C&orrect"
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(272, 80)
         Me.Button2.Name = "Button2"
-        Me.Button2.Location = New System.Drawing.Point(8, 8)
-        Me.Button2.Size = New System.Drawing.Size(160, 24)
-        Me.Button2.Text = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(80, 24)
+        Me.Button2.TabIndex = 5
+        Me.Button2.Text = "&Close"
+        '
+        'frmSideCorrPin
+        '
+        Me.ClientSize = New System.Drawing.Size(360, 112)
         Me.Controls.Add(Me.Button2)
-        Me.ClientSize = New System.Drawing.Size(376, 120)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.TextBox2)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label1)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
         Me.Name = "frmSideCorrPin"
-        Me.Text = "frmSideCorrPin"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "Global PIN Correction"
         Me.ResumeLayout(False)
+        Me.PerformLayout()
     End Sub
 End Class

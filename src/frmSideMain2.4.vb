@@ -178,7 +178,7 @@ demo2:
 		End If
 	End Sub
 	
-	Private Sub read_deltS()
+	Friend Sub read_deltS()
 		Dim dx, cx, m, ndx, x As Integer
 		
 		On Error Resume Next

@@ -412,6 +412,7 @@ Partial Public Class frmSideMain2
 				End If
 				' These calls run only after a winner mark was set or removed. Loading a row into
 				' the edit fields and every rejected click return earlier.
+				gem_Lturn()
 				gem_deltS()
 				gem_Ldelt()
 				opdat_statusS()

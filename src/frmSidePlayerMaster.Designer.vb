@@ -12,11 +12,43 @@ Partial Class frmSidePlayerMaster
         MyBase.Dispose(Disposing)
     End Sub
     Private components As System.ComponentModel.IContainer
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.ListView1 = New System.Windows.Forms.ListView
+        Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(376, 120)
+        '
+        'ListView1
+        '
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.GridLines = True
+        Me.ListView1.HideSelection = False
+        Me.ListView1.Location = New System.Drawing.Point(8, 8)
+        Me.ListView1.MultiSelect = False
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(480, 360)
+        Me.ListView1.TabIndex = 0
+        Me.ListView1.View = System.Windows.Forms.View.Details
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(408, 376)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(80, 24)
+        Me.Button2.TabIndex = 1
+        Me.Button2.Text = "&Close"
+        '
+        'frmSidePlayerMaster
+        '
+        Me.ClientSize = New System.Drawing.Size(496, 408)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.ListView1)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
         Me.Name = "frmSidePlayerMaster"
-        Me.Text = "frmSidePlayerMaster"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "Player Master List"
         Me.ResumeLayout(False)
     End Sub
 End Class

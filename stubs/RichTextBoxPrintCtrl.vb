@@ -16,12 +16,20 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
+            ' Mono's printer pages space text out wider than they measure it, so the page is drawn
+            ' on a bitmap of k dots to each hundredth of an inch of the page's bounds, which is then
+            ' put on the page.
+            Const k As Integer = 2
             Dim area As Rectangle = e.MarginBounds
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
-            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
+            Dim bmp As New Bitmap(e.PageBounds.Width * k, e.PageBounds.Height * k)
+            Using g As Graphics = Graphics.FromImage(bmp), fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
+                g.Clear(Color.White)
+                g.PageUnit = GraphicsUnit.Pixel
+                g.ScaleTransform(k, k)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
                 Do While pos < charTo
@@ -29,7 +37,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     If paraEnd < 0 OrElse paraEnd > charTo Then paraEnd = charTo
                     Dim line As String = s.Substring(pos, paraEnd - pos).TrimEnd(ControlChars.Cr)
                     Dim lineFont As Font = ParagraphFont(s, pos, paraEnd)
-                    Dim h As Single = lineFont.GetHeight(e.Graphics)
+                    Dim h As Single = lineFont.GetHeight(g)
                     ' A page always takes at least one line, even one taller than the page.
                     If y + h > area.Bottom AndAlso y > area.Top Then Exit Do
                     Dim fitted As Integer = line.Length
@@ -37,9 +45,9 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         ' One line's height (with room to spare, less than two) takes one line.
                         Dim box As New RectangleF(area.Left, y, area.Width, h * 1.5F)
                         Dim filled As Integer
-                        e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
+                        g.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        g.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -53,6 +61,8 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
+            e.Graphics.DrawImage(bmp, e.PageBounds)
+            bmp.Dispose()
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
