@@ -98,9 +98,9 @@ Uden: :
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         On Error Resume Next
-        ' The trailing backslash lets file names be appended directly. The compare below also
-        ' relies on swissdir and SEdir ending in a backslash, as the copies do.
-        If Microsoft.VisualBasic.Right(b_navn, 1) <> "\" Then b_navn = b_navn & "\"
+        ' The trailing separator lets file names be appended directly. The compare below also
+        ' relies on swissdir and SEdir ending in a separator, as the copies do.
+        If Microsoft.VisualBasic.Right(b_navn, 1) <> IO.Path.DirectorySeparatorChar Then b_navn = b_navn & IO.Path.DirectorySeparatorChar
         If Not SEActive Then
             If String.Compare(b_navn, swissdir, True) = 0 Then
                 System.Media.SystemSounds.Beep.Play() : MsgBox(langL(1098, 1), MsgBoxStyle.Exclamation)

@@ -21,6 +21,8 @@ Public Class SideEventTests
 
         Public Sub New(ByVal run As ProgramRun)
             Me.run = run
+            ' The tournaments window of an earlier start is disposed, not closed.
+            If H2 IsNot Nothing AndAlso H2.IsDisposed Then H2 = Nothing
             CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer).Stop()
             tick.Start()
         End Sub
@@ -40,7 +42,18 @@ Public Class SideEventTests
             Next
         End Sub
 
+        ''' <summary>
+        ''' Leaves side events as the program does (File > Close Side Events), so that the next start
+        ''' finds none of their windows.
+        ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
+            If SEActive Then H1.mnuSEExit.PerformClick()
+            ' Closed, the windows clear their variables, which ProgramRun's disposing leaves set.
+            Goodbye = True
+            For Each f As Form In H1.MdiChildren
+                f.Close()
+            Next
+            Goodbye = False
             tick.Dispose()
         End Sub
     End Class
@@ -142,6 +155,22 @@ Public Class SideEventTests
         Return 0
     End Function
 
+    ''' <summary>
+    ''' An event whose tournament 1 has a winner, tournament 2 is running (the same players) and
+    ''' tournament 3 waits for players.
+    ''' </summary>
+    Private Shared Function PlayedEvent(ByVal main As Daddy, ByVal answers As Answers) As frmSideMain2
+        Dim m As frmSideMain2 = OpenSideEvents(main, answers, "Saturday Side Events")
+        Dim format As Integer = AFormat(m)
+        AddTournament(m, "Booster", format, 1, 8)
+        PlayTournament1(m)
+        AddTournament(m, "Sealed", format, 1, 8)
+        m.Command4.PerformClick()
+        Application.DoEvents()
+        AddTournament(m, "Draft", format, 1, 0)
+        Return m
+    End Function
+
     <Fact>
     Public Sub RunsASideEventFromItsCreationToAWinnerAndBackToTheTournamentMenus()
         Using run As New ProgramRun(), answers As New Answers(run)
@@ -213,6 +242,155 @@ Public Class SideEventTests
             Assert.Null(fSideMain2)
             Assert.Null(fLH2)
             Assert.NotNull(H2)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShowsAndPrintsTheListsOfTheEvent()
+        Using run As New ProgramRun(), answers As New Answers(run)
+            Dim main As Daddy = run.Start()
+            Dim m As frmSideMain2 = PlayedEvent(main, answers)
+            Assert.Equal({2, 1, 0}, {SEturn(1).status, SEturn(2).status, SEturn(3).status})
+            Dim winner As String = SEtdata(13, 3, 1)
+
+            main.mnuSEOpenTourns.PerformClick()
+            Assert.Equal({"3"}, fOpenEv.ListView1.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text))
+            main.mnuSERunEv.PerformClick()
+            Assert.Equal({"2"}, fRunEv.ListView1.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text))
+            main.mnuSEAllEv.PerformClick()
+            Assert.Equal(3, fAllEv.ListView1.Items.Count)
+            main.mnuSEJudgeLoad.PerformClick()
+            Dim judge As ListViewItem = fJudgeLoad.ListView1.Items(0)
+            Assert.Equal({Pin(9) & " Judge Nine", "1", "1", "1"}, judge.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))
+            ' The winner won three matches: 9 points, two more than the other finalist.
+            main.mnuSEcomposite.PerformClick()
+            Dim top As ListViewItem = fSideComposite.ListView1.Items(0)
+            Assert.Equal(8, fSideComposite.ListView1.Items.Count)
+            Assert.Contains(winner, top.SubItems(2).Text)
+            Assert.Equal({"2", "3", "9"}, {top.SubItems(3).Text, top.SubItems(4).Text, top.SubItems(5).Text})
+            Assert.Equal("6", fSideComposite.ListView1.Items(1).SubItems(5).Text)
+            main.mnuSEeventmaster.PerformClick()
+            Assert.Equal(9, fEventMaster.AxMSFlexGrid1.Rows)
+            main.mnuSEplayermaster.PerformClick()
+            Assert.Null(fEventMaster)
+            Assert.Equal(8, fPlayerMaster.ListView1.Items.Count)
+            Assert.Equal("1, 2", fPlayerMaster.ListView1.Items(0).SubItems(2).Text)
+            main.mnuSEeventreport.PerformClick()
+            Assert.Equal(10, Cell(fsideDCImatches.AxMSFlexGrid2, 7, 1).Length)
+            Assert.Equal("", Cell(fsideDCImatches.AxMSFlexGrid2, 8, 1))
+            main.mnuSEsummary.PerformClick()
+            Assert.Contains("Different players         8", fSideSummary.TextBox1.Text)
+
+            Dim printed As Func(Of String) = Function() main.RichTextBoxPrintCtrl1.Text
+            main.mnuPopen.PerformClick()
+            Assert.Contains("3 Draft", printed())
+            main.mnuPrunning.PerformClick()
+            Assert.Contains("2 Sealed", printed())
+            main.mnuPall.PerformClick()
+            Assert.Contains("1 Booster", printed())
+            Assert.Contains("3 Draft", printed())
+            main.mnuXwinners.PerformClick()
+            answers.Agree = 1
+            fXwinners.Button1.PerformClick()
+            Assert.Contains(winner, printed())
+            fXwinners.TextBox1.Text = "3"
+            fXwinners.Button3.PerformClick()
+            Assert.Equal(3, printed().Split(ControlChars.Lf).Count(Function(l) l.Contains(" First")))
+            ' The summary is not printed while a tournament runs.
+            Dim before As Integer = run.Dialogs.Count
+            main.mnuPsummary.PerformClick()
+            Assert.Equal(If(langL(87, 1), ""), If(run.Dialogs(before), ""))
+            SEturn(2).status = 2
+            main.mnuPsummary.PerformClick()
+            Assert.Contains("Completed                 2", printed())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeepsPrizesJudgesBracketTextAndNotesAndCorrectsBacksUpAndReportsTheEvent()
+        Using run As New ProgramRun(), answers As New Answers(run)
+            Dim main As Daddy = run.Start()
+            Dim m As frmSideMain2 = PlayedEvent(main, answers)
+            Dim winnerPin As String = SEtdata(13, 1, 1)
+
+            ' The winner of tournament 1 is the one prize; its tick is saved with the seats.
+            main.mnuSEprizes.PerformClick()
+            Assert.Equal(1, fsidePrizes.CheckedListBox1.Items.Count)
+            Assert.Contains("(Winner)", fsidePrizes.CheckedListBox1.Items(0).ToString())
+            fsidePrizes.CheckedListBox1.SetItemChecked(0, True)
+            fsidePrizes.Button1.PerformClick()
+            Dim row13 As String = File.ReadAllLines(fileSEdelt)(12)
+            Assert.StartsWith(winnerPin & ",", row13)
+            Assert.EndsWith(",1", row13)
+
+            ' Judges: the head judge goes to the event's data, the others to its judge file, and the
+            ' tournament window offers them all.
+            main.mnuSEjudges.PerformClick()
+            With fJudges.AxMSFlexGrid1
+                .Rows = 3 : .Cols = 3
+                .Row = 1 : .Col = 1 : .Text = Pin(9) : .Col = 2 : .Text = "Head Judge"
+                .Row = 2 : .Col = 1 : .Text = Pin(8) : .Col = 2 : .Text = "Floor Judge"
+            End With
+            fJudges.Close()
+            Assert.Equal(CLng(Pin(9)), FOL.HeadJudgePin)
+            m.RadioButton2.Checked = True
+            Assert.Equal({"Floor Judge " & Pin(8), "Head Judge " & Pin(9)}, m.ListBox1.Items.Cast(Of String)())
+
+            ' Bracket text: printed under the brackets.
+            main.mnuSEbtext.PerformClick()
+            fBtxt.TextBox1.Text = "Good luck to all" & vbCrLf & "players"
+            fBtxt.Button1.PerformClick()
+            Assert.Equal("Good luck to all players", BracketText2)
+            Assert.Contains("Good luck to all players", File.ReadAllText(fileSEbtxt))
+            m.VScrollBar1.Value = 2
+            m.Command14.PerformClick()
+            Assert.Contains("Good luck to all players", main.RichTextBoxPrintCtrl1.Text)
+
+            ' Event notepad: this machine has no notepad, so the message tells so.
+            Dim before As Integer = run.Dialogs.Count
+            main.mnuSENotepad.PerformClick()
+            Assert.Equal(If(langL(1846, 1), "") & vbCrLf & SEdir & FOL.ident & "357.txt" & langL(1847, 1), run.Dialogs(before))
+
+            ' Global PIN correction: a PIN found nowhere is refused; player 1 becomes player 20 in
+            ' both tournaments, on screen too.
+            main.mnuSEPinCorr.PerformClick()
+            fCorrPin.TextBox1.Text = Pin(30) : fCorrPin.TextBox2.Text = Pin(20)
+            fCorrPin.Button1.PerformClick()
+            Assert.Equal(Pin(30) & " was not found in the side events.", run.Dialogs.Last())
+            Dim seats As Func(Of String, Integer) = Function(p) Enumerable.Range(1, 14).Count(Function(s) SEtdata(s, 1, 1) = p) + Enumerable.Range(1, 14).Count(Function(s) SEtdata(s, 1, 2) = p)
+            Dim player1 As Integer = seats(Pin(1))
+            fCorrPin.TextBox1.Text = Pin(1) : fCorrPin.TextBox2.Text = Pin(20)
+            fCorrPin.Button1.PerformClick()
+            Assert.Equal(player1, seats(Pin(20)))
+            Assert.DoesNotContain(Pin(1), File.ReadAllText(fileSEdelt))
+            Assert.Contains(Pin(20), Enumerable.Range(1, 20).Select(Function(r) Cell(m.AxMSFlexGrid1, r, 1)))
+
+            ' DCI Electronic Reporting: refused without a valid coordinator PIN, then the completed
+            ' tournament is saved with its players, places and seven matches.
+            main.mnuSideDCIreport.PerformClick()
+            fSideDCIreport.TextBox1.Text = "12345"
+            fSideDCIreport.Button1.PerformClick()
+            Dim report As String = SEdir & "REP-" & FOL.ident & ".xml"
+            Assert.False(File.Exists(report))
+            fSideDCIreport.TextBox1.Text = Pin(7)
+            fSideDCIreport.Button1.PerformClick()
+            Dim xml As New XmlDocument
+            xml.Load(report)
+            Assert.Equal(1, xml.SelectNodes("/eventupload/event").Count)
+            Assert.Equal(8, xml.SelectNodes("//role[@cd='PL']/ref").Count)
+            Assert.Equal(winnerPin, xml.SelectSingleNode("//role[@cd='PL']/ref[@seq='1']/@person").Value)
+            Assert.Equal({4, 2, 1}, xml.SelectNodes("//round").Cast(Of XmlNode)().Select(Function(r) r.ChildNodes.Count))
+            Assert.Equal(Format(Now, "yyyy-MM-dd"), FOL.MadeUpload)
+
+            ' Back Up Files copies the event's files into the chosen folder.
+            Dim folder As String = Directory.CreateDirectory(Path.Combine(Environment.CurrentDirectory, "backup")).FullName
+            main.mnuSEBackup.PerformClick()
+            fBackUp.DirListBox1.Path = folder
+            fBackUp.Button2.PerformClick()
+            Application.DoEvents()
+            For Each f As String In {"351.dat", "352.dat", "353.dat", "354.txt", "355.dat"}
+                Assert.True(File.Exists(Path.Combine(folder, FOL.ident & f)), f)
+            Next
         End Using
     End Sub
 End Class
