@@ -23,7 +23,7 @@ Partial Public Class frmSideMain2
 
         ' r3 check.
         ' sammen med scroll lookup
-        Text1.Text = Text1.Text.Trim()
+        If Text1.Text <> Text1.Text.Trim() Then Text1.Text = Text1.Text.Trim()
         ' Only a 10-character entry is looked up. The first character picks the table (PIN plus
         ' that character) and the other nine become the numeric PIN parameter.
         If VB.Len(Text1.Text) <> 10 Then

@@ -505,7 +505,9 @@ Lok:    If Jfil > 0 Then
         '                                                                                       PLAYER ID.
         On Error Resume Next
         Dim X, Q, N As Integer
-        Text1.Text = Text1.Text.Trim
+        ' Set only when the trim changes it: setting the same text selects it on Mono, and the
+        ' next key typed would replace it.
+        If Text1.Text <> Text1.Text.Trim Then Text1.Text = Text1.Text.Trim
         ' Only numeric input of four or more characters is looked up. Full ten-digit IDs are
         ' searched across every event's eight seats.
         If Len(Text1.Text) > 3 AndAlso IsNumeric(Text1.Text) Then
