@@ -21,8 +21,11 @@ Public Class SideEventTests
 
         Public Sub New(ByVal run As ProgramRun)
             Me.run = run
-            ' The tournaments window of an earlier start is disposed, not closed.
+            ' What earlier starts in this process left behind, which a new program does not have:
+            ' their tournaments window is disposed, not closed, and a tournament may still count as
+            ' open (side events start with none).
             If H2 IsNot Nothing AndAlso H2.IsDisposed Then H2 = Nothing
+            nx = 0
             CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer).Stop()
             tick.Start()
         End Sub
@@ -119,12 +122,15 @@ Public Class SideEventTests
     ''' Makes a tournament in format code format with judge PIN 9, then enters players first to
     ''' last by PIN, each looked up in the PIN database.
     ''' </summary>
-    Private Shared Sub AddTournament(ByVal m As frmSideMain2, ByVal type As String, ByVal format As Integer, ByVal first As Integer, ByVal last As Integer)
+    Private Shared Sub AddTournament(ByVal m As frmSideMain2, ByVal answers As Answers, ByVal type As String, ByVal format As Integer, ByVal first As Integer, ByVal last As Integer)
         m.Text5.Text = type
         m.Text6.Text = format.ToString
         m.Text7.Text = "0"
+        ' As a double-click in the list of judges puts him there; the judge is confirmed.
         m.Text8.Text = Pin(9) & " Judge Nine"
+        answers.Agree = 1
         m.Command2.PerformClick()
+        answers.Agree = 0
         For n As Integer = first To last
             m.Text1.Text = Pin(n)
             Assert.Equal("First" & n, m.Text2.Text)
@@ -162,12 +168,12 @@ Public Class SideEventTests
     Private Shared Function PlayedEvent(ByVal main As Daddy, ByVal answers As Answers) As frmSideMain2
         Dim m As frmSideMain2 = OpenSideEvents(main, answers, "Saturday Side Events")
         Dim format As Integer = AFormat(m)
-        AddTournament(m, "Booster", format, 1, 8)
+        AddTournament(m, answers, "Booster", format, 1, 8)
         PlayTournament1(m)
-        AddTournament(m, "Sealed", format, 1, 8)
+        AddTournament(m, answers, "Sealed", format, 1, 8)
         m.Command4.PerformClick()
         Application.DoEvents()
-        AddTournament(m, "Draft", format, 1, 0)
+        AddTournament(m, answers, "Draft", format, 1, 0)
         Return m
     End Function
 
@@ -185,8 +191,8 @@ Public Class SideEventTests
             Assert.True(File.Exists(SEdir & id & "351.dat"))
 
             Dim format As Integer = AFormat(m)
-            AddTournament(m, "Booster", format, 1, 8)
-            AddTournament(m, "Sealed", format, 1, 0)
+            AddTournament(m, answers, "Booster", format, 1, 8)
+            AddTournament(m, answers, "Sealed", format, 1, 0)
             Assert.Equal(2, ast)
             Assert.Equal(8, SEturn(1).players)
             Assert.Equal(0, SEturn(2).players)
