@@ -237,6 +237,19 @@ Public Class SideEventTests
             Assert.Equal(finalist, Cell(m.AxMSFlexGrid1, 19, 1))
             Assert.Equal("X", Cell(m.AxMSFlexGrid1, 19, 5))
 
+            ' A second event, made while this one is open, takes its place; the lobby lists both.
+            main.mnuSECreate.PerformClick()
+            Assert.Equal("GP Example", fCreateL.Text2.Text)
+            fCreateL.Text1.Text = "Sunday Side Events"
+            fCreateL.Button1.PerformClick()
+            Application.DoEvents()
+            Assert.NotEqual(id, FOL.ident)
+            Assert.Equal(0, ast)
+            Assert.NotSame(m, fSideMain2)
+            main.mnuSEClose.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, fLH2.ListView1.Items.Count)
+
             ' Close Side Events gives back the tournament menus.
             main.mnuSEExit.PerformClick()
             Application.DoEvents()
