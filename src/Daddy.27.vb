@@ -80,7 +80,7 @@ Partial Public Class Daddy
         For Each m As MenuItem In New MenuItem() {mnuFile2, mnuEdit2, mnuView2, mnuPerform2, mnuPrint2}
             m.Visible = False
         Next
-        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose, mnuEdit, mnuView, mnuPerform, mnuPrint}
+        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose}
             m.Enabled = False
         Next
         mnuDCIutil.Visible = False
@@ -118,9 +118,10 @@ Partial Public Class Daddy
 
     ''' <summary>
     ''' Writes the penalties (317) that LoadPlayers reads: one a line, its fields in the order of the
-    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out.
+    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out. The penalties
+    ''' window saves with it too.
     ''' </summary>
-    Private Sub SavePenalties()
+    Friend Sub SavePenalties()
         Dim f As Integer = FreeFile()
         FileOpen(f, filewarn(nx), OpenMode.Output)
         For i As Integer = 1 To UBound(Warning)
@@ -132,6 +133,30 @@ Partial Public Class Daddy
     Private Sub PlayoffPairing()
     End Sub
 
+    ''' <summary>
+    ''' Edit > Import > Pro DCI Numbers: every player of the event whose DCI number begins a line of
+    ''' the chosen text file gets the Pro flag. Flags already set stay.
+    ''' </summary>
     Private Sub ProFlagUpdate()
+        Dim f, n As Integer
+        Dim pros As New HashSet(Of Long)
+        Using d As New OpenFileDialog
+            d.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
+            If d.ShowDialog() <> DialogResult.OK Then Exit Sub
+            f = FreeFile()
+            FileOpen(f, d.FileName, OpenMode.Input)
+            Do Until EOF(f)
+                pros.Add(CLng(Val(LineInput(f).Split(New Char() {vbTab, ","c, " "c})(0))))
+            Loop
+            FileClose(f)
+        End Using
+        For i As Integer = 1 To asp(nx)
+            If Players(i).Sanct > 1 AndAlso Players(i).ProFlag <> 1 AndAlso pros.Contains(Players(i).Sanct) Then
+                Players(i).ProFlag = 1
+                n += 1
+            End If
+        Next
+        SavePlayers()
+        MsgBox(langL(501, 1) & ": " & n, MsgBoxStyle.Information)
     End Sub
 End Class

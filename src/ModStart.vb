@@ -54,7 +54,7 @@ Module ModStart
                 m.Enabled = Not SEActive
             Next
             .mnuDCIutil.Enabled = Not SEActive
-            For Each m As MenuItem In New MenuItem() {.mnuSetup, .mnuTieOptions, .mnuMultiFormat, .mnuProlong, .mnuBackUp, .mnuClose, .mnuEdit, .mnuView, .mnuPerform, .mnuPrint}
+            For Each m As MenuItem In New MenuItem() {.mnuSetup, .mnuTieOptions, .mnuMultiFormat, .mnuProlong, .mnuBackUp, .mnuClose}
                 m.Enabled = ev
             Next
             Dim team As Boolean = ev AndAlso FO(nx).Team

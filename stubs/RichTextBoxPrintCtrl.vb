@@ -16,9 +16,10 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            ' Mono's printer pages space text out wider than they measure it, so the page is drawn
-            ' on a bitmap of k dots to each hundredth of an inch of the page's bounds, which is then
-            ' put on the page.
+            ' Mono's printer pages space text out wider than they measure it (a line runs off the
+            ' margins, and the lower lines off the page) and draw nothing clipped by a box only a
+            ' line high, so the page is drawn on a bitmap of k dots to each hundredth of an inch of
+            ' the page's bounds, which is then put on the page.
             Const k As Integer = 2
             Dim area As Rectangle = e.MarginBounds
             Dim y As Single = area.Top
