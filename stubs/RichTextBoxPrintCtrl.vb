@@ -16,39 +16,43 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            ' Mono's printer pages space text out wider than they measure it (a line runs off the
-            ' margins, and the lower lines off the page) and draw nothing clipped by a box only a
-            ' line high, so the page is drawn on a bitmap of k dots to each hundredth of an inch of
-            ' the page's bounds, which is then put on the page.
-            Const k As Integer = 2
-            Dim area As Rectangle = e.MarginBounds
+            ' Mono's printer places and sizes text in points whatever the page unit, so the page
+            ' is laid out in points (the margins' hundredths of an inch times 0.72). It spaces the
+            ' characters of a string out wider than it measures them, though, so the lines are
+            ' measured on a screen bitmap (in pixels, 96 to the inch: 0.75 points each) and drawn a
+            ' character at a time where the bitmap puts it.
+            Dim unit As GraphicsUnit = e.Graphics.PageUnit
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            Dim m As Rectangle = e.MarginBounds
+            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
-            Dim bmp As New Bitmap(e.PageBounds.Width * k, e.PageBounds.Height * k)
-            Using g As Graphics = Graphics.FromImage(bmp), fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
-                g.Clear(Color.White)
-                g.PageUnit = GraphicsUnit.Pixel
-                g.ScaleTransform(k, k)
+            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor), bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp), glyph As New StringFormat(StringFormat.GenericTypographic)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
+                glyph.FormatFlags = glyph.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
                 Do While pos < charTo
                     Dim paraEnd As Integer = s.IndexOf(ControlChars.Lf, pos)
                     If paraEnd < 0 OrElse paraEnd > charTo Then paraEnd = charTo
                     Dim line As String = s.Substring(pos, paraEnd - pos).TrimEnd(ControlChars.Cr)
                     Dim lineFont As Font = ParagraphFont(s, pos, paraEnd)
-                    Dim h As Single = lineFont.GetHeight(g)
+                    Dim h As Single = lineFont.GetHeight(e.Graphics)
                     ' A page always takes at least one line, even one taller than the page.
                     If y + h > area.Bottom AndAlso y > area.Top Then Exit Do
                     Dim fitted As Integer = line.Length
                     If line.Length > 0 Then
                         ' One line's height (with room to spare, less than two) takes one line.
-                        Dim box As New RectangleF(area.Left, y, area.Width, h * 1.5F)
+                        Dim box As New SizeF(area.Width / 0.75F, h * 1.5F / 0.75F)
                         Dim filled As Integer
-                        g.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
+                        g.MeasureString(line, lineFont, box, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        g.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        For i As Integer = 0 To fitted - 1
+                            If Not Char.IsWhiteSpace(line(i)) Then
+                                e.Graphics.DrawString(line(i), lineFont, brush, area.Left + g.MeasureString(line.Substring(0, i), lineFont, PointF.Empty, glyph).Width * 0.75F, y, glyph)
+                            End If
+                        Next
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -62,8 +66,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
-            e.Graphics.DrawImage(bmp, e.PageBounds)
-            bmp.Dispose()
+            e.Graphics.PageUnit = unit
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
