@@ -17,6 +17,10 @@ Public Class SideEventTests
         Implements IDisposable
         Public Agree As Integer
         Private ReadOnly run As ProgramRun
+        ' The settings the tests change, given back for the next test.
+        Private ReadOnly pinDatabase As String = koord.pin_dbname
+        Private ReadOnly licensed As Boolean = UserConfig.SideEvents
+        Private ReadOnly folder As String = SEdir
         Private WithEvents tick As New Timer With {.Interval = 50}
 
         Public Sub New(ByVal run As ProgramRun)
@@ -57,6 +61,9 @@ Public Class SideEventTests
                 f.Close()
             Next
             Goodbye = False
+            koord.pin_dbname = pinDatabase
+            UserConfig.SideEvents = licensed
+            SEdir = folder
             tick.Dispose()
         End Sub
     End Class
