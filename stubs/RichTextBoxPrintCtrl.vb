@@ -21,6 +21,10 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
+            ' Mono's printer page (libgdiplus' PostScript graphics, the one whose visible clip is
+            ' empty) takes its units as points although its PageUnit is hundredths of an inch.
+            Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
+            If e.Graphics.VisibleClipBounds.IsEmpty Then e.Graphics.ScaleTransform(0.72F, 0.72F)
             Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
@@ -39,7 +43,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.X, box.Y)
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -53,6 +57,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
+            e.Graphics.Restore(state)
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
