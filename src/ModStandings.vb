@@ -63,6 +63,44 @@ Module ModStandings
         M1.PairingsByTable(r)
     End Sub
 
+    ''' <summary>
+    ''' A Swiss Skin event's prize money: each player's Prizes become the skins he has won in the
+    ''' rounds played, SkinPrize(r, 1) for a match of round r won and SkinPrize(r, 2) for one drawn
+    ''' (frmSwissSkinPrizes sets them); a bye wins none.
+    ''' </summary>
     Public Sub SwissSkinUpdate()
+        Dim p, r, o As Integer
+        LoadSkinPrizes()
+        For p = 1 To asp(nx)
+            Players(p).Prizes = 0
+            For r = 1 To FO(nx).kampf
+                o = Oppon(nx, p, r).opponent
+                If o > 0 AndAlso o <> ByeNb Then
+                    If Oppon(nx, p, r).points > Oppon(nx, o, r).points Then
+                        Players(p).Prizes += SkinPrize(r, 1)
+                    ElseIf Oppon(nx, p, r).points = Oppon(nx, o, r).points Then
+                        Players(p).Prizes += SkinPrize(r, 2)
+                    End If
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The event's skins, SkinPrize(round, 1) for a match won and (round, 2) for one drawn, from its
+    ''' file 320 (a line "round, won, drawn" for each round); none without the file.
+    ''' </summary>
+    Public Sub LoadSkinPrizes()
+        Dim f, r As Integer
+        ReDim SkinPrize(MaxRounds, 2)
+        If Not IO.File.Exists(swissdir & strTourns(nx) & "320.dat") Then Exit Sub
+        f = FreeFile()
+        FileOpen(f, swissdir & strTourns(nx) & "320.dat", OpenMode.Input)
+        Do Until EOF(f)
+            Input(f, r)
+            Input(f, SkinPrize(r, 1))
+            Input(f, SkinPrize(r, 2))
+        Loop
+        FileClose(f)
     End Sub
 End Module

@@ -679,12 +679,62 @@ Optimering:
             Me.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' Reads the event's saved name ranges (fileFNR, as SaveFixedRanges writes them) back into
+    ''' nRanges and fnr and makes their letter lists; without the file there are no ranges.
+    ''' </summary>
     Private Sub LoadFixedRanges()
+        ReDim fnr(13)
+        nRanges = 0
+        If Not IO.File.Exists(fileFNR(nx)) Then Exit Sub
+        Dim f As Integer = FreeFile()
+        FileOpen(f, fileFNR(nx), OpenMode.Input)
+        Input(f, nRanges)
+        For i As Integer = 1 To 12
+            Input(f, fnr(i))
+        Next
+        FileClose(f)
+        FixNameRange = nRanges > 0
+        MakeFixedRanges()
     End Sub
 
+    ''' <summary>
+    ''' Writes nRanges and the twelve range bounds fnr(1 to 12) to the event's file fileFNR.
+    ''' </summary>
     Private Sub SaveFixedRanges()
+        Dim f As Integer = FreeFile()
+        FileOpen(f, fileFNR(nx), OpenMode.Output)
+        Write(f, nRanges)
+        For i As Integer = 1 To 12
+            Write(f, fnr(i))
+        Next
+        FileClose(f)
     End Sub
 
+    ''' <summary>
+    ''' Makes nrange1 to nrange6 from fnr: the letters of range k, from Chr(fnr(2k - 1)) to
+    ''' Chr(fnr(2k)), in slots 1 to their count and one empty slot after them, since the prints
+    ''' read slots 1 to UBound - 1. A range past nRanges gets no letters.
+    ''' </summary>
     Private Sub MakeFixedRanges()
+        Dim letters() As String
+        For k As Integer = 1 To 6
+            If k <= nRanges Then
+                ReDim letters(fnr(2 * k) - fnr(2 * k - 1) + 2)
+                For c As Integer = fnr(2 * k - 1) To fnr(2 * k)
+                    letters(c - fnr(2 * k - 1) + 1) = Chr(c)
+                Next
+            Else
+                ReDim letters(1)
+            End If
+            Select Case k
+                Case 1 : nrange1 = letters
+                Case 2 : nrange2 = letters
+                Case 3 : nrange3 = letters
+                Case 4 : nrange4 = letters
+                Case 5 : nrange5 = letters
+                Case 6 : nrange6 = letters
+            End Select
+        Next
     End Sub
 End Class
