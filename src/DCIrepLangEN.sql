@@ -605,7 +605,7 @@ INSERT INTO Dialogs VALUES (689, 'Edit pre-registration');
 INSERT INTO Dialogs VALUES (690, 'Update');
 INSERT INTO Dialogs VALUES (691, '&Delete');
 INSERT INTO Dialogs VALUES (692, 'Reinstate');
-INSERT INTO Dialogs VALUES (694, 'Active players');
+INSERT INTO Dialogs VALUES (694, 'Dropped this round');
 INSERT INTO Dialogs VALUES (695, 'Pre-registrations');
 INSERT INTO Dialogs VALUES (696, 'Dropped players');
 INSERT INTO Dialogs VALUES (697, 'Players');
