@@ -12,7 +12,7 @@ Public Class frmTsummary
         Dim nonProCount, proCount As Integer
         Dim i, j, jj As Integer
         Dim va As Integer
-        Dim cpt(4) As Integer
+        Dim cpt(5) As Integer
         Dim ds As Integer
         Dim x1 As Long
         Dim s4 As String

@@ -382,4 +382,190 @@ Public Class PrintTests
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub RegistersPrizesForTheSummaryAndSwissSkinPrizesForTheStandings()
+        Using run As New ProgramRun()
+            ' The prize tables, as an installed copy has them in the user folder.
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Prizes.txt"), "C:\DCIReporterUser\Prizes.txt")
+            Dim main As Daddy = StartWithEvent(run, 16)
+            AddPlayers(8)
+            Using a As New Answers(run)
+                PlayRound()
+                PlayRound()
+                a.Dialogs.Clear()
+                ' Edit > Prize Registration: the prize table, then the ranking prizes go to the
+                ' first two places and a product prize to the fifth.
+                main.mnuPrizes.PerformClick()
+                Assert.Equal(New String() {"Qualifier", "Championship"}, fPrizeT.ListBox1.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray())
+                fPrizeT.ListBox1.SelectedIndex = 0
+                fPrizeT.Button1.PerformClick()
+                Assert.Null(fPrizeT)
+                Dim f As frmPrizes = fPrizes
+                Dim first As Integer = SMA(nx, 1, 3), second As Integer = SMA(nx, 2, 3)
+                Dim other As Integer = SMA(nx, 5, 3)
+                Assert.Equal(New String() {"Q1 Invitation, winner", "Q2 Travel award, runner-up"}, f.ListBox3.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray())
+                ' A ranking prize cannot be given by hand, an unknown code is refused, and a
+                ' player gets one prize.
+                For Each entry As String() In {New String() {CStr(other), "Q1"}, New String() {CStr(other), "ZZ"}, New String() {CStr(other), "PP"}, New String() {CStr(first), "PP"}}
+                    f.TextBox1.Text = entry(0) : f.TextBox2.Text = entry(1)
+                    f.Button2.PerformClick()
+                Next
+                Assert.Equal(New String() {langL(302, 1), langL(303, 1), langL(304, 1)}, a.Dialogs.ToArray())
+                f.Button1.PerformClick()
+                Assert.Null(fPrizes)
+                LoadEventPrizes()
+                Assert.Equal(New Integer() {first, second, other}, {EvPrizes(1).pnr, EvPrizes(2).pnr, EvPrizes(3).pnr})
+                Assert.Equal("PP", EvPrizes(3).code)
+                Assert.Equal(2, EvPrizes(1).Round)
+
+                ' View > Tournament Summary lists them.
+                FO(nx).PrizeSupportRequired = True
+                main.mnuTsummary.PerformClick()
+                Dim summary As String = fTsummary.TextBox1.Text
+                Assert.Contains("Invitation, winner " & PINmask(Players(first).Sanct, first) & " " & Players(first).FullName, summary)
+                Assert.Contains("Product prize " & PINmask(Players(other).Sanct, other) & " " & Players(other).FullName, summary)
+                fTsummary.Close()
+
+                ' Edit > Swiss Skin Format Prizes: a match won pays 10 in round 1 and 20 in round
+                ' 2, a draw 5; the players' prize money follows and the standings print it.
+                FO(nx).SwissSkin = True
+                main.mnuSwissSkin.PerformClick()
+                With fSwissSkinPrizes.DataGridView1
+                    Assert.Equal(FO(nx).ar, .Rows.Count)
+                    .Rows(0).Cells(1).Value = "10"
+                    .Rows(1).Cells(1).Value = "20"
+                    .Rows(1).Cells(2).Value = "5"
+                End With
+                fSwissSkinPrizes.Button1.PerformClick()
+                Assert.True(File.Exists(swissdir & strTourns(nx) & "320.dat"))
+                For p As Integer = 1 To 8
+                    Dim won As Integer = 0
+                    For r As Integer = 1 To 2
+                        If Oppon(nx, p, r).points = FO(nx).pmwon Then won += If(r = 1, 10, 20)
+                    Next
+                    Assert.Equal(won, Players(p).Prizes)
+                Next
+                Assert.Equal(30, Players(first).Prizes)
+                a.Buttons.Enqueue("Yes")
+                Dim text As String = Printed(Sub() main.mnupStandings.PerformClick())
+                Dim line As String = text.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(Players(first).FullName))
+                Assert.EndsWith("30", line.TrimEnd())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShowsAndPrintsTheQueriesAndShowsTheProgressReport()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartWithEvent(run, 16)
+            AddPlayers(7)
+            Using a As New Answers(run)
+                PlayRound()
+                Players(1).Drop = 1 : Players(1).Status = 1
+                a.Dialogs.Clear()
+                ' View > Queries: the drop-outs and the regular byes, then printed.
+                main.mnuQuery.PerformClick()
+                fQuery.Button1.PerformClick()
+                Assert.Contains(fQuery.ListBox1.Items.Cast(Of Object), Function(i) i.ToString.Contains(Players(1).FullName & " ") AndAlso i.ToString.StartsWith(langL(41, 1) & " 1"))
+                fQuery.Button3.PerformClick()
+                Dim bye As Integer = Enumerable.Range(1, 7).First(Function(p) Oppon(nx, p, 1).opponent = ByeNb)
+                Assert.Contains(fQuery.ListBox1.Items.Cast(Of Object), Function(i) i.ToString.EndsWith(") " & Players(bye).FullName))
+                Dim start As Date = Date.Now
+                fQuery.Button8.PerformClick()
+                Assert.Equal(New String() {"Font", "Print"}, a.Dialogs.ToArray())
+                Assert.Equal(fQuery.ListBox1.Items.Cast(Of Object).Select(Function(i) i.ToString), File.ReadAllLines(swissdir & "printfile.txt"))
+                Assert.True(LandedSince(start))
+
+                ' View > Progress Report: each player's rounds, found by name.
+                main.mnuProgress.PerformClick()
+                Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fProgress.AxMSFlexGrid1
+                fProgress.TextBox1.Text = "Dnn"
+                grid.Col = 1
+                Assert.Equal(Players(4).FullName, grid.Text)
+                grid.Col = 3
+                Assert.Equal(If(Oppon(nx, 4, 1).opponent = ByeNb, grid.Text, Players(Oppon(nx, 4, 1).opponent).FullName), grid.Text)
+                grid.Col = 6
+                Assert.StartsWith(Oppon(nx, 4, 1).points & "-", grid.Text)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheNotepadOpensTheEventsNotesFileWithTheProgramItNames()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartWithEvent(run, 16)
+            ' The host's notepad, where Mono looks for c:\windows\notepad.exe from the working
+            ' folder: under that name, and under its name with "/" (README): here a script that
+            ' keeps the file it is given.
+            Directory.CreateDirectory("c:/windows")
+            File.WriteAllText("c:/windows/notepad.exe", "#!/bin/sh" & vbLf & "echo ""$1"" > opened.txt" & vbLf)
+            Process.Start("chmod", "+x c:/windows/notepad.exe").WaitForExit()
+            Process.Start("ln", "-s c:/windows/notepad.exe 'c:\windows\notepad.exe'").WaitForExit()
+            File.WriteAllText(fileNotePad(nx), "Table 4 is short of a chair.")
+            main.mnuNotepad.PerformClick()
+            For waited As Integer = 0 To 50
+                If File.Exists("opened.txt") Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal(Path.GetFullPath(fileNotePad(nx)), Path.GetFullPath(File.ReadAllText("opened.txt").Trim()))
+            Assert.True(File.Exists(fileNotePad(nx)))
+            ' Without the program the notes file is taken away, and the message says so.
+            File.Delete("c:\windows\notepad.exe")
+            main.mnuNotepad.PerformClick()
+            Assert.Contains(langL(1846, 1) & vbCrLf & fileNotePad(nx) & langL(1847, 1), run.Dialogs)
+            Assert.False(File.Exists(fileNotePad(nx)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheRoundClockCountsDownAndAboutAndEveryReadMeChapterShow()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            ' File > Round Clock: one minute, started, counts down; Stop holds it; Reset sets the
+            ' minutes again.
+            main.mnuClock.PerformClick()
+            Dim clock As frmKlokke = fKlokke
+            clock.TextBox1.Text = "1"
+            clock.Button2.PerformClick()
+            Assert.Equal("01:00", clock.Label1.Text)
+            clock.Button1.PerformClick()
+            Dim until As Date = Date.Now.AddSeconds(1.6)
+            Do While Date.Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            Assert.Equal("00:59", clock.Label1.Text)
+            clock.Button1.PerformClick()
+            Dim held As String = clock.Label1.Text
+            Threading.Thread.Sleep(1100)
+            Application.DoEvents()
+            Assert.Equal(held, clock.Label1.Text)
+            clock.Button2.PerformClick()
+            Assert.Equal("01:00", clock.Label1.Text)
+            clock.Close()
+            Assert.Null(fKlokke)
+
+            ' About.
+            main.mnuAbout.PerformClick()
+            Assert.Equal(AppLongName, fAboutW.Label1.Text)
+            fAboutW.Button1.PerformClick()
+            Assert.Null(fAboutW)
+
+            ' Each ReadMe chapter in its window, and the history.
+            Dim chapters As MenuItem() = {main.mnuRM1, main.mnuRM2, main.mnuRM3, main.mnuRM4, main.mnuRM5, main.MenuItem17}
+            Dim heads As String() = {"Introduction", "Compatibility", "Client/Server", "Creating and running", "Some comments", "Tiebreakers."}
+            For k As Integer = 0 To 5
+                chapters(k).PerformClick()
+                Assert.Equal(langL(645, 1), fReadMe.Text)
+                Assert.StartsWith(heads(k), fReadMe.RichTextBox1.Text)
+                Assert.Equal(1, Application.OpenForms.OfType(Of frmReadMeW).Count)
+            Next
+            Assert.Contains(FindTiebreakerLong(1), fReadMe.RichTextBox1.Text)
+            main.mnuBeta.PerformClick()
+            Assert.Equal("History", fReadMe.Text)
+            Assert.Contains("Release 1.0.11", fReadMe.RichTextBox1.Text)
+            Assert.Equal(1, Application.OpenForms.OfType(Of frmReadMeW).Count)
+        End Using
+    End Sub
 End Class
