@@ -309,11 +309,13 @@ Public Class PrintTests
                 Dim byPlayer As String = texts(2)
                 Dim second As Integer = byPlayer.IndexOf(", E - ")
                 Assert.True(byPlayer.IndexOf(", A - D ") >= 0 AndAlso second > 0, byPlayer)
+                ' A player's own line has his name from its seventh character on.
+                Dim listed As Func(Of String, String, Boolean) = Function(part, name) part.Split(ControlChars.Lf).Any(Function(l) l.Length > 6 AndAlso l.Substring(6).StartsWith(name))
                 For Each name As String In {"Ann Lee8", "Dnn Lee5"}
-                    Assert.InRange(byPlayer.IndexOf(name), 0, second)
+                    Assert.True(listed(byPlayer.Substring(0, second), name) AndAlso Not listed(byPlayer.Substring(second), name), name)
                 Next
                 For Each name As String In {"Enn Lee4", "Gnn Lee2"}
-                    Assert.True(byPlayer.IndexOf(name) > second, name)
+                    Assert.True(listed(byPlayer.Substring(second), name) AndAlso Not listed(byPlayer.Substring(0, second), name), name)
                 Next
                 Assert.DoesNotContain("Hnn Lee1", texts(3))
                 Assert.Contains("Ann Lee8", texts(3))
