@@ -80,7 +80,7 @@ Partial Public Class Daddy
         For Each m As MenuItem In New MenuItem() {mnuFile2, mnuEdit2, mnuView2, mnuPerform2, mnuPrint2}
             m.Visible = False
         Next
-        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose, mnuEdit, mnuView, mnuPerform, mnuPrint}
+        For Each m As MenuItem In New MenuItem() {mnuSetup, mnuTieOptions, mnuMultiFormat, mnuProlong, mnuBackUp, mnuClose}
             m.Enabled = False
         Next
         mnuDCIutil.Visible = False
@@ -118,9 +118,10 @@ Partial Public Class Daddy
 
     ''' <summary>
     ''' Writes the penalties (317) that LoadPlayers reads: one a line, its fields in the order of the
-    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out.
+    ''' structure penalty; slots emptied by a deletion (PlayerNo 0) are left out. The penalties
+    ''' window saves with it too.
     ''' </summary>
-    Private Sub SavePenalties()
+    Friend Sub SavePenalties()
         Dim f As Integer = FreeFile()
         FileOpen(f, filewarn(nx), OpenMode.Output)
         For i As Integer = 1 To UBound(Warning)

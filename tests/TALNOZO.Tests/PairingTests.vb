@@ -9,15 +9,15 @@ Public Class PairingTests
     ''' <summary>Event slot 1: n players, or teams of teamSize players, of a games format.</summary>
     Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teamSize As Integer = 0)
         Dim g As Integer = 1
-        ' Forms of an earlier test's program run were disposed without closing.
-        M1 = Nothing : M2 = Nothing : R1 = Nothing : R3 = Nothing : fWR = Nothing : fSwissP = Nothing
-        fOrdPair = Nothing : fOrdPairT = Nothing : fSpecialEditor = Nothing : fSlips = Nothing
-        fRepairings = Nothing : fMatchResults = Nothing : fManual = Nothing : fMakePods = Nothing
         Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
             g += 1
         Loop
         nx = 1
+        ResetEverything()
         strTourns(1) = "TEST"
+        ' The event's files in the test's working folder.
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        first()
         Gfmtix = g
         FO(1) = New EventData With {.ident = "TEST", .event_name = "Test event", .format = Games(g).format, .ar = 5,
             .RT = 1, .pc = True, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
@@ -115,9 +115,12 @@ Public Class PairingTests
         Using run As New ProgramRun()
             run.Start()
             NewEvent(7)
+            ' An awarded bye for round 1 (the player entry's Byes field).
+            Players(7).Byes = 1
             For r As Integer = 1 To 3
                 PairNext()
                 Assert.Equal(r, FO(1).program)
+                If r = 1 Then Assert.Equal(ByeNb, Oppon(1, 7, 1).opponent)
                 Dim byes As Integer = 0
                 For p As Integer = 1 To 7
                     Dim o As Integer = Oppon(1, p, r).opponent
@@ -156,7 +159,15 @@ Public Class PairingTests
         Using run As New ProgramRun()
             run.Start()
             NewEvent(6)
+            ' Edit > Starting Table Number 21, and player 5 on a fixed seat at the third table.
+            H1.mnuTable.PerformClick()
+            fStartingTable.TextBox2.Text = "21"
+            fStartingTable.Button1.PerformClick()
+            FO(1).FixedSeats = True
+            Players(5).FixedSeat = 3
             PairNext()
+            Assert.Equal("21", Cell(M1.AxMSFlexGrid1, 1, 0))
+            Assert.True(Matches(1, 3, 1).a = 5 OrElse Matches(1, 3, 1).b = 5)
             H1.mnuResults.PerformClick()
             Dim m As matchesLayout = Matches(1, 2, 1)
             Enter(R1, 2, 2, 1, 0)
@@ -169,11 +180,11 @@ Public Class PairingTests
             Assert.Equal(1, Oppon(1, m.b, 1).points)
             ' Three games won in a best of three, and a table the round does not have.
             Enter(R1, 1, 3, 0, 0)
-            Assert.Contains(langL(2152, 1) & TableNo(1, 1), run.Dialogs)
+            Assert.Contains(langL(129, 1) & " " & langL(156, 1) & " " & TableNo(1, 1), run.Dialogs)
             Assert.False(HasResult(1, 1))
-            R1.TextBox1.Text = "99"
+            R1.TextBox1.Text = "1"
             R1.Button1.PerformClick()
-            Assert.Contains(langL(2153, 1) & "99", run.Dialogs)
+            Assert.Contains(langL(258, 1) & " 1", run.Dialogs)
             Enter(R1, 1, 0, 2, 0)
             Enter(R1, 3, 2, 0, 1)
             Assert.Equal(1, FO(1).kampf)
@@ -260,6 +271,10 @@ Public Class PairingTests
             View(H1.mnuTPBT, 0)
             Assert.Equal(6, M2.AxMSFlexGrid1.Rows)
             Assert.Equal("Team 1 #1", Cell(M2.AxMSFlexGrid1, 1, 0))
+            ' The players by name, with their boards.
+            View(H1.mnuPBP, 0)
+            Assert.Equal(11, M2.AxMSFlexGrid1.Rows)
+            Assert.Equal("Player A #1", Cell(M2.AxMSFlexGrid1, 1, 0))
 
             H1.mnuResults.PerformClick()
             Enter(R1, 1, 2, 0, 0)
@@ -313,9 +328,9 @@ Public Class PairingTests
             fOrdPair.ListBox1.SetSelected(a - 1, True)
             fOrdPair.ListBox1.SetSelected(b - 1, True)
             Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
-            Assert.Contains(langL(2161, 1) & vbCrLf & Players(a).FullName & " - " & Players(b).FullName, run.Dialogs)
+            Assert.Contains(langL(438, 1) & vbCrLf & Players(a).FullName & " - " & Players(b).FullName, run.Dialogs)
             fOrdPair.Button5.PerformClick()
-            Assert.Contains(langL(2159, 1) & "2", run.Dialogs)
+            Assert.Contains(langL(1551, 1).TrimStart(","c, " "c) & "2", run.Dialogs)
             fOrdPair.ListBox1.SetSelected(0, True)
             fOrdPair.ListBox1.SetSelected(1, True)
             Answering(run, Sub() fOrdPair.Button1.PerformClick(), "OK")
@@ -329,7 +344,7 @@ Public Class PairingTests
             Assert.True(FO(1).Draft)
             H1.mnuRepair.PerformClick()
             Assert.Equal(2, fRepairings.ListBox1.Items.Count)
-            Assert.StartsWith(langL(41, 1) & "2  " & langL(2150, 1) & " " & TableNo(2, 1) & ":", CStr(fRepairings.ListBox1.Items(0)))
+            Assert.StartsWith(langL(41, 1) & "2  " & langL(156, 1) & " " & TableNo(2, 1) & ":", CStr(fRepairings.ListBox1.Items(0)))
             fRepairings.Close()
             Answering(run, Sub() H1.mnuChTS.PerformClick(), "OK", "OK", "OK")
             Assert.False(FO(1).Draft)
