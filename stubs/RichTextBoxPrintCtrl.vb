@@ -16,16 +16,15 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            ' Mono's printer places and sizes text in points whatever the page unit, so the page
-            ' is laid out in points (the margins' hundredths of an inch times 0.72).
-            Dim unit As GraphicsUnit = e.Graphics.PageUnit
-            e.Graphics.PageUnit = GraphicsUnit.Point
-            Dim m As Rectangle = e.MarginBounds
-            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
+            Dim area As Rectangle = e.MarginBounds
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
+            ' Mono's printer page (libgdiplus' PostScript graphics, the one whose visible clip is
+            ' empty) takes its units as points although its PageUnit is hundredths of an inch.
+            Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
+            If e.Graphics.VisibleClipBounds.IsEmpty Then e.Graphics.ScaleTransform(0.72F, 0.72F)
             Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
@@ -44,7 +43,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                         Dim filled As Integer
                         e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.X, box.Y)
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -58,7 +57,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
-            e.Graphics.PageUnit = unit
+            e.Graphics.Restore(state)
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
