@@ -944,6 +944,10 @@ Nxt:
         ' From here errors are ignored, so a failed log write or screen opening does not stop the
         ' remaining steps.
         If FO(nx).FixedSeats Then OrderFixedSeats(Seats)
+        ' Each player of a table gets its opponent, as the pairing control and results read them.
+        For i = 1 To asp(nx) \ 2
+            If Matches(nx, i, Seats).match > 0 AndAlso Matches(nx, i, Seats).a > 0 AndAlso Matches(nx, i, Seats).b > 0 Then SetTable(Seats, i, Matches(nx, i, Seats).a, Matches(nx, i, Seats).b)
+        Next i
 
         Label2.Text = vbCrLf & langL(433, 1) & vbCrLf
 
@@ -1129,6 +1133,23 @@ slut:
             Me.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' Moves each table of round Seats with a player on a fixed seat to that table, where the
+    ''' round has it and no fixed-seat player sits there already.
+    ''' </summary>
     Private Sub OrderFixedSeats(ByVal Seats As Integer)
+        Dim t, f, n As Integer
+        Dim m As matchesLayout
+        n = asp(nx) \ 2
+        For t = 1 To n
+            f = Math.Max(Players(Matches(nx, t, Seats).a).FixedSeat, Players(Matches(nx, t, Seats).b).FixedSeat)
+            If Matches(nx, t, Seats).match > 0 AndAlso f >= 1 AndAlso f <= n AndAlso f <> t Then
+                If Math.Max(Players(Matches(nx, f, Seats).a).FixedSeat, Players(Matches(nx, f, Seats).b).FixedSeat) <> f Then
+                    m = Matches(nx, t, Seats)
+                    Matches(nx, t, Seats) = Matches(nx, f, Seats) : Matches(nx, f, Seats) = m
+                    Matches(nx, t, Seats).match = If(Matches(nx, t, Seats).a > 0, t, 0) : Matches(nx, f, Seats).match = f
+                End If
+            End If
+        Next
     End Sub
 End Class

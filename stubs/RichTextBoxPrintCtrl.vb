@@ -16,14 +16,23 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            Dim area As Rectangle = e.MarginBounds
+            ' Mono's printer places and sizes text in points whatever the page unit, so the page
+            ' is laid out in points (the margins' hundredths of an inch times 0.72). It spaces the
+            ' characters of a string out wider than it measures them, though, so the lines are
+            ' measured on a screen bitmap (in pixels, 96 to the inch: 0.75 points each) and drawn a
+            ' character at a time where the bitmap puts it.
+            Dim unit As GraphicsUnit = e.Graphics.PageUnit
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            Dim m As Rectangle = e.MarginBounds
+            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
-            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
+            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor), bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp), glyph As New StringFormat(StringFormat.GenericTypographic)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
+                glyph.FormatFlags = glyph.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
                 Do While pos < charTo
                     Dim paraEnd As Integer = s.IndexOf(ControlChars.Lf, pos)
                     If paraEnd < 0 OrElse paraEnd > charTo Then paraEnd = charTo
@@ -35,17 +44,15 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     Dim fitted As Integer = line.Length
                     If line.Length > 0 Then
                         ' One line's height (with room to spare, less than two) takes one line.
-                        Dim box As New RectangleF(area.Left, y, area.Width, h * 1.5F)
+                        Dim box As New SizeF(area.Width / 0.75F, h * 1.5F / 0.75F)
                         Dim filled As Integer
-                        e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
+                        g.MeasureString(line, lineFont, box, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        ' Drawn at its top left corner: Mono's printer graphics (the only ones whose
-                        ' visible clip is empty) draw no text into a rectangle, and draw text 100/72
-                        ' times too large, in size and place alike.
-                        Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                        If e.Graphics.VisibleClipBounds.IsEmpty Then e.Graphics.ScaleTransform(0.72F, 0.72F)
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box.Left, box.Top)
-                        e.Graphics.Restore(state)
+                        For i As Integer = 0 To fitted - 1
+                            If Not Char.IsWhiteSpace(line(i)) Then
+                                e.Graphics.DrawString(line(i), lineFont, brush, area.Left + g.MeasureString(line.Substring(0, i), lineFont, PointF.Empty, glyph).Width * 0.75F, y, glyph)
+                            End If
+                        Next
                     End If
                     y += h
                     If fitted >= line.Length Then
@@ -59,6 +66,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
+            e.Graphics.PageUnit = unit
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)

@@ -1,0 +1,247 @@
+Imports System.Reflection
+
+''' <summary>
+''' Draft pods and seating (issue 9): pods of a booster-draft event, pairing inside them, the
+''' seating lists, fixed seating, ordered tables and the random pick.
+''' </summary>
+Public Class PodTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nx = 0
+        strTourns(1) = Nothing
+    End Sub
+
+    ''' <summary>Event slot 1: a booster draft of n players, or a team event of teams of three.</summary>
+    Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teams As Boolean = False)
+        Dim g As Integer = 1
+        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
+            g += 1
+        Loop
+        nx = 1
+        strTourns(1) = "TEST"
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        first()
+        Gfmtix = g
+        FO(1) = New EventData With {.ident = "TEST", .event_name = "Test event", .format = Games(g).format, .ar = 5,
+            .RT = 1, .pc = True, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1, .Draft = Not teams}
+        asp(1) = n
+        For i As Integer = 1 To n
+            Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
+                                          .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
+        Next
+        If teams Then
+            FO(1).Team = True
+            FO(1).team_size = 3
+            FO(1).teams = n \ 3
+            For t As Integer = 1 To FO(1).teams
+                Team(t) = New TeamData With {.id = t, .enrolled = 1, .TeamName = "Team " & t}
+                For k As Integer = 1 To 3
+                    Players((t - 1) * 3 + k).Team = t
+                    Players((t - 1) * 3 + k).TeamSeed = k
+                Next
+            Next
+        End If
+        menu_management()
+    End Sub
+
+    ''' <summary>
+    ''' Runs action answering its message boxes with the buttons named, in turn (then the default
+    ''' answer); their texts go to run.Dialogs.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
+        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        Dim q As New Queue(Of String)(buttons)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text Is Nothing Then Continue For
+                                   run.Dialogs.Add(CStr(text.GetValue(f)))
+                                   Dim want As String = If(q.Count > 0, q.Dequeue(), "")
+                                   Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
+                                   Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
+                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                               Next
+                           End Sub
+        own.Stop()
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+            own.Start()
+        End Try
+    End Sub
+
+    Private Shared Function PodOf(ByVal p As Integer) As Integer
+        For i As Integer = 1 To FO(1).pods
+            For j As Integer = 2 To PodSize - 1
+                If Pod(1, i, j) = p Then Return i
+            Next
+        Next
+        Return 0
+    End Function
+
+    <Fact>
+    Public Sub MakesPodsOfTwentyAndPairsInsideThem()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(20)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fMakePods)
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            Assert.Equal(2, FO(1).pods)
+            For p As Integer = 1 To 20
+                Assert.NotEqual(0, PodOf(p))
+            Next
+            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            ' Perform > Pairing: round 1 inside the pods.
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fPodPair)
+            Answering(run, Sub() fPodPair.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            Assert.Equal(1, FO(1).program)
+            For p As Integer = 1 To 20
+                Dim o As Integer = Oppon(1, p, 1).opponent
+                Assert.True(o > 0 AndAlso o <> ByeNb)
+                Assert.Equal(PodOf(p), PodOf(o))
+            Next
+            Assert.Contains(langL(836, 1), run.Dialogs)
+            Assert.NotNull(fPodPairingControl)
+            fPodPairingControl.Close()
+            ' Perform > Ordered Pod Pairing: the two players of table 2, left unpaired as a pod
+            ' pairing leaves them, are paired by hand at the free table.
+            Dim m As matchesLayout = Matches(1, 2, 1)
+            Matches(1, 2, 1) = Nothing
+            Oppon(1, m.a, 1).opponent = ByeNb
+            Oppon(1, m.b, 1).opponent = ByeNb
+            H1.mnuOrdPodPair.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, fOrdPodPair.ListBox1.Items.Count)
+            fOrdPodPair.ListBox1.SetSelected(0, True)
+            fOrdPodPair.ListBox1.SetSelected(1, True)
+            fOrdPodPair.Button1.PerformClick()
+            Assert.Equal(0, fOrdPodPair.ListBox1.Items.Count)
+            Assert.Equal(m.b, Oppon(1, m.a, 1).opponent)
+            Assert.Equal(Math.Min(m.a, m.b), Matches(1, 2, 1).a)
+            ' Perform > Ordered Table Assignment: tables 1 and 3 change places.
+            Dim t1 As matchesLayout = Matches(1, 1, 1), t3 As matchesLayout = Matches(1, 3, 1)
+            H1.mnuOrdTable.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(10, fOrdTable.ListBox1.Items.Count)
+            For Each i As Integer In {0, 2}
+                fOrdTable.ListBox1.SelectedIndex = i
+                GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fOrdTable.ListBox1, {EventArgs.Empty})
+            Next
+            Answering(run, Sub() fOrdTable.Button1.PerformClick(), "OK")
+            Assert.Contains(langL(403, 1), run.Dialogs)
+            Assert.Equal(t3.a, Matches(1, 1, 1).a)
+            Assert.Equal(t1.b, Matches(1, 3, 1).b)
+            fOrdTable.Close()
+            ' Perform > Select random player or table: a player with his opponent, then three
+            ' tables with their players.
+            H1.mnuSelect.PerformClick()
+            Application.DoEvents()
+            fSelect.RadioButton1.Checked = True
+            fSelect.Button3.PerformClick()
+            Dim r As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox1, 0)
+            Assert.Equal(Oppon(1, r, 1).opponent, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 0))
+            fSelect.RadioButton3.Checked = True
+            fSelect.TextBox2.Text = "3"
+            fSelect.Button3.PerformClick()
+            Assert.Equal(3, fSelect.ListBox3.Items.Count)
+            Dim t As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox3, 2)
+            Assert.Equal(Matches(1, t, 1).b, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 2))
+            fSelect.Close()
+        End Using
+    End Sub
+
+    ''' <summary>The mouse pressed with button b on the first column of grid row r.</summary>
+    Private Shared Sub PressRow(ByVal g As AxMSFlexGridLib.AxMSFlexGrid, ByVal r As Integer, ByVal b As MouseButtons)
+        Dim f As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim y As Integer = 0
+        Do
+            g.GetType().GetMethod("OnMouseMove", f).Invoke(g, {New MouseEventArgs(MouseButtons.None, 0, 5, y, 0)})
+            If g.MouseRow = r Then Exit Do
+            y += 2
+            Assert.True(y < g.Height)
+        Loop
+        g.GetType().GetMethod("OnMouseDown", f).Invoke(g, {New MouseEventArgs(b, 1, 5, y, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' Pod Management: a right click takes a player out of his pod into the list, a double click
+    ''' puts the list's player into the pod typed; saving keeps the pods so moved. Too few players
+    ''' for pods bring their message.
+    ''' </summary>
+    <Fact>
+    Public Sub MovesPlayersBetweenPods()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(20)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            Dim g As AxMSFlexGridLib.AxMSFlexGrid = fMakePods.AxMSFlexGrid1
+            ' Row 1 holds the first player of pod 1, row 11 the first of pod 2.
+            g.Row = 1 : g.Col = 5
+            Dim a As Integer = CInt(g.Text)
+            g.Row = 11 : g.Col = 5
+            Dim b As Integer = CInt(g.Text)
+            PressRow(g, 1, MouseButtons.Right)
+            PressRow(g, 11, MouseButtons.Right)
+            Assert.Equal(2, fMakePods.ListBox1.Items.Count)
+            For Each pr As Integer() In {New Integer() {a, 2}, New Integer() {b, 1}}
+                fMakePods.TextBox1.Text = pr(1).ToString
+                fMakePods.ListBox1.SelectedIndex = Enumerable.Range(0, 2).First(Function(i) Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fMakePods.ListBox1, i) = pr(0))
+                GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fMakePods.ListBox1, {EventArgs.Empty})
+            Next
+            Assert.Equal(0, fMakePods.ListBox1.Items.Count)
+            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            Assert.Equal(2, PodOf(a))
+            Assert.Equal(1, PodOf(b))
+            Assert.Equal(10, Pod(1, 1, 1))
+            Assert.Equal(10, Pod(1, 2, 1))
+            ' Five active players are too few for a pod.
+            For p As Integer = 6 To 20
+                Players(p).Drop = 1 : Players(p).Status = 1
+            Next
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK")
+            Assert.Contains(langL(837, 1), run.Dialogs)
+        End Using
+    End Sub
+
+    ''' <summary>A View or Print item, then the round picker on the newest round.</summary>
+    Private Shared Sub Pick(ByVal item As MenuItem)
+        item.PerformClick()
+        Application.DoEvents()
+        fWR.ListBox1.SelectedIndex = 0
+        fWR.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ShowsTeamDraftSeatingByTableAndByPlayer()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(12, True)
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            fSwissP.Button1.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(1, FO(1).program)
+            Pick(H1.mnuTDSBT)
+            Assert.Equal(langL(172, 1) & "1", M1.Text)
+            M1.AxMSFlexGrid1.Row = 1
+            M1.AxMSFlexGrid1.Col = 1
+            M1.AxMSFlexGrid1.Col = 3
+            Assert.Equal(DraftOpposite(1, 1), CInt(M1.AxMSFlexGrid1.Text))
+            Pick(H1.mnuTDSBP)
+            Assert.Equal(12, M2.AxMSFlexGrid1.Rows - 1)
+        End Using
+    End Sub
+End Class
