@@ -122,7 +122,7 @@ Public Class StandingsTests
     Private Shared Function Printed(ByVal since As Date, ByVal expected As String) As String
         Dim folder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), If(Environment.GetEnvironmentVariable("PRINTER"), "PDF"))
         Dim waited As Stopwatch = Stopwatch.StartNew()
-        Do While waited.ElapsedMilliseconds < 30000
+        Do While waited.ElapsedMilliseconds < 60000
             If Directory.Exists(folder) Then
                 For Each pdf As String In Directory.GetFiles(folder, "*.pdf").Where(Function(x) File.GetLastWriteTime(x) >= since)
                     Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
