@@ -17,7 +17,7 @@ Partial Public Class Daddy
 					mobjClientD = New TcpClient(csServerMachineName, csPort)
 					Send(ClientTrans.GetItemText(ClientTrans.Items.Item(0)) & Chr(13))
 				Catch ex As SocketException
-					If ex.ErrorCode = 10060 Then
+					If ex.ErrorCode = 10060 OrElse ex.ErrorCode = 10061 Then
 						If fNM Is Nothing = False Then
 							If ClientOfflineMode = False Then
 								fNM.Button13.PerformClick()

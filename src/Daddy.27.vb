@@ -113,7 +113,20 @@ Partial Public Class Daddy
         mnuCertify.Visible = OPcertification
     End Sub
 
+    ''' <summary>
+    ''' Keeps the lines not handled yet (the server's CStrans, a client's ClientTrans) in
+    ''' fileServerTrans or fileClientTrans, which the network manager offers to load at its next start.
+    ''' </summary>
     Private Sub ClientServerBackup()
+        Dim f As Integer
+        Dim lst As ListBox = If(swServer, CStrans, ClientTrans)
+        If lst.Items.Count = 0 Then Exit Sub
+        f = FreeFile()
+        FileOpen(f, If(swServer, fileServerTrans, fileClientTrans), OpenMode.Output)
+        For Each t As Object In lst.Items
+            WriteLine(f, lst.GetItemText(t))
+        Next
+        FileClose(f)
     End Sub
 
     Private Sub SavePenalties()

@@ -130,6 +130,8 @@ Public Class frmNetworkManager
         If nx > 0 Then
             NetworkFile = (swissdir & FO(nx).ident & "cs.dat")
         End If
+        fileServerTrans = "C:\DCIReporterUser\ServerTrans.txt"
+        fileClientTrans = "C:\DCIReporterUser\ClientTrans.txt"
 
         Label9.Text = langL(1127, 1)
         TextBox10.Text = langL(1128, 1)
@@ -1091,23 +1093,26 @@ ShowRadioButtons:
         Dim fileno As Integer
         Dim s As String
 
-        If File.Exists(fileCSFolder & "\ActiveServer.txt") Then
+        ' Only going back online needs the event's server; going offline needs none.
+        If ClientOfflineMode = True Then
+            If File.Exists(fileCSFolder & "\ActiveServer.txt") Then
 
-            If nx > 0 Then
-                fileno = FreeFile()
-                FileOpen(fileno, fileCSFolder & "\ActiveServer.txt", OpenMode.Input)
-                Input(fileno, s)
-                FileClose(fileno)
+                If nx > 0 Then
+                    fileno = FreeFile()
+                    FileOpen(fileno, fileCSFolder & "\ActiveServer.txt", OpenMode.Input)
+                    Input(fileno, s)
+                    FileClose(fileno)
 
-                If String.Compare(Mid(s, 1, 4), FO(nx).ident, True) <> 0 Then
-                    MsgBox(langL(2080, 1), MsgBoxStyle.Exclamation)
-                    Exit Sub
+                    If String.Compare(Mid(s, 1, 4), FO(nx).ident, True) <> 0 Then
+                        MsgBox(langL(2080, 1), MsgBoxStyle.Exclamation)
+                        Exit Sub
+                    End If
                 End If
-            End If
 
-        Else
-            MsgBox(langL(2080, 1), MsgBoxStyle.Exclamation)
-            Exit Sub
+            Else
+                MsgBox(langL(2080, 1), MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
         End If
 
         If swClientServer = True AndAlso swClient = True Then
