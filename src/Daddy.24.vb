@@ -16,7 +16,10 @@ Partial Public Class Daddy
 				Try
 					mobjClientD = New TcpClient(csServerMachineName, csPort)
 					Send(ClientTrans.GetItemText(ClientTrans.Items.Item(0)) & Chr(13))
+					' One connection carries one line: closing it ends the server's reader of it.
+					mobjClientD.Close()
 				Catch ex As SocketException
+					' 10060: no answer in time; 10061: refused, the server program has stopped.
 					If ex.ErrorCode = 10060 OrElse ex.ErrorCode = 10061 Then
 						If fNM Is Nothing = False Then
 							If ClientOfflineMode = False Then

@@ -59,8 +59,8 @@ Public Class ClientServerTests
             Assert.True(File.Exists(folder & "\ActiveServer.txt"))
             Assert.True(File.Exists(folder & "\TEST301.dat"))
 
-            SendLine(port, "CPHT" & vbTab & "TEST" & vbTab & "50" & vbTab & "hello server")
-            RunUntil(Function() fNM.TextBox10.Text.StartsWith("hello server"), "the chat line")
+            SendLine(port, "CPHT" & vbTab & "TEST" & vbTab & "50" & vbTab & "héllo server")
+            RunUntil(Function() fNM.TextBox10.Text.StartsWith("héllo server"), "the chat line")
 
             fNM.Button3.PerformClick()
             Assert.False(swServer)
@@ -70,7 +70,10 @@ Public Class ClientServerTests
             Assert.Null(fNM)
         End Using
     End Sub
-    ''' <summary>The first line that a client sends to the listener, read up to its carriage return.</summary>
+    ''' <summary>
+    ''' The line that a client sends to the listener, read up to its carriage return; the client then
+    ''' closes the connection.
+    ''' </summary>
     Private Shared Function ReceiveLine(ByVal server As TcpListener) As String
         RunUntil(Function() server.Pending(), "a client connection")
         Dim c As TcpClient = server.AcceptTcpClient()
@@ -81,6 +84,8 @@ Public Class ClientServerTests
             line.Append(ChrW(ch))
             ch = r.Read()
         Loop
+        c.ReceiveTimeout = 5000
+        Assert.Equal(vbCr, r.ReadToEnd())
         c.Close()
         Return line.ToString
     End Function
