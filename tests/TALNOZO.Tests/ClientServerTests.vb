@@ -1,12 +1,72 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Drawing
+Imports System.Reflection
 
 ''' <summary>
-''' File > Client/Server on this machine (127.0.0.1): the program as the server with the test as
-''' its client, and the program as a client with the test as its server.
+''' File > Client/Server on this machine (127.0.0.1), on an event made with the program's own
+''' menus: the program as the server with the test as its client, and the program as a client with
+''' the test as its server.
 ''' </summary>
 Public Class ClientServerTests
+
+    ''' <summary>
+    ''' Starts the program with the events folder in the test's working folder, turns the licence's
+    ''' client/server option on, and creates a sanctioned Swiss event with n players, which is then
+    ''' the open one.
+    ''' </summary>
+    Private Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal n As Integer) As Daddy
+        ' A new process has no window yet: the window variables of an earlier test are cleared.
+        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If GetType(Form).IsAssignableFrom(fi.FieldType) Then fi.SetValue(Nothing, Nothing)
+        Next
+        Goodbye = False
+        Dim main As Daddy = run.Start()
+        UserConfig.ClientServer = True
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        H2.Close()
+        main.mnuCreate.PerformClick()
+        Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fGameSelection.AxMSFlexGrid2
+        grid.Col = 1
+        For r As Integer = 1 To grid.Rows - 1
+            grid.Row = r
+            If grid.Text = "16" Then Exit For
+        Next
+        grid.Col = 0
+        grid.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New KeyEventArgs(Keys.Enter)})
+        fGameSelection.Button1.PerformClick()
+        fCreate.TextBox1.Text = "Test event"
+        fCreate.CheckBox1.Checked = True
+        fCreate.Button1.PerformClick()
+        Application.DoEvents()
+        ' Swiss rounds only: the game's elimination options are not this event's.
+        FO(nx).Selim = False : FO(nx).DoubleElim = False
+        SaveFO()
+        main.mnuPlayers.PerformClick()
+        For i As Integer = 1 To n
+            EnterPlayer(MakeDigit2(i), "First" & i, "Last" & i)
+        Next
+        F2.Button2.PerformClick()
+        Return main
+    End Function
+
+    ''' <summary>Enters a new player on the Players screen (F2).</summary>
+    Private Shared Sub EnterPlayer(ByVal pin As Long, ByVal first As String, ByVal last As String)
+        F2.TextBox3.Text = pin.ToString
+        F2.TextBox2.Text = first
+        F2.TextBox10.Text = last
+        F2.Button1.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' For the tests that follow in this process: client/server stopped (also after a test that
+    ''' stopped half-way, or a program end that left it on) and no event open.
+    ''' </summary>
+    Private Shared Sub CleanUp()
+        If fNM IsNot Nothing AndAlso Not fNM.IsDisposed Then fNM.Button3.PerformClick() : fNM.Close()
+        swClientServer = False : swServer = False : swClient = False : ClientOfflineMode = False
+        nx = 0 : nTourns = 0 : strTourns(1) = ""
+    End Sub
 
     Private Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
@@ -25,6 +85,10 @@ Public Class ClientServerTests
         Loop
     End Sub
 
+    Private Shared Function CsLine(ByVal ParamArray fields() As Object) As String
+        Return "CPHT" & vbTab & FO(nx).ident & vbTab & String.Join(vbTab, fields)
+    End Function
+
     ''' <summary>
     ''' Sends lines as a client copy of the program does (Daddy.Send), on one connection so that they
     ''' arrive in their order.
@@ -40,52 +104,15 @@ Public Class ClientServerTests
     End Sub
 
     ''' <summary>
-    ''' Event slot 1 before its first round: players 1 to n, all enrolled but the last, who is
-    ''' pre-registered. The event files and the player entry are other forms' jobs.
-    ''' </summary>
-    Private Shared Sub NewEvent(ByVal n As Integer)
-        Dim g As Integer = 1
-        ' Windows that an earlier test in this process left with its program.
-        F2 = Nothing : fSwissP = Nothing : M1 = Nothing : M2 = Nothing : R1 = Nothing
-        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
-            g += 1
-        Loop
-        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
-        nx = 1 : nTourns = 1 : strTourns(1) = "TEST" : Gfmtix = g
-        FO(1) = New EventData With {.ident = "TEST", .event_name = "Test event", .format = Games(g).format, .ar = 5,
-            .RT = 1, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
-        asp(1) = n : Aktive(1) = n - 1 : Enrolled(1) = n - 1 : PreRegistered(1) = 1
-        For i As Integer = 1 To n
-            Players(i) = New person With {.id = i, .Enrolled = If(i < n, 1, 0), .FirstName = "First" & i,
-                .LastName = "Last" & i, .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' For the tests that follow in this process: client/server stopped (also after a test that
-    ''' stopped half-way, or a program end that left it on) and no event open.
-    ''' </summary>
-    Private Shared Sub CleanUp()
-        If fNM IsNot Nothing Then fNM.Button3.PerformClick() : fNM.Close()
-        swClientServer = False : swServer = False : swClient = False : ClientOfflineMode = False
-        nx = 0 : nTourns = 0 : strTourns(1) = ""
-    End Sub
-
-    Private Shared Function CsLine(ByVal ParamArray fields() As Object) As String
-        Return "CPHT" & vbTab & "TEST" & vbTab & String.Join(vbTab, fields)
-    End Function
-
-    ''' <summary>
-    ''' The program as the server, the test as a client that sends lines as a client copy does: an
-    ''' enrolment, a new player and a chat line before round 1, then a result, a drop and a penalty.
+    ''' The program as the server, the test as a client that sends lines as a client copy does: a
+    ''' new player and a chat line before round 1, then a result, a drop and a penalty.
     ''' </summary>
     <Fact>
     Public Sub ServerAppliesTheLinesOfAClientToItsEvent()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
-            UserConfig.ClientServer = True
             Try
-                NewEvent(6)
+                Dim main As Daddy = StartWithEvent(run, 6)
+                Dim ident As String = FO(nx).ident
                 Dim folder As String = Path.Combine(Environment.CurrentDirectory, "shared")
                 Directory.CreateDirectory(folder)
                 main.mnuCS.PerformClick()
@@ -97,41 +124,50 @@ Public Class ClientServerTests
                 fNM.TextBox12.Text = "300"
                 fNM.Button4.PerformClick()
                 Assert.True(swServer, String.Join(" | ", run.Dialogs))
-                Assert.Equal("TEST Test event", File.ReadAllText(folder & "\ActiveServer.txt").Trim)
+                Assert.Equal(ident & " Test event", File.ReadAllText(folder & "\ActiveServer.txt").Trim)
+                ' The event's files are there for the clients.
+                Assert.Equal(File.ReadAllText(filedelt(nx)), File.ReadAllText(folder & "\" & ident & "302.dat"))
 
-                ' Before round 1: the pre-registered player enrols, a new player comes, a line of
+                ' Before round 1, with the Players screen open: a new player comes; a line of
                 ' another event is left alone.
-                SendLines(port, CsLine(1, 6, 1006),
-                          CsLine(2, "Jörg", "Berg", "Jörg Berg", "DE", 1007, 0, 0, 0, "", ""),
+                main.mnuPlayers.PerformClick()
+                                SendLines(port, CsLine(2, "J" & ChrW(246) & "rg", "Berg", "J" & ChrW(246) & "rg Berg", "DE", MakeDigit2(7), 0, 0, 0, "", ""),
                           "CPHT" & vbTab & "XXXX" & vbTab & "50" & vbTab & "other event",
                           CsLine(50, "Test message from table 4"))
                 RunUntil(Function() fNM.TextBox10.Text.StartsWith("Test message from table 4"), "the chat line")
-                Assert.Equal(1, Players(6).Enrolled)
-                Assert.Equal(0, PreRegistered(1))
-                Assert.Equal(7, asp(1))
-                Assert.Equal("Jörg Berg", Players(7).FullName)
-                Assert.Equal(1007, Players(7).Sanct)
+                Assert.Equal(7, asp(nx))
+                Assert.Equal("J" & ChrW(246) & "rg Berg", Players(7).FullName)
+                Assert.Equal(MakeDigit2(7), Players(7).Sanct)
+                Dim names As New List(Of String)
+                F2.AxMSFlexGrid1.Col = 0
+                For r As Integer = 1 To F2.AxMSFlexGrid1.Rows - 1
+                    F2.AxMSFlexGrid1.Row = r
+                    names.Add(F2.AxMSFlexGrid1.Text)
+                Next
+                Assert.Contains(Players(7).FullName, names)
                 Assert.DoesNotContain("other event", fNM.TextBox10.Text)
+                F2.Button2.PerformClick()
 
                 ' Round 1, paired on the server.
                 main.mnuPair.PerformClick()
                 Application.DoEvents()
+                Assert.True(fSwissP IsNot Nothing, String.Join(" | ", run.Dialogs))
                 fSwissP.Button1.PerformClick()
                 Application.DoEvents()
-                Assert.Equal(1, FO(1).program)
-                Dim a As Integer = Matches(1, 1, 1).a
-                Dim b As Integer = Matches(1, 1, 1).b
-                Dim c As Integer = Matches(1, 2, 1).a
+                Assert.Equal(1, FO(nx).program)
+                Dim a As Integer = Matches(nx, 1, 1).a
+                Dim b As Integer = Matches(nx, 1, 1).b
+                Dim c As Integer = Matches(nx, 2, 1).a
                 SendLines(port, CsLine(4, 1, a, b, 2, 1, 0, 3, 0), CsLine(5, 1, c, Players(c).Sanct),
                           CsLine(7, b, 2, 0, 1, 5, "Slow play", 12345, "Judge Dredd", "a comment, with a comma"))
                 RunUntil(Function() UBound(Warning) > 0 AndAlso Warning(1).PlayerNo = b, "the lines to be applied")
-                Assert.Equal(2, Matches(1, 1, 1).da)
-                Assert.Equal(1, Matches(1, 1, 1).db)
-                Assert.Equal(3, Oppon(1, a, 1).points)
+                Assert.Equal(2, Matches(nx, 1, 1).da)
+                Assert.Equal(1, Matches(nx, 1, 1).db)
+                Assert.Equal(3, Oppon(nx, a, 1).points)
                 Assert.Equal(1, Players(c).Drop)
                 Assert.Equal(1, Players(c).Status)
-                Assert.Equal("Slow play", Warning(1).Infraction)
                 Assert.Equal("a comment, with a comma", Warning(1).Comment)
+                Assert.Contains("Slow play", File.ReadAllText(filewarn(nx)))
 
                 ' The server stops: it leaves the shared folder and takes no more connections.
                 fNM.Button3.PerformClick()
@@ -178,37 +214,56 @@ Public Class ClientServerTests
     End Sub
 
     ''' <summary>
-    ''' The program as a client, the test as its server: a player entered and a chat line are sent;
-    ''' while the server is away the client is offline and keeps its line, and sends it once it is
-    ''' back online; it logs off; a line still waiting when the program ends is kept for its next start.
+    ''' The program as a client with no event open, the test as its server: the client takes the
+    ''' event from the shared folder (its code asked for), sends a player entered and a chat line;
+    ''' while the server is away it is offline and keeps its line, and sends it once back online; it
+    ''' logs off; a line still waiting when the program ends is kept for its next start.
     ''' </summary>
     <Fact>
-    Public Sub ClientSendsItsLinesAndKeepsThemWhileTheServerIsAway()
+    Public Sub ClientJoinsSendsItsLinesAndKeepsThemWhileTheServerIsAway()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
-            UserConfig.ClientServer = True
-            Dim folder As String = Path.Combine(Environment.CurrentDirectory, "shared")
-            Directory.CreateDirectory(folder)
             Dim port As Integer = FreePort()
             Dim server As New TcpListener(IPAddress.Loopback, port)
+            Dim answer As New Timer With {.Interval = 50}
             Try
-                NewEvent(6)
-                ' The server's side: its mark in the shared folder and its listener.
-                File.WriteAllText(folder & "\ActiveServer.txt", "TEST Test event" & vbCrLf)
+                Dim main As Daddy = StartWithEvent(run, 6)
+                Dim ident As String = FO(nx).ident
+                ' The server's side: the event's files and its mark in the shared folder, its
+                ' listener; the client keeps its events in a folder of its own.
+                Dim folder As String = Path.Combine(Environment.CurrentDirectory, "shared")
+                Directory.CreateDirectory(folder)
+                For Each f As String In Directory.GetFiles(Environment.CurrentDirectory, ident & "3*.dat")
+                    File.Copy(f, folder & "\" & Path.GetFileName(f))
+                Next
+                File.WriteAllText(folder & "\ActiveServer.txt", ident & " Test event" & vbCrLf)
                 server.Start()
+                main.mnuClose.PerformClick()
+                Assert.Equal(0, nx)
+                swissdir = Directory.CreateDirectory("client").FullName & Path.DirectorySeparatorChar
+
+                ' The client asks for the event's code.
+                AddHandler answer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms
+                                                If f.GetType() Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then
+                                                    f.Controls.OfType(Of TextBox)().First().Text = ident.ToLower
+                                                    CType(f.AcceptButton, Button).PerformClick()
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End Sub
+                answer.Start()
                 main.mnuCS.PerformClick()
                 StartClient(folder, port)
+                answer.Stop()
                 Assert.True(swClient, String.Join(" | ", run.Dialogs))
+                Assert.Equal(ident, FO(nx).ident)
+                Assert.Equal(6, asp(nx))
+                Assert.True(File.Exists(swissdir & ident & "302.dat"))
 
                 ' A new player entered on the client.
                 main.mnuPlayers.PerformClick()
-                F2.RadioButton4.Checked = True
-                F2.TextBox1.Text = "7"
-                F2.TextBox2.Text = "Anna"
-                F2.TextBox10.Text = "Nilsson"
-                F2.TextBox3.Text = "1"
-                F2.Button1.PerformClick()
-                Assert.Equal(CsLine(2, "Anna", "Nilsson", "Anna Nilsson", "", 1, 0, 0, 0, "", ""), ReceiveLine(server))
+                EnterPlayer(MakeDigit2(7), "Anna", "Nilsson")
+                Assert.Equal(CsLine(2, "Anna", "Nilsson", "Anna Nilsson", Players(7).CountryCode, MakeDigit2(7), 0, 0, 0, Players(7).ScCode, ""), ReceiveLine(server))
                 RunUntil(Function() main.ClientTrans.Items.Count = 0, "the sent line to leave the queue")
                 F2.Button2.PerformClick()
 
@@ -224,12 +279,12 @@ Public Class ClientServerTests
                 fNM.Button14.PerformClick()
                 RunUntil(Function() ClientOfflineMode, "offline mode")
                 Assert.Equal(1, main.ClientTrans.Items.Count)
-                Assert.Equal(Color.Coral, fNM.Label1.BackColor)
+                Assert.Equal(Drawing.Color.Coral, fNM.Label1.BackColor)
 
                 ' It comes back: online again, the line goes.
                 server = New TcpListener(IPAddress.Loopback, port)
                 server.Start()
-                File.WriteAllText(folder & "\ActiveServer.txt", "TEST Test event" & vbCrLf)
+                File.WriteAllText(folder & "\ActiveServer.txt", ident & " Test event" & vbCrLf)
                 fNM.Button13.PerformClick()
                 Assert.False(ClientOfflineMode)
                 Assert.Equal(chat, ReceiveLine(server))
@@ -248,6 +303,7 @@ Public Class ClientServerTests
                 main.Close()
                 Assert.Equal("""" & chat & """", File.ReadAllText(fileClientTrans).Trim)
             Finally
+                answer.Dispose()
                 server.Stop()
                 CleanUp()
             End Try
