@@ -16,7 +16,12 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
         Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
-            Dim area As Rectangle = e.MarginBounds
+            ' Mono's printer places and sizes text in points whatever the page unit, so the page
+            ' is laid out in points (the margins' hundredths of an inch times 0.72).
+            Dim unit As GraphicsUnit = e.Graphics.PageUnit
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            Dim m As Rectangle = e.MarginBounds
+            Dim area As New RectangleF(m.Left * 0.72F, m.Top * 0.72F, m.Width * 0.72F, m.Height * 0.72F)
             Dim y As Single = area.Top
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
@@ -53,6 +58,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     End If
                 Loop
             End Using
+            e.Graphics.PageUnit = unit
             SelectionStart = selStart
             SelectionLength = selLength
             Return Math.Min(pos, charTo)
