@@ -17,7 +17,10 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
             Dim s As String = Text
             If charTo > s.Length Then charTo = s.Length
             ' Mono's printer places and sizes text in points whatever the page unit, so the page
-            ' is laid out in points (the margins' hundredths of an inch times 0.72).
+            ' is laid out in points (the margins' hundredths of an inch times 0.72). It spaces the
+            ' characters of a string out wider than it measures them, though, so the lines are
+            ' measured on a screen bitmap (in pixels, 96 to the inch: 0.75 points each) and drawn a
+            ' character at a time where the bitmap puts it.
             Dim unit As GraphicsUnit = e.Graphics.PageUnit
             e.Graphics.PageUnit = GraphicsUnit.Point
             Dim m As Rectangle = e.MarginBounds
@@ -26,9 +29,10 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
             Dim pos As Integer = charFrom
             Dim selStart As Integer = SelectionStart
             Dim selLength As Integer = SelectionLength
-            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor)
+            Using fmt As New StringFormat(), brush As New SolidBrush(ForeColor), bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp), glyph As New StringFormat(StringFormat.GenericTypographic)
                 ' Only whole lines, so the characters counted as fitted are the ones drawn.
                 fmt.FormatFlags = StringFormatFlags.LineLimit
+                glyph.FormatFlags = glyph.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
                 Do While pos < charTo
                     Dim paraEnd As Integer = s.IndexOf(ControlChars.Lf, pos)
                     If paraEnd < 0 OrElse paraEnd > charTo Then paraEnd = charTo
@@ -40,11 +44,15 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     Dim fitted As Integer = line.Length
                     If line.Length > 0 Then
                         ' One line's height (with room to spare, less than two) takes one line.
-                        Dim box As New RectangleF(area.Left, y, area.Width, h * 1.5F)
+                        Dim box As New SizeF(area.Width / 0.75F, h * 1.5F / 0.75F)
                         Dim filled As Integer
-                        e.Graphics.MeasureString(line, lineFont, box.Size, fmt, fitted, filled)
+                        g.MeasureString(line, lineFont, box, fmt, fitted, filled)
                         If fitted < 1 Then fitted = 1
-                        e.Graphics.DrawString(line.Substring(0, fitted), lineFont, brush, box, fmt)
+                        For i As Integer = 0 To fitted - 1
+                            If Not Char.IsWhiteSpace(line(i)) Then
+                                e.Graphics.DrawString(line(i), lineFont, brush, area.Left + g.MeasureString(line.Substring(0, i), lineFont, PointF.Empty, glyph).Width * 0.75F, y, glyph)
+                            End If
+                        Next
                     End If
                     y += h
                     If fitted >= line.Length Then
