@@ -65,6 +65,7 @@ Public Class ClientServerTests
     Private Shared Sub CleanUp()
         If fNM IsNot Nothing AndAlso Not fNM.IsDisposed Then fNM.Button3.PerformClick() : fNM.Close()
         swClientServer = False : swServer = False : swClient = False : ClientOfflineMode = False
+        If nx > 0 Then ResetEverything()
         nx = 0 : nTourns = 0 : strTourns(1) = ""
     End Sub
 
