@@ -38,9 +38,6 @@ Public Class ClientServerTests
         fCreate.CheckBox1.Checked = True
         fCreate.Button1.PerformClick()
         Application.DoEvents()
-        ' Swiss rounds only: the game's elimination options are not this event's.
-        FO(nx).Selim = False : FO(nx).DoubleElim = False
-        SaveFO()
         main.mnuPlayers.PerformClick()
         For i As Integer = 1 To n
             EnterPlayer(MakeDigit2(i), "First" & i, "Last" & i)
