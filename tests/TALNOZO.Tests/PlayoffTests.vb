@@ -142,6 +142,41 @@ Public Class PlayoffTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Draft seating of the top 8, from the playoff window and from View > Playoff Brackets: seat n
+    ''' holds seed n; the playoff window closes its seating when it is left.
+    ''' </summary>
+    <Fact>
+    Public Sub SeatsThePlayoffsTopEightAtTheDraftTableInStandingsOrder()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(8)
+            For r As Integer = 1 To 2
+                H1.mnuPair.PerformClick()
+                fSwissP.Button1.PerformClick()
+                EnterAll(r)
+            Next
+            Answering(run, Sub() H1.mnuPlayoffPairing.PerformClick(), {}, "Yes")
+            fPlayoff.Button6.PerformClick()
+            fPlayoff.Button12.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(fPlayoff.Left + fPlayoff.Width, fDraftSeating.Left)
+            Dim seats() As Label = {fDraftSeating.Label2, fDraftSeating.Label3, fDraftSeating.Label4, fDraftSeating.Label5,
+                                    fDraftSeating.Label6, fDraftSeating.Label7, fDraftSeating.Label8, fDraftSeating.Label9}
+            For n As Integer = 1 To 8
+                Assert.Equal(n & ". " & Players(CInt(SMA(1, n, 3))).FullName, seats(n - 1).Text)
+            Next
+            Assert.Equal(langL(210, 1), fDraftSeating.Label1.Text)
+            fPlayoff.Button4.PerformClick()
+            Application.DoEvents()
+            Assert.Null(fDraftSeating)
+            H1.mnuBrackets.PerformClick()
+            fPlayoff1.Command5.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(Players(CInt(SMA(1, 1, 3))).FullName, Mid(fDraftSeating.Label2.Text, 4))
+        End Using
+    End Sub
+
     ''' <summary>Perform > Pairing of a single elimination event, round by round to its winner.</summary>
     <Theory>
     <InlineData(8, 3, 0)>
