@@ -848,7 +848,7 @@ INSERT INTO Dialogs VALUES (1125, 'Close the server anyway?');
 INSERT INTO Dialogs VALUES (1126, 'Log off from the server?');
 INSERT INTO Dialogs VALUES (1127, 'Shared Server Network Folder:');
 INSERT INTO Dialogs VALUES (1128, 'Not connected.');
-INSERT INTO Dialogs VALUES (1129, 'Change to offline mode');
+INSERT INTO Dialogs VALUES (1129, 'Offline mode');
 INSERT INTO Dialogs VALUES (1130, 'Please close all but one tournament first.');
 INSERT INTO Dialogs VALUES (1132, 'The file has been saved: ');
 INSERT INTO Dialogs VALUES (1133, 'Make the report file and save it on this computer');
@@ -1025,7 +1025,7 @@ INSERT INTO Dialogs VALUES (1485, 'All results of this team for the current roun
 INSERT INTO Dialogs VALUES (1488, 'Please enter a folder.');
 INSERT INTO Dialogs VALUES (1494, ' answers.');
 INSERT INTO Dialogs VALUES (1495, ' does not answer.');
-INSERT INTO Dialogs VALUES (1500, 'Change to online mode');
+INSERT INTO Dialogs VALUES (1500, 'Online mode');
 INSERT INTO Dialogs VALUES (1502, 'Please enter the sanctioning number first.');
 INSERT INTO Dialogs VALUES (1504, 'No player database');
 INSERT INTO Dialogs VALUES (1506, 'The age group has changed. Save the change?');

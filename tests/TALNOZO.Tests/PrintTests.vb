@@ -488,7 +488,8 @@ Public Class PrintTests
                 grid.Col = 3
                 Assert.Equal(If(Oppon(nx, 4, 1).opponent = ByeNb, grid.Text, Players(Oppon(nx, 4, 1).opponent).FullName), grid.Text)
                 grid.Col = 6
-                Assert.StartsWith(Oppon(nx, 4, 1).points & "-", grid.Text)
+                ' Round 1 is paired at random: a bye shows its points alone.
+                Assert.StartsWith(Oppon(nx, 4, 1).points & If(Oppon(nx, 4, 1).opponent = ByeNb, "", "-"), grid.Text)
             End Using
         End Using
     End Sub
