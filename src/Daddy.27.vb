@@ -16,6 +16,9 @@ Partial Public Class Daddy
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' The grid's own settings (its OcxState) are not here. This work grid has no fixed row or
+        ' column: the tournaments window sorts it from row 0 (frmTournaments.GridSort).
+        AxMSFlexGrid1.FixedRows = 0 : AxMSFlexGrid1.FixedCols = 0
     End Sub
 
     ''' <summary>
