@@ -7,7 +7,7 @@ Partial Public Class frmSeatAll
     Private prl1, prl2 As String
     Private linie As String
     Private Prunder As Integer
-    Private lbox As ListBox
+    Private lbox As New ListBox
     Private Sub SeatAllHeader(ByVal pnr As Integer)
         With rbox
 

@@ -83,10 +83,10 @@ Partial Public Class frmSeatAll
     Private r As Integer
     Private lpp As Integer
 
-    Private dlgPS As PageSetupDialog
-    Private dlgFD As FontDialog
-    Private dlgPD As PrintDialog
-    Private dlgPV As PrintPreviewDialog
+    Private dlgPS As New PageSetupDialog
+    Private dlgFD As New FontDialog
+    Private dlgPD As New PrintDialog
+    Private dlgPV As New PrintPreviewDialog
 
 
     Private abort As Boolean

@@ -1,0 +1,110 @@
+Imports System.Reflection
+
+''' <summary>Seat All Players and Fixed Seating (issue 9), from the program's start.</summary>
+Public Class SeatingTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nx = 0
+        strTourns(1) = Nothing
+    End Sub
+
+    ''' <summary>Event slot 1: a constructed event of n players.</summary>
+    Private Shared Sub NewEvent(ByVal n As Integer)
+        Dim g As Integer = 1
+        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
+            g += 1
+        Loop
+        nx = 1
+        strTourns(1) = "TEST"
+        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+        first()
+        Gfmtix = g
+        FO(1) = New EventData With {.ident = "TEST", .event_name = "Seat All test", .format = Games(g).format, .ar = 5,
+            .RT = 1, .pc = True, .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
+        asp(1) = n
+        For i As Integer = 1 To n
+            Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
+                                          .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
+        Next
+        menu_management()
+    End Sub
+
+    ''' <summary>
+    ''' Runs action answering its message boxes with the buttons named, in turn (then the default
+    ''' answer), and the printing's dialogs with OK; the message texts go to run.Dialogs.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
+        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
+        Dim q As New Queue(Of String)(buttons)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text IsNot Nothing Then
+                                       run.Dialogs.Add(CStr(text.GetValue(f)))
+                                       Dim want As String = If(q.Count > 0, q.Dequeue(), "")
+                                       Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
+                                       Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
+                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                                   ElseIf f.GetType().Assembly Is GetType(Form).Assembly AndAlso f.AcceptButton IsNot Nothing Then
+                                       CType(f.AcceptButton, Button).PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        own.Stop()
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+            own.Start()
+        End Try
+    End Sub
+
+    ''' <summary>The text of a printed PDF file (pdftotext).</summary>
+    Private Shared Function PdfText(ByVal f As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & f & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim s As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' Perform > Seat All Players: Seat puts the 8 players at tables 1-4, each once; Print by
+    ''' Table prints the list through the page setup, font and print dialogs.
+    ''' </summary>
+    <Fact>
+    Public Sub SeatsAllPlayersAndPrintsTheList()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(8)
+            H1.mnuSAP.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fSeatAll)
+            fSeatAll.Button1.PerformClick()
+            Dim g As AxMSFlexGridLib.AxMSFlexGrid = fSeatAll.AxMSFlexGrid1
+            Dim seen As New List(Of Integer)
+            For r As Integer = 1 To 4
+                g.Row = r
+                g.Col = 0
+                Assert.Equal(r.ToString, g.Text)
+                For Each c As Integer In {1, 4}
+                    g.Col = c
+                    seen.Add(CInt(g.Text))
+                Next
+            Next
+            Assert.Equal(Enumerable.Range(1, 8), seen.OrderBy(Function(p) p))
+            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+            Dim start As Date = Date.Now.AddSeconds(-1)
+            Answering(run, Sub() fSeatAll.Button3.PerformClick(), "OK")
+            Assert.Equal({langL(160, 1)}, run.Dialogs)
+            Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(8).FullName))
+            For waited As Integer = 0 To 120
+                If printed() Then Exit For
+                Threading.Thread.Sleep(250)
+            Next
+            Assert.True(printed())
+        End Using
+    End Sub
+End Class
