@@ -141,7 +141,7 @@ Public Class frmFixedSeating
                         If som > .Rows - 1 Then .Rows += 1
                     End If
                 Next
-                .Rows = som - 1
+                .Rows = som
                 ' Selecting column 1 across all rows makes the sort that follows use the names.
                 .Row = 0 : .Col = 1 : .RowSel = .Rows - 1 : .ColSel = 1
                 ' Sort value 5 is a case-insensitive ascending string sort.
@@ -158,7 +158,7 @@ Public Class frmFixedSeating
                         If som > .Rows - 1 Then .Rows += 1
                     End If
                 Next
-                .Rows = som - 1
+                .Rows = som
                 .Row = 0 : .Col = 1 : .RowSel = .Rows - 1 : .ColSel = 1
                 .Sort = 5 'nach TeamNames sortieren
             End If

@@ -27,6 +27,7 @@ Public Class SeatingTests
             Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
                                           .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
         Next
+        Count_Players()
         menu_management()
     End Sub
 
@@ -105,6 +106,61 @@ Public Class SeatingTests
                 Threading.Thread.Sleep(250)
             Next
             Assert.True(printed())
+        End Using
+    End Sub
+
+    ''' <summary>The mouse over grid row r, then a double click there.</summary>
+    Private Shared Sub DoubleClickRow(ByVal g As AxMSFlexGridLib.AxMSFlexGrid, ByVal r As Integer)
+        Dim f As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim y As Integer = 0
+        Do
+            g.GetType().GetMethod("OnMouseMove", f).Invoke(g, {New MouseEventArgs(MouseButtons.None, 0, 5, y, 0)})
+            If g.MouseRow = r Then Exit Do
+            y += 2
+            Assert.True(y < g.Height)
+        Loop
+        g.GetType().GetMethod("OnDoubleClick", f).Invoke(g, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The grid row whose column 3 holds number n, or -1.</summary>
+    Private Shared Function RowOf(ByVal g As AxMSFlexGridLib.AxMSFlexGrid, ByVal n As Integer) As Integer
+        For r As Integer = 0 To g.Rows - 1
+            g.Row = r
+            g.Col = 3
+            If Val(g.Text) = n Then Return r
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Edit > Fixed Seating: every player without a seat is in the search list; player 3 given
+    ''' seat 2 moves to the list of fixed seats, and the seat is kept when the window is opened
+    ''' again.
+    ''' </summary>
+    <Fact>
+    Public Sub GivesAPlayerAFixedSeat()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(8)
+            H1.mnuFixedSeating.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fFixedSeating)
+            Dim g2 As AxMSFlexGridLib.AxMSFlexGrid = fFixedSeating.AxMSFlexGrid2
+            Assert.True(Enumerable.Range(1, 8).All(Function(p) RowOf(g2, p) >= 0))
+            DoubleClickRow(g2, RowOf(g2, 3))
+            fFixedSeating.TextBox2.Text = "2"
+            fFixedSeating.Button4.PerformClick()
+            Assert.Equal(2, Players(3).FixedSeat)
+            Assert.True(FO(1).FixedSeats)
+            Assert.Equal(-1, RowOf(g2, 3))
+            fFixedSeating.Close()
+            H1.mnuFixedSeating.PerformClick()
+            Application.DoEvents()
+            Dim g1 As AxMSFlexGridLib.AxMSFlexGrid = fFixedSeating.AxMSFlexGrid1
+            g1.Row = RowOf(g1, 3)
+            g1.Col = 0
+            Assert.Equal("2", g1.Text)
+            fFixedSeating.Close()
         End Using
     End Sub
 End Class
