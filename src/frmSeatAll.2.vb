@@ -550,7 +550,7 @@ Partial Public Class frmSeatAll
                 Call count_teams()
                 'determine variable size and create
                 If CheckBox5.CheckState = 0 Then
-                    .Rows = Taktive(nx) \ 2 * FO(nx).team_size + 1
+                    .Rows = (Taktive(nx) \ 2) * FO(nx).team_size + 1
                     If Taktive(nx) Mod 2 <> 0 Then .Rows = .Rows + FO(nx).team_size
                     If CheckBox4.CheckState = 1 Then .Rows = .Rows * 2
                 Else

@@ -9,8 +9,8 @@ Public Class SeatingTests
         strTourns(1) = Nothing
     End Sub
 
-    ''' <summary>Event slot 1: a constructed event of n players.</summary>
-    Private Shared Sub NewEvent(ByVal n As Integer)
+    ''' <summary>Event slot 1: a constructed event of n players, or of teams of three.</summary>
+    Private Shared Sub NewEvent(ByVal n As Integer, Optional ByVal teams As Boolean = False)
         Dim g As Integer = 1
         Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
             g += 1
@@ -27,6 +27,18 @@ Public Class SeatingTests
             Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
                                           .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
         Next
+        If teams Then
+            FO(1).Team = True
+            FO(1).team_size = 3
+            FO(1).teams = n \ 3
+            For t As Integer = 1 To FO(1).teams
+                Team(t) = New TeamData With {.id = t, .enrolled = 1, .TeamName = "Team " & t, .p1 = 3 * t - 2, .p2 = 3 * t - 1, .p3 = 3 * t}
+                For k As Integer = 1 To 3
+                    Players((t - 1) * 3 + k).Team = t
+                    Players((t - 1) * 3 + k).TeamSeed = k
+                Next
+            Next
+        End If
         Count_Players()
         menu_management()
     End Sub
@@ -161,6 +173,46 @@ Public Class SeatingTests
             g1.Col = 0
             Assert.Equal("2", g1.Text)
             fFixedSeating.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Perform > Seat All Teams: Seat puts the 4 teams of a team event at tables 1-2, each once;
+    ''' Print by Table prints the list of their players.
+    ''' </summary>
+    <Fact>
+    Public Sub SeatsAllTeamsAndPrintsTheList()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(12, True)
+            H1.mnuSAT.PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(fSeatAll)
+            fSeatAll.Button1.PerformClick()
+            ' A match takes three rows, one a member: the teams on rows 1 and 4.
+            Dim g As AxMSFlexGridLib.AxMSFlexGrid = fSeatAll.AxMSFlexGrid1
+            Assert.Equal(7, g.Rows)
+            Dim seen As New List(Of Integer)
+            For Each r As Integer In {1, 4}
+                g.Row = r
+                For Each c As Integer In {1, 5}
+                    g.Col = c
+                    seen.Add(CInt(g.Text))
+                Next
+            Next
+            Assert.Equal(Enumerable.Range(1, 4), seen.OrderBy(Function(t) t))
+            g.Row = 6
+            g.Col = 3
+            Assert.Equal(Players(Team(seen(1 * 2)).p3).FullName, g.Text)
+            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+            Dim start As Date = Date.Now.AddSeconds(-1)
+            Answering(run, Sub() fSeatAll.Button3.PerformClick(), "OK")
+            Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(12).FullName))
+            For waited As Integer = 0 To 120
+                If printed() Then Exit For
+                Threading.Thread.Sleep(250)
+            Next
+            Assert.True(printed())
         End Using
     End Sub
 End Class
