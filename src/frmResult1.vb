@@ -50,6 +50,8 @@ Public Class frmResult1
             TextBox2.Focus()
             Exit Sub
         End If
+        ' A client hands the result to the server as the line TimerTransHandle reads (type 4).
+        If swClientServer AndAlso swClient AndAlso Not FO(nx).Team Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "4", CStr(t), CStr(a), CStr(b), CStr(Matches(nx, t, r).da), CStr(Matches(nx, t, r).db), CStr(Matches(nx, t, r).dd), CStr(Oppon(nx, a, r).points), CStr(Oppon(nx, b, r).points)}, vbTab))
         Afslut_resultater()
         OpdatStatus()
         TextBox1.Text = "" : TextBox2.Text = "" : TextBox3.Text = "" : TextBox4.Text = ""
