@@ -44,7 +44,7 @@ Public Class PairingTests
     ''' Runs action answering its message boxes with the buttons named, in turn (the program run's
     ''' own answering, with the default button, is held meanwhile); their texts go to run.Dialogs.
     ''' </summary>
-    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
+    Friend Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
         Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
         Dim q As New Queue(Of String)(buttons)
         Dim t As New Timer With {.Interval = 50}

@@ -45,35 +45,6 @@ Public Class PodTests
         menu_management()
     End Sub
 
-    ''' <summary>
-    ''' Runs action answering its message boxes with the buttons named, in turn (then the default
-    ''' answer); their texts go to run.Dialogs.
-    ''' </summary>
-    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
-        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
-        Dim q As New Queue(Of String)(buttons)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                   If text Is Nothing Then Continue For
-                                   run.Dialogs.Add(CStr(text.GetValue(f)))
-                                   Dim want As String = If(q.Count > 0, q.Dequeue(), "")
-                                   Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
-                                   Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
-                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                               Next
-                           End Sub
-        own.Stop()
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-            own.Start()
-        End Try
-    End Sub
-
     Private Shared Function PodOf(ByVal p As Integer) As Integer
         For i As Integer = 1 To FO(1).pods
             For j As Integer = 2 To PodSize - 1
@@ -91,17 +62,17 @@ Public Class PodTests
             H1.mnuMakePods.PerformClick()
             Application.DoEvents()
             Assert.NotNull(fMakePods)
-            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
             Assert.Equal(2, FO(1).pods)
             For p As Integer = 1 To 20
                 Assert.NotEqual(0, PodOf(p))
             Next
-            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
             ' Perform > Pairing: round 1 inside the pods.
             H1.mnuPair.PerformClick()
             Application.DoEvents()
             Assert.NotNull(fPodPair)
-            Answering(run, Sub() fPodPair.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
             Assert.Equal(1, FO(1).program)
             For p As Integer = 1 To 20
                 Dim o As Integer = Oppon(1, p, 1).opponent
@@ -135,7 +106,7 @@ Public Class PodTests
                 fOrdTable.ListBox1.SelectedIndex = i
                 GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fOrdTable.ListBox1, {EventArgs.Empty})
             Next
-            Answering(run, Sub() fOrdTable.Button1.PerformClick(), "OK")
+            PairingTests.Answering(run, Sub() fOrdTable.Button1.PerformClick(), "OK")
             Assert.Contains(langL(403, 1), run.Dialogs)
             Assert.Equal(t3.a, Matches(1, 1, 1).a)
             Assert.Equal(t1.b, Matches(1, 3, 1).b)
@@ -183,7 +154,7 @@ Public Class PodTests
             NewEvent(20)
             H1.mnuMakePods.PerformClick()
             Application.DoEvents()
-            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
             Dim g As AxMSFlexGridLib.AxMSFlexGrid = fMakePods.AxMSFlexGrid1
             ' Row 1 holds the first player of pod 1, row 11 the first of pod 2.
             g.Row = 1 : g.Col = 5
@@ -199,7 +170,7 @@ Public Class PodTests
                 GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fMakePods.ListBox1, {EventArgs.Empty})
             Next
             Assert.Equal(0, fMakePods.ListBox1.Items.Count)
-            Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
             Assert.Equal(2, PodOf(a))
             Assert.Equal(1, PodOf(b))
             Assert.Equal(10, Pod(1, 1, 1))
@@ -210,7 +181,7 @@ Public Class PodTests
             Next
             H1.mnuMakePods.PerformClick()
             Application.DoEvents()
-            Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK")
             Assert.Contains(langL(837, 1), run.Dialogs)
         End Using
     End Sub
