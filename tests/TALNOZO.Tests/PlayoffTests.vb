@@ -36,7 +36,7 @@ Public Class PlayoffTests
     ''' texts given, in turn, and other dialogs with OK (the program run's own answering is held meanwhile); the message
     ''' texts go to run.Dialogs.
     ''' </summary>
-    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal inputs() As String, ByVal ParamArray buttons() As String)
+    Friend Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal inputs() As String, ByVal ParamArray buttons() As String)
         Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
         Dim q As New Queue(Of String)(buttons)
         Dim qi As New Queue(Of String)(inputs)

@@ -43,38 +43,6 @@ Public Class SeatingTests
         menu_management()
     End Sub
 
-    ''' <summary>
-    ''' Runs action answering its message boxes with the buttons named, in turn (then the default
-    ''' answer), and the printing's dialogs with OK; the message texts go to run.Dialogs.
-    ''' </summary>
-    Private Shared Sub Answering(ByVal run As ProgramRun, ByVal action As Action, ByVal ParamArray buttons() As String)
-        Dim own As Timer = CType(GetType(ProgramRun).GetField("_answer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(run), Timer)
-        Dim q As New Queue(Of String)(buttons)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                   If text IsNot Nothing Then
-                                       run.Dialogs.Add(CStr(text.GetValue(f)))
-                                       Dim want As String = If(q.Count > 0, q.Dequeue(), "")
-                                       Dim bs() As Button = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())
-                                       Dim b As Button = bs.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = want)
-                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                                   ElseIf f.GetType().Assembly Is GetType(Form).Assembly AndAlso f.AcceptButton IsNot Nothing Then
-                                       CType(f.AcceptButton, Button).PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        own.Stop()
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-            own.Start()
-        End Try
-    End Sub
-
     ''' <summary>The text of a printed PDF file (pdftotext).</summary>
     Private Shared Function PdfText(ByVal f As String) As String
         Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & f & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -110,7 +78,7 @@ Public Class SeatingTests
             Assert.Equal(Enumerable.Range(1, 8), seen.OrderBy(Function(p) p))
             Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim start As Date = Date.Now.AddSeconds(-1)
-            Answering(run, Sub() fSeatAll.Button3.PerformClick(), "OK")
+            PlayoffTests.Answering(run, Sub() fSeatAll.Button3.PerformClick(), {}, "OK")
             Assert.Equal({langL(160, 1)}, run.Dialogs)
             Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(8).FullName))
             For waited As Integer = 0 To 120
@@ -206,7 +174,7 @@ Public Class SeatingTests
             Assert.Equal(Players(Team(seen(1 * 2)).p3).FullName, g.Text)
             Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim start As Date = Date.Now.AddSeconds(-1)
-            Answering(run, Sub() fSeatAll.Button3.PerformClick(), "OK")
+            PlayoffTests.Answering(run, Sub() fSeatAll.Button3.PerformClick(), {}, "OK")
             Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(12).FullName))
             For waited As Integer = 0 To 120
                 If printed() Then Exit For
