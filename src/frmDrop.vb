@@ -4,8 +4,8 @@ Option Explicit On
 ''' <summary>
 ''' Drops of the round being played, as a result card gives them: a dropped player plays this round
 ''' and is not paired after it (Drop = program, Status = 1). Only a drop of this round can be taken
-''' back here; older ones are re-entered on the Players screen. A client sends each change to the
-''' server as the lines type 5 and 6 that it takes.
+''' back here; older ones are re-entered on the Players screen. A client has no drop window (Daddy's
+''' mnuDrops): it drops on the result card.
 ''' </summary>
 Public Class frmDrop
 
@@ -40,7 +40,6 @@ Public Class frmDrop
         If i = 0 Then System.Media.SystemSounds.Beep.Play() : Exit Sub
         Players(i).Drop = FO(nx).program
         Players(i).Status = 1
-        If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add("CPHT" & vbTab & FO(nx).ident & vbTab & "5" & vbTab & FO(nx).program & vbTab & i & vbTab & Players(i).Sanct)
         Saved()
     End Sub
 
@@ -49,7 +48,6 @@ Public Class frmDrop
         If i = 0 Then System.Media.SystemSounds.Beep.Play() : Exit Sub
         Players(i).Drop = 0
         Players(i).Status = 0
-        If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add("CPHT" & vbTab & FO(nx).ident & vbTab & "6" & vbTab & i & vbTab & Players(i).Sanct)
         Saved()
     End Sub
 

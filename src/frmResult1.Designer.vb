@@ -26,6 +26,8 @@ Partial Class frmResult1
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
     Friend WithEvents AxMSFlexGrid1 As AxMSFlexGridLib.AxMSFlexGrid
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label
@@ -42,6 +44,8 @@ Partial Class frmResult1
         Me.Button2 = New System.Windows.Forms.Button
         Me.Button3 = New System.Windows.Forms.Button
         Me.CheckBox7 = New System.Windows.Forms.CheckBox
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox
         Me.AxMSFlexGrid1 = New AxMSFlexGridLib.AxMSFlexGrid
         CType(Me.AxMSFlexGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -125,11 +129,27 @@ Partial Class frmResult1
         Me.Button1.Text = "&Enter"
         Me.Button1.UseVisualStyleBackColor = False
         '
+        'CheckBox1
+        '
+        Me.CheckBox1.Location = New System.Drawing.Point(72, 92)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(110, 24)
+        Me.CheckBox1.TabIndex = 8
+        Me.CheckBox1.Text = "A dr&ops"
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.Location = New System.Drawing.Point(188, 92)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Size = New System.Drawing.Size(110, 24)
+        Me.CheckBox2.TabIndex = 9
+        Me.CheckBox2.Text = "B d&rops"
+        '
         'AxMSFlexGrid1
         '
-        Me.AxMSFlexGrid1.Location = New System.Drawing.Point(8, 98)
+        Me.AxMSFlexGrid1.Location = New System.Drawing.Point(8, 122)
         Me.AxMSFlexGrid1.Name = "AxMSFlexGrid1"
-        Me.AxMSFlexGrid1.Size = New System.Drawing.Size(470, 260)
+        Me.AxMSFlexGrid1.Size = New System.Drawing.Size(470, 236)
         Me.AxMSFlexGrid1.TabStop = False
         '
         'CheckBox7
@@ -171,6 +191,8 @@ Partial Class frmResult1
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.TextBox4)
         Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.CheckBox2)
         Me.Controls.Add(Me.AxMSFlexGrid1)
         Me.Controls.Add(Me.CheckBox7)
         Me.Controls.Add(Me.Button3)

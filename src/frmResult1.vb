@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' Results entry for the current round: the table number, then the games won by each side and
-''' the drawn games (in a team event the boards); Enter stores the result, and entering a table
-''' again corrects it. The grid lists the tables still waiting for their result, which Print
+''' the drawn games (in a team event the boards), and in the Swiss rounds of an event of players
+''' who drops; Enter stores the result, and entering a table again corrects it. The grid lists the tables still waiting for their result, which Print
 ''' outstanding tables prints. Close (Button2, which other forms click before they change the
 ''' round) ends the entry: the round counters and files are brought up to date.
 ''' </summary>
@@ -52,12 +52,40 @@ Public Class frmResult1
         End If
         ' A client hands the result to the server as the line TimerTransHandle reads (type 4).
         If swClientServer AndAlso swClient AndAlso Not FO(nx).Team Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "4", CStr(t), CStr(a), CStr(b), CStr(Matches(nx, t, r).da), CStr(Matches(nx, t, r).db), CStr(Matches(nx, t, r).dd), CStr(Oppon(nx, a, r).points), CStr(Oppon(nx, b, r).points)}, vbTab))
+        If Drops() Then
+            Dropped(r, a, CheckBox1.Checked)
+            Dropped(r, b, CheckBox2.Checked)
+        End If
         Afslut_resultater()
         OpdatStatus()
         TextBox1.Text = "" : TextBox2.Text = "" : TextBox3.Text = "" : TextBox4.Text = ""
         FillTables()
         TextBox1.Focus()
         If open > 0 AndAlso OpenTables(r).Count = 0 Then MsgBox(langL(6, 1) & r, MsgBoxStyle.Information)
+    End Sub
+
+    ''' <summary>A player drops on his result card in the Swiss rounds of an event of players.</summary>
+    Private Function Drops() As Boolean
+        Return Not FO(nx).Team AndAlso FO(nx).program > FO(nx).kampf AndAlso EditRound() = FO(nx).program
+    End Function
+
+    ''' <summary>
+    ''' Player p drops after round r, or his drop of round r is taken back; a client sends it to the
+    ''' server as the line type 5 or 6 that it reads.
+    ''' </summary>
+    Private Sub Dropped(ByVal r As Integer, ByVal p As Integer, ByVal drop As Boolean)
+        If p < 1 OrElse p > asp(nx) Then Exit Sub
+        If drop AndAlso Players(p).Drop = 0 Then
+            Players(p).Drop = r : Players(p).Status = 1
+            If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "5", CStr(r), CStr(p), CStr(Players(p).Sanct)}, vbTab))
+        ElseIf Not drop AndAlso Players(p).Drop = r AndAlso Players(p).Status = 1 Then
+            Players(p).Drop = 0 : Players(p).Status = 0
+            If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "6", CStr(p), CStr(Players(p).Sanct)}, vbTab))
+        Else
+            Exit Sub
+        End If
+        SavePlayers()
+        Count_Players()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -80,9 +108,18 @@ Public Class frmResult1
         r = EditRound()
         t = CInt(Val(TextBox1.Text)) - sTable(nx, r)
         Label2.Text = ""
+        CheckBox1.Checked = False : CheckBox2.Checked = False
         If r > 0 AndAlso t >= 1 AndAlso t <= TableCount() AndAlso TableEntries(r, t, a, b) Then
             Label2.Text = "A: " & EntryName(a) & "  -  B: " & EntryName(b) & "   " & ResultText(r, t, True)
+            If Drops() Then
+                CheckBox1.Checked = Players(a).Status = 1 AndAlso Players(a).Drop = r
+                CheckBox2.Checked = b <= asp(nx) AndAlso Players(b).Status = 1 AndAlso Players(b).Drop = r
+            End If
         End If
+    End Sub
+
+    Private Sub frmResult1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        CheckBox1.Visible = Drops() : CheckBox2.Visible = Drops()
     End Sub
 
     Private Sub frmResult1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated

@@ -212,6 +212,52 @@ Public Class ClientServerTests
     End Sub
 
     ''' <summary>
+    ''' The program's event of n players, with round 1 paired when paired is set, goes to the shared
+    ''' folder of the test's server (started here); the program then joins it as a client with no
+    ''' event open, keeping its events in a folder of its own, and answers the event's code it asks.
+    ''' </summary>
+    Private Shared Function JoinAsClient(ByVal run As ProgramRun, ByVal n As Integer, ByVal paired As Boolean, ByVal server As TcpListener, ByVal port As Integer, ByRef folder As String) As Daddy
+        Dim main As Daddy = StartWithEvent(run, n)
+        If paired Then
+            main.mnuPair.PerformClick()
+            Application.DoEvents()
+            fSwissP.Button1.PerformClick()
+            Application.DoEvents()
+        End If
+        Dim ident As String = FO(nx).ident
+        folder = Path.Combine(Environment.CurrentDirectory, "shared")
+        Directory.CreateDirectory(folder)
+        For Each f As String In Directory.GetFiles(Environment.CurrentDirectory, ident & "3*.dat")
+            File.Copy(f, folder & "\" & Path.GetFileName(f))
+        Next
+        File.WriteAllText(folder & "\ActiveServer.txt", ident & " Test event" & vbCrLf)
+        server.Start()
+        main.mnuClose.PerformClick()
+        Assert.Equal(0, nx)
+        swissdir = Directory.CreateDirectory("client").FullName & Path.DirectorySeparatorChar
+        ' The client asks for the event's code.
+        Using answer As New Timer With {.Interval = 50}
+            AddHandler answer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms
+                                            If f.GetType() Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then
+                                                f.Controls.OfType(Of TextBox)().First().Text = ident.ToLower
+                                                CType(f.AcceptButton, Button).PerformClick()
+                                                Exit For
+                                            End If
+                                        Next
+                                    End Sub
+            answer.Start()
+            main.mnuCS.PerformClick()
+            StartClient(folder, port)
+        End Using
+        Assert.True(swClient, String.Join(" | ", run.Dialogs))
+        Assert.Equal(ident, FO(nx).ident)
+        Assert.Equal(n, asp(nx))
+        Assert.True(File.Exists(swissdir & ident & "302.dat"))
+        Return main
+    End Function
+
+    ''' <summary>
     ''' The program as a client with no event open, the test as its server: the client takes the
     ''' event from the shared folder (its code asked for), sends a player entered and a chat line;
     ''' while the server is away it is offline and keeps its line, and sends it once back online; it
@@ -222,41 +268,10 @@ Public Class ClientServerTests
         Using run As New ProgramRun()
             Dim port As Integer = FreePort()
             Dim server As New TcpListener(IPAddress.Loopback, port)
-            Dim answer As New Timer With {.Interval = 50}
             Try
-                Dim main As Daddy = StartWithEvent(run, 6)
+                Dim folder As String = Nothing
+                Dim main As Daddy = JoinAsClient(run, 6, False, server, port, folder)
                 Dim ident As String = FO(nx).ident
-                ' The server's side: the event's files and its mark in the shared folder, its
-                ' listener; the client keeps its events in a folder of its own.
-                Dim folder As String = Path.Combine(Environment.CurrentDirectory, "shared")
-                Directory.CreateDirectory(folder)
-                For Each f As String In Directory.GetFiles(Environment.CurrentDirectory, ident & "3*.dat")
-                    File.Copy(f, folder & "\" & Path.GetFileName(f))
-                Next
-                File.WriteAllText(folder & "\ActiveServer.txt", ident & " Test event" & vbCrLf)
-                server.Start()
-                main.mnuClose.PerformClick()
-                Assert.Equal(0, nx)
-                swissdir = Directory.CreateDirectory("client").FullName & Path.DirectorySeparatorChar
-
-                ' The client asks for the event's code.
-                AddHandler answer.Tick, Sub()
-                                            For Each f As Form In Application.OpenForms
-                                                If f.GetType() Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then
-                                                    f.Controls.OfType(Of TextBox)().First().Text = ident.ToLower
-                                                    CType(f.AcceptButton, Button).PerformClick()
-                                                    Exit For
-                                                End If
-                                            Next
-                                        End Sub
-                answer.Start()
-                main.mnuCS.PerformClick()
-                StartClient(folder, port)
-                answer.Stop()
-                Assert.True(swClient, String.Join(" | ", run.Dialogs))
-                Assert.Equal(ident, FO(nx).ident)
-                Assert.Equal(6, asp(nx))
-                Assert.True(File.Exists(swissdir & ident & "302.dat"))
 
                 ' A new player entered on the client.
                 main.mnuPlayers.PerformClick()
@@ -301,7 +316,60 @@ Public Class ClientServerTests
                 main.Close()
                 Assert.Equal("""" & chat & """", File.ReadAllText(fileClientTrans).Trim)
             Finally
-                answer.Dispose()
+                server.Stop()
+                CleanUp()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The program as a client in round 1, the test as its server: the client sends a result with a
+    ''' player's drop in the lines that the server applies (as ServerAppliesTheLinesOfAClientToItsEvent
+    ''' sends them), takes the drop back, and gives a penalty.
+    ''' </summary>
+    <Fact>
+    Public Sub ClientSendsResultsDropsAndPenalties()
+        Using run As New ProgramRun()
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Penalties.txt"), "C:\DCIReporterUser\Penalties.txt")
+            Dim port As Integer = FreePort()
+            Dim server As New TcpListener(IPAddress.Loopback, port)
+            Try
+                Dim folder As String = Nothing
+                Dim main As Daddy = JoinAsClient(run, 6, True, server, port, folder)
+                Assert.Equal(1, FO(nx).program)
+                Dim a As Integer = Matches(nx, 1, 1).a
+                Dim b As Integer = Matches(nx, 1, 1).b
+                main.mnuResults.PerformClick()
+                Application.DoEvents()
+                R1.TextBox1.Text = CStr(TableNo(1, 1))
+                R1.TextBox2.Text = "2" : R1.TextBox3.Text = "1" : R1.TextBox4.Text = "0"
+                R1.CheckBox2.Checked = True
+                R1.Button1.PerformClick()
+                Assert.Equal(1, Players(b).Drop)
+                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
+                Assert.Equal(CsLine(5, 1, b, Players(b).Sanct), ReceiveLine(server))
+
+                ' The table entered again shows the drop; cleared, the drop is taken back.
+                R1.TextBox1.Text = CStr(TableNo(1, 1))
+                Assert.True(R1.CheckBox2.Checked)
+                Assert.False(R1.CheckBox1.Checked)
+                R1.CheckBox2.Checked = False
+                R1.TextBox2.Text = "2" : R1.TextBox3.Text = "1" : R1.TextBox4.Text = "0"
+                R1.Button1.PerformClick()
+                Assert.Equal(0, Players(b).Status)
+                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
+                Assert.Equal(CsLine(6, b, Players(b).Sanct), ReceiveLine(server))
+                R1.Button2.PerformClick()
+
+                main.mnuPenalties.PerformClick()
+                Application.DoEvents()
+                fPenalties.TextBox1.Text = CStr(a)
+                fPenalties.ComboBox1.SelectedIndex = 1
+                fPenalties.TextBox4.Text = "late"
+                fPenalties.Button1.PerformClick()
+                Assert.Equal(CsLine(7, a, Warning(1).PenaltyCode, 0, 1, Warning(1).InfractionCode, "Slow play", 0, "", "late"), ReceiveLine(server))
+                RunUntil(Function() main.ClientTrans.Items.Count = 0, "the queue to empty")
+            Finally
                 server.Stop()
                 CleanUp()
             End Try
