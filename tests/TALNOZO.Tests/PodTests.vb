@@ -213,6 +213,24 @@ Public Class PodTests
             Assert.Equal(DraftOpposite(1, 1), CInt(M1.AxMSFlexGrid1.Text))
             Pick(H1.mnuTDSBP)
             Assert.Equal(12, M2.AxMSFlexGrid1.Rows - 1)
+            ' Print > Team Draft Seating by Table, and by Player through its preview's Print.
+            Dim start As Date = Date.Now.AddSeconds(-1)
+            PlayoffTests.Answering(run, Sub() Pick(H1.mnupTDSBT), {})
+            Assert.True(SeatingTests.PrintedSince(start, langL(172, 1) & "1", Players(12).FullName))
+            start = Date.Now
+            Dim preview As Type = GetType(Daddy).Assembly.GetType("System.Windows.Forms.PrintPreviewDialog")
+            Using t As New Timer With {.Interval = 50, .Enabled = True}
+                AddHandler t.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType() Is preview).ToList()
+                                           For Each b As String In {"PrintButton", "CloseButton"}
+                                               CType(preview.GetField(b, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button).PerformClick()
+                                           Next
+                                       Next
+                                   End Sub
+                PlayoffTests.Answering(run, Sub() Pick(H1.mnupTDSBP), {})
+            End Using
+            Assert.True(SeatingTests.PrintedSince(start, langL(172, 1) & "1", Players(12).FullName))
+            Assert.Empty(run.Dialogs)
         End Using
     End Sub
 End Class

@@ -51,6 +51,16 @@ Public Class SeatingTests
         Return s
     End Function
 
+    ''' <summary>Waits until a PDF printed since start (in $HOME/PDF) holds all these texts.</summary>
+    Friend Shared Function PrintedSince(ByVal start As Date, ByVal ParamArray texts() As String) As Boolean
+        Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        For waited As Integer = 0 To 120
+            If Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso texts.All(Function(t) PdfText(f).Contains(t))) Then Return True
+            Threading.Thread.Sleep(250)
+        Next
+        Return False
+    End Function
+
     ''' <summary>
     ''' Perform > Seat All Players: Seat puts the 8 players at tables 1-4, each once; Print by
     ''' Table prints the list through the page setup, font and print dialogs.
@@ -76,16 +86,10 @@ Public Class SeatingTests
                 Next
             Next
             Assert.Equal(Enumerable.Range(1, 8), seen.OrderBy(Function(p) p))
-            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim start As Date = Date.Now.AddSeconds(-1)
             PlayoffTests.Answering(run, Sub() fSeatAll.Button3.PerformClick(), {}, "OK")
             Assert.Equal({langL(160, 1)}, run.Dialogs)
-            Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(8).FullName))
-            For waited As Integer = 0 To 120
-                If printed() Then Exit For
-                Threading.Thread.Sleep(250)
-            Next
-            Assert.True(printed())
+            Assert.True(PrintedSince(start, FO(1).event_name, Players(8).FullName))
         End Using
     End Sub
 
@@ -172,15 +176,9 @@ Public Class SeatingTests
             g.Row = 6
             g.Col = 3
             Assert.Equal(Players(Team(seen(1 * 2)).p3).FullName, g.Text)
-            Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim start As Date = Date.Now.AddSeconds(-1)
             PlayoffTests.Answering(run, Sub() fSeatAll.Button3.PerformClick(), {}, "OK")
-            Dim printed As Func(Of Boolean) = Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso PdfText(f).Contains(FO(1).event_name) AndAlso PdfText(f).Contains(Players(12).FullName))
-            For waited As Integer = 0 To 120
-                If printed() Then Exit For
-                Threading.Thread.Sleep(250)
-            Next
-            Assert.True(printed())
+            Assert.True(PrintedSince(start, FO(1).event_name, Players(12).FullName))
         End Using
     End Sub
 End Class
