@@ -28,7 +28,7 @@ Public Class PodTests
         asp(1) = n
         For i As Integer = 1 To n
             Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = "First" & i, .LastName = "Last" & i,
-                                          .FullName = "Player " & Chr(64 + i), .Sanct = 1000 + i}
+                                          .FullName = "Player " & Chr(64 + i), .Sanct = MakeDigit2(1000 + i)}
         Next
         If teams Then
             FO(1).Team = True
@@ -81,6 +81,21 @@ Public Class PodTests
             Next
             Assert.Contains(langL(836, 1), run.Dialogs)
             Assert.NotNull(fPodPairingControl)
+            ' Pod Pairing Control: with the two players of table 1 taken out of the round, Re-Pair
+            ' pairs their pod anew, them among it.
+            Dim t0 As matchesLayout = Matches(1, 1, 1)
+            Matches(1, 1, 1) = Nothing
+            Oppon(1, t0.a, 1).opponent = ByeNb
+            Oppon(1, t0.b, 1).opponent = ByeNb
+            fPodPairingControl.TextBox1.Text = PodOf(t0.a).ToString
+            PairingTests.Answering(run, Sub() fPodPairingControl.Button1.PerformClick())
+            Assert.DoesNotContain(langL(1705, 1), run.Dialogs)
+            For p As Integer = 1 To 20
+                Dim o As Integer = Oppon(1, p, 1).opponent
+                Assert.Equal(p, Oppon(1, o, 1).opponent)
+                Assert.Equal(PodOf(p), PodOf(o))
+            Next
+            Assert.True(Enumerable.Range(1, 10).All(Function(k) Matches(1, k, 1).match = k))
             fPodPairingControl.Close()
             ' Perform > Ordered Pod Pairing: the two players of table 2, left unpaired as a pod
             ' pairing leaves them, are paired by hand at the free table.
@@ -126,6 +141,57 @@ Public Class PodTests
             Dim t As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox3, 2)
             Assert.Equal(Matches(1, t, 1).b, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 2))
             fSelect.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Perform > Pairing in pods: the odd pod of a 15-player draft (pods of 8 and 7) gives one of
+    ''' its players the bye. In a later round a pod whose players can meet no new opponent all
+    ''' round, not even shuffled, is left unpaired with its message, for Ordered Pod Pairing.
+    ''' </summary>
+    <Fact>
+    Public Sub GivesTheOddPodsByeAndLeavesAPodThatCannotPair()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(15)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick())
+            Dim byes As List(Of Integer) = Enumerable.Range(1, 15).Where(Function(p) Oppon(1, p, 1).opponent = ByeNb).ToList()
+            Assert.Single(byes)
+            Assert.Equal(7, Pod(1, PodOf(byes(0)), 1))
+            Assert.Equal(FO(1).pover, Oppon(1, byes(0), 1).points)
+            Assert.True(Enumerable.Range(1, 15).Except(byes).All(Function(p) PodOf(Oppon(1, p, 1).opponent) = PodOf(p)))
+            fPodPairingControl.Close()
+            ' Round 4 of two pods of four, 1-4 and 5-8: of 1-4, only 1 and 2 have not met, and
+            ' 5-8 can meet only as 5-8 and 6-7. Round, player, opponent, points of each.
+            ResetEverything()
+            NewEvent(8)
+            FO(1).pods = 2 : FO(1).program = 3 : FO(1).kampf = 3
+            Pod(1, 1, PodSize) = 1
+            For p As Integer = 1 To 8
+                Players(p).Pod = (p + 3) \ 4
+                Pod(1, Players(p).Pod, (p - 1) Mod 4 + 2) = p
+            Next
+            For Each m As Integer() In {({1, 1, 3, 3, 0}), ({1, 2, 4, 3, 0}), ({1, 5, 6, 0, 3}), ({1, 7, 8, 3, 0}),
+                                        ({2, 1, 4, 3, 0}), ({2, 2, 3, 3, 0}), ({2, 5, 7, 0, 3}), ({2, 6, 8, 3, 0}),
+                                        ({3, 3, 4, 3, 0}), ({3, 1, 5, 3, 0}), ({3, 2, 6, 0, 3}), ({3, 7, 8, 3, 0})}
+                Oppon(1, m(1), m(0)).opponent = m(2) : Oppon(1, m(1), m(0)).points = m(3)
+                Oppon(1, m(2), m(0)).opponent = m(1) : Oppon(1, m(2), m(0)).points = m(4)
+            Next
+            run.Dialogs.Clear()
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick(), "No")
+            Assert.Contains("4" & langL(812, 1), run.Dialogs)
+            Assert.Contains("1" & langL(1549, 1) & langL(1550, 1) & "1" & langL(1551, 1) & "4" & langL(1552, 1), run.Dialogs)
+            Assert.True(Enumerable.Range(1, 4).All(Function(p) Oppon(1, p, 4).opponent = ByeNb))
+            Assert.Equal({8, 7}, {Oppon(1, 5, 4).opponent, Oppon(1, 6, 4).opponent})
+            Assert.Equal(4, fOrdPodPair.ListBox1.Items.Count)
         End Using
     End Sub
 
@@ -175,6 +241,15 @@ Public Class PodTests
             Assert.Equal(1, PodOf(b))
             Assert.Equal(10, Pod(1, 1, 1))
             Assert.Equal(10, Pod(1, 2, 1))
+            ' Players > Drop Player: the dropped player leaves his pod.
+            H1.mnuPlayers.PerformClick()
+            Application.DoEvents()
+            F2.RadioButton2.PerformClick()
+            F2.TextBox1.Text = a.ToString
+            PairingTests.Answering(run, Sub() F2.Button1.PerformClick())
+            Assert.Equal(0, PodOf(a))
+            Assert.Equal(9, Pod(1, 2, 1))
+            F2.Close()
             ' Five active players are too few for a pod.
             For p As Integer = 6 To 20
                 Players(p).Drop = 1 : Players(p).Status = 1
