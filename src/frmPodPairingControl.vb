@@ -916,7 +916,7 @@ ReUse:
 		End If
 	End Sub
 
-	Private Sub AxMSFlexGrid1_MouseDownEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_MouseDownEvent)
+	Private Sub AxMSFlexGrid1_MouseDownEvent(ByVal sender As Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_MouseDownEvent) Handles AxMSFlexGrid1.MouseDownEvent
 		If e.button = 2 Then
 			On Error Resume Next
 			With AxMSFlexGrid1

@@ -96,6 +96,15 @@ Public Class PodTests
                 Assert.Equal(PodOf(p), PodOf(o))
             Next
             Assert.True(Enumerable.Range(1, 10).All(Function(k) Matches(1, k, 1).match = k))
+            ' A right click on a table hands its first player's name to the lookup (F12).
+            With fPodPairingControl.AxMSFlexGrid1
+                PressRow(fPodPairingControl.AxMSFlexGrid1, 1, MouseButtons.Right)
+                Assert.NotNull(F12)
+                .Row = 1 : .Col = 2
+                Assert.NotEqual("", .Text)
+                Assert.Equal(.Text, F12.TextBox1.Text)
+            End With
+            F12.Close()
             fPodPairingControl.Close()
             ' Perform > Ordered Pod Pairing: the two players of table 2, left unpaired as a pod
             ' pairing leaves them, are paired by hand at the free table.
