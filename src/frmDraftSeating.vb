@@ -7,10 +7,11 @@
 Public Class frmDraftSeating
 
     ''' <summary>Sets the form's title to the header of sepo.dat and the seat labels to the names.</summary>
-    Friend Shared Sub ShowSeats(ByVal f As Form, ByVal seats() As Label)
+    Private Sub frmDraftSeating_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim q, n As Integer
         Dim seat, id, name As String
-        f.Text = Replace(langL(1902, 1), "&", "") & " - " & FO(nx).event_name
+        Dim seats() As Label = {Label1, Label2, Label3, Label4, Label5, Label6, Label7, Label8, Label9}
+        Me.Text = Replace(langL(1902, 1), "&", "") & " - " & FO(nx).event_name
         q = FreeFile()
         FileOpen(q, swissdir & FO(nx).ident & "sepo.dat", OpenMode.Input)
         seats(0).Text = LineInput(q)
@@ -24,11 +25,7 @@ Public Class frmDraftSeating
         FileClose(q)
     End Sub
 
-    Private Sub frmDraftSeating_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ShowSeats(Me, New Label() {Label1, Label2, Label3, Label4, Label5, Label6, Label7, Label8, Label9})
-    End Sub
-
     Private Sub frmDraftSeating_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        fDraftSeating = Nothing
+        If Me Is fDraftSeating Then fDraftSeating = Nothing
     End Sub
 End Class
