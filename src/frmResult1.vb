@@ -51,7 +51,7 @@ Public Class frmResult1
             Exit Sub
         End If
         ' A client hands the result to the server as the line TimerTransHandle reads (type 4).
-        If swClientServer AndAlso swClient AndAlso Not FO(nx).Team Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "4", CStr(t), CStr(a), CStr(b), CStr(Matches(nx, t, r).da), CStr(Matches(nx, t, r).db), CStr(Matches(nx, t, r).dd), CStr(Oppon(nx, a, r).points), CStr(Oppon(nx, b, r).points)}, vbTab))
+        If Not FO(nx).Team Then Send(4, t, a, b, Matches(nx, t, r).da, Matches(nx, t, r).db, Matches(nx, t, r).dd, Oppon(nx, a, r).points, Oppon(nx, b, r).points)
         If Drops() Then
             Dropped(r, a, CheckBox1.Checked)
             Dropped(r, b, CheckBox2.Checked)
@@ -62,6 +62,11 @@ Public Class frmResult1
         FillTables()
         TextBox1.Focus()
         If open > 0 AndAlso OpenTables(r).Count = 0 Then MsgBox(langL(6, 1) & r, MsgBoxStyle.Information)
+    End Sub
+
+    ''' <summary>A client queues the line of the given fields for the server.</summary>
+    Private Sub Send(ByVal ParamArray fields() As Object)
+        If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add("CPHT" & vbTab & FO(nx).ident & vbTab & String.Join(vbTab, fields))
     End Sub
 
     ''' <summary>A player drops on his result card in the Swiss rounds of an event of players.</summary>
@@ -77,10 +82,10 @@ Public Class frmResult1
         If p < 1 OrElse p > asp(nx) Then Exit Sub
         If drop AndAlso Players(p).Drop = 0 Then
             Players(p).Drop = r : Players(p).Status = 1
-            If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "5", CStr(r), CStr(p), CStr(Players(p).Sanct)}, vbTab))
+            Send(5, r, p, Players(p).Sanct)
         ElseIf Not drop AndAlso Players(p).Drop = r AndAlso Players(p).Status = 1 Then
             Players(p).Drop = 0 : Players(p).Status = 0
-            If swClientServer AndAlso swClient Then H1.ClientTrans.Items.Add(Join(New String() {"CPHT", FO(nx).ident, "6", CStr(p), CStr(Players(p).Sanct)}, vbTab))
+            Send(6, p, Players(p).Sanct)
         Else
             Exit Sub
         End If
