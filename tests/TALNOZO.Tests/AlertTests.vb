@@ -71,7 +71,8 @@ Public Class AlertTests
         End With
     End Sub
 
-    Private Shared Function PdfText(ByVal file As String) As String
+    ''' <summary>The text of a printed PDF file (pdftotext).</summary>
+    Friend Shared Function PdfText(ByVal file As String) As String
         Dim info As New ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using p As Process = Process.Start(info)
             Dim text As String = p.StandardOutput.ReadToEnd()

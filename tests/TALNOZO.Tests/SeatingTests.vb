@@ -43,19 +43,11 @@ Public Class SeatingTests
         menu_management()
     End Sub
 
-    ''' <summary>The text of a printed PDF file (pdftotext).</summary>
-    Private Shared Function PdfText(ByVal f As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & f & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim s As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return s
-    End Function
-
     ''' <summary>Waits until a PDF printed since start (in $HOME/PDF) holds all these texts.</summary>
     Friend Shared Function PrintedSince(ByVal start As Date, ByVal ParamArray texts() As String) As Boolean
         Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         For waited As Integer = 0 To 120
-            If Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso texts.All(Function(t) PdfText(f).Contains(t))) Then Return True
+            If Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Any(Function(f) File.GetLastWriteTime(f) >= start AndAlso texts.All(Function(t) AlertTests.PdfText(f).Contains(t))) Then Return True
             Threading.Thread.Sleep(250)
         Next
         Return False
