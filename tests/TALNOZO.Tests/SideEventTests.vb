@@ -404,7 +404,8 @@ Public Class SideEventTests
             xml.Load(report)
             Assert.Equal(1, xml.SelectNodes("/eventupload/event").Count)
             Assert.Equal(8, xml.SelectNodes("//role[@cd='PL']/ref").Count)
-            Assert.Equal(winnerPin, xml.SelectSingleNode("//role[@cd='PL']/ref[@seq='1']/@person").Value)
+            ' Player 1, if he won, is player 20 since the correction.
+            Assert.Equal(If(winnerPin = Pin(1), Pin(20), winnerPin), xml.SelectSingleNode("//role[@cd='PL']/ref[@seq='1']/@person").Value)
             Assert.Equal({4, 2, 1}, xml.SelectNodes("//round").Cast(Of XmlNode)().Select(Function(r) r.ChildNodes.Count))
             Assert.Equal(Format(Now, "yyyy-MM-dd"), FOL.MadeUpload)
 
