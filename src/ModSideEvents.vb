@@ -1018,7 +1018,7 @@ PROC_ERR:
         rbox.Text = vbCrLf
         With rbox
             .Text += "Event Summary for 8-player Side Events during " & vbCrLf
-            .Text += FOL.hostevent & " " & FOL.tnavn & Now() & vbCrLf & vbCrLf
+            .Text += FOL.hostevent & " " & FOL.tnavn & " " & Now() & vbCrLf & vbCrLf
             .Text += "Tournaments:" & vbCrLf & vbCrLf
             .Text += " Completed              " & String.Format("{0,4}", winners.ToString) & vbCrLf
             .Text += " With fee               " & String.Format("{0,4}", withFee.ToString) & vbCrLf

@@ -11,7 +11,7 @@ Public Class frmCleanup
     Private Sub frmCleanup_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim f As Integer
         Dim v() As String
-        Me.Text = H2.Button1.Text
+        Me.Text = H2.Button1.Text.Replace("&", "")
         CheckedListBox1.Items.Clear()
         ' Each event is listed as its ident, date and name from the first line of its 301 file.
         For Each fn As String In IO.Directory.GetFiles(swissdir, "????301.dat")

@@ -11,7 +11,7 @@ Public Class frmDrop
 
     Private Sub frmDrop_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 10 : Me.Top = 10
-        Me.Text = Me.Text & " - " & langL(385, 1) & " " & FO(nx).program
+        Me.Text = Me.Text & " - " & langL(41, 1) & FO(nx).program
         FillLists()
     End Sub
 

@@ -132,7 +132,7 @@ Partial Public Class frmSideMain2
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(96, 23)
         Me.Label2.TabIndex = 7
-        Me.Label2.Text = "tournaments"
+        Me.Label2.Text = " tournaments"
         '
         'Label3
         '

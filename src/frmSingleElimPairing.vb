@@ -104,7 +104,7 @@ Public Class frmSingleElimPairing
     Private Sub frmSingleElimPairing_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If Goodbye Then Exit Sub
         Me.Text = menusL(67) & " - " & langL(41, 1) & (FO(nx).program + 1)
-        Label1.Text = If(FO(nx).Team, langL(951, 1), langL(694, 1)) & ": " & Enumerable.Range(1, EntryCount()).Count(Function(x) EntryActive(x))
+        Label1.Text = If(FO(nx).Team, langL(951, 1), langL(338, 1)) & ": " & Enumerable.Range(1, EntryCount()).Count(Function(x) EntryActive(x))
         Button1.Enabled = True
         Button1.Focus()
     End Sub
