@@ -321,9 +321,9 @@ Public Class frmSidePrizes
         PrizeLoad = True
         FyldList()
         ' FyldList has already shown its message for an empty list, so the form closes rather than
-        ' stay open empty.
+        ' stay open empty: after Show, which fails on a form closed inside its Load.
         If CheckedListBox1.Items.Count = 0 Then
-            Me.Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
             Exit Sub
         End If
         Me.Focus()

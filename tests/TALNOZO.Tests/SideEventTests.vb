@@ -212,6 +212,12 @@ Public Class SideEventTests
             Assert.Equal(If(langL(1044, 1), ""), If(run.Dialogs(before), ""))
             Assert.Equal(8, SEturn(1).players)
 
+            ' Prizes with no finished tournament end at the message.
+            main.mnuSEprizes.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(langL(1514, 1), run.Dialogs.Last())
+            Assert.Null(fsidePrizes)
+
             PlayTournament1(m)
             Assert.Equal(2, SEturn(1).status)
             Dim finalist As String = Cell(m.AxMSFlexGrid1, 19, 1)
