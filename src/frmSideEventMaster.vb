@@ -159,19 +159,13 @@ Public Class frmSideEventMaster
                     .Text = sec(ix, 1)
 
 
-                    ' FOL.nsekvens swaps columns 2 and 3. The headings and column widths in Load
-                    ' are swapped the same way.
-                    If FOL.nsekvens = 1 Then
-                        .Col = 2
-                        .Text = sec(ix, 2)
-                        .Col = 3
-                        .Text = sec(ix, 3)
-                    Else
-                        .Col = 2
-                        .Text = sec(ix, 3)
-                        .Col = 3
-                        .Text = sec(ix, 2)
-                    End If
+                    ' sec holds the names in the event's order (FOL.nsekvens), as Text2 and Text3
+                    ' of the side event window took them; the headings and column widths in Load
+                    ' follow the same order.
+                    .Col = 2
+                    .Text = sec(ix, 2)
+                    .Col = 3
+                    .Text = sec(ix, 3)
 
                     .Col = 4
                     .Text = sec(ix, 4)

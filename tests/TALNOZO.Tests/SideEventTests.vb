@@ -303,6 +303,8 @@ Public Class SideEventTests
             Assert.Equal("6", fSideComposite.ListView1.Items(1).SubItems(5).Text)
             main.mnuSEeventmaster.PerformClick()
             Assert.Equal(9, fEventMaster.AxMSFlexGrid1.Rows)
+            ' Each name under its heading (first name first, the default).
+            Assert.Equal({langL(979, 1), "First1", langL(980, 1), "Last1"}, {Cell(fEventMaster.AxMSFlexGrid1, 0, 2), Cell(fEventMaster.AxMSFlexGrid1, 1, 2), Cell(fEventMaster.AxMSFlexGrid1, 0, 3), Cell(fEventMaster.AxMSFlexGrid1, 1, 3)})
             main.mnuSEplayermaster.PerformClick()
             Assert.Null(fEventMaster)
             Assert.Equal(8, fPlayerMaster.ListView1.Items.Count)
