@@ -190,6 +190,11 @@ Partial Public Class Daddy
 													End If
 													FileClose(zer)
 												End If
+												If OpenTables(fnum1).Count = 0 Then
+													Afslut_resultater()
+													OpdatStatus()
+													MsgBox(langL(6, 1) & fnum1, MsgBoxStyle.Information)
+												End If
 											End If
 											If FO(nx).CellPhoneAlert = True OrElse FO(nx).CellEmailAlert = True Then
 												If FO(nx).Team = False Then

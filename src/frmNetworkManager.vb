@@ -1181,6 +1181,7 @@ ShowRadioButtons:
 
                 End If
 
+                LoadFO()
                 If FO(nx).program > 0 Then
 
                     If File.Exists(fileCSFolder & "\" & strTourns(nx) & "303.dat") = True Then
@@ -1221,7 +1222,6 @@ ShowRadioButtons:
                         PopulateRatings2()
                     End If
                 End If
-                LoadFO()
                 LoadPlayers()
                 If FO(nx).Draft = True Then LoadPods()
                 If FO(nx).program > 0 Then

@@ -50,12 +50,13 @@ Public Class frmResult1
             TextBox2.Focus()
             Exit Sub
         End If
-        ' A client hands the result to the server as the line TimerTransHandle reads (type 4).
-        If Not FO(nx).Team Then Send(4, t, a, b, Matches(nx, t, r).da, Matches(nx, t, r).db, Matches(nx, t, r).dd, Oppon(nx, a, r).points, Oppon(nx, b, r).points)
         If Drops() Then
             Dropped(r, a, CheckBox1.Checked)
             Dropped(r, b, CheckBox2.Checked)
         End If
+        ' A client hands the result to the server as the line TimerTransHandle reads (type 4),
+        ' after the drops: the last result of a round closes the round there.
+        If Not FO(nx).Team Then Send(4, t, a, b, Matches(nx, t, r).da, Matches(nx, t, r).db, Matches(nx, t, r).dd, Oppon(nx, a, r).points, Oppon(nx, b, r).points)
         Afslut_resultater()
         OpdatStatus()
         TextBox1.Text = "" : TextBox2.Text = "" : TextBox3.Text = "" : TextBox4.Text = ""

@@ -103,7 +103,8 @@ Public Class ClientServerTests
 
     ''' <summary>
     ''' The program as the server, the test as a client that sends lines as a client copy does: a
-    ''' new player and a chat line before round 1, then a result, a drop and a penalty.
+    ''' new player and a chat line before round 1, then a result, a drop, a penalty (shown with its
+    ''' name) and the round's last results, which complete the round.
     ''' </summary>
     <Fact>
     Public Sub ServerAppliesTheLinesOfAClientToItsEvent()
@@ -157,8 +158,12 @@ Public Class ClientServerTests
                 Dim b As Integer = Matches(nx, 1, 1).b
                 Dim c As Integer = Matches(nx, 2, 1).a
                 SendLines(port, CsLine(4, 1, a, b, 2, 1, 0, 3, 0), CsLine(5, 1, c, Players(c).Sanct),
-                          CsLine(7, b, 2, 0, 1, 5, "Slow play", 12345, "Judge Dredd", "a comment, with a comma"))
-                RunUntil(Function() UBound(Warning) > 0 AndAlso Warning(1).PlayerNo = b, "the lines to be applied")
+                          CsLine(7, b, 2, 0, 1, 5, "Slow play", 12345, "Judge Dredd", "a comment, with a comma"),
+                          CsLine(4, 2, c, Matches(nx, 2, 1).b, 2, 0, 0, 3, 0), CsLine(4, 3, Matches(nx, 3, 1).a, Matches(nx, 3, 1).b, 2, 0, 0, 3, 0))
+                RunUntil(Function() main.CStrans.Items.Count = 0 AndAlso Matches(nx, 3, 1).da = 2, "the lines to be applied")
+                ' The last result completes the round, as in Results Entry.
+                Assert.Equal(1, FO(nx).kampf)
+                Assert.Contains(langL(6, 1) & "1", run.Dialogs)
                 Assert.Equal(2, Matches(nx, 1, 1).da)
                 Assert.Equal(1, Matches(nx, 1, 1).db)
                 Assert.Equal(3, Oppon(nx, a, 1).points)
@@ -166,6 +171,8 @@ Public Class ClientServerTests
                 Assert.Equal(1, Players(c).Status)
                 Assert.Equal("a comment, with a comma", Warning(1).Comment)
                 Assert.Contains("Slow play", File.ReadAllText(filewarn(nx)))
+                main.mnuPenalties.PerformClick()
+                Assert.Equal("Game Loss", fPenalties.ListView1.Items(0).SubItems(4).Text)
 
                 ' The server stops: it leaves the shared folder and takes no more connections.
                 fNM.Button3.PerformClick()
@@ -323,9 +330,10 @@ Public Class ClientServerTests
     End Sub
 
     ''' <summary>
-    ''' The program as a client in round 1, the test as its server: the client sends a result with a
-    ''' player's drop in the lines that the server applies (as ServerAppliesTheLinesOfAClientToItsEvent
-    ''' sends them), takes the drop back, and gives a penalty.
+    ''' The program as a client in round 1, the test as its server: Refresh brings the round paired
+    ''' after the client joined; the client sends a player's drop and then the result in the lines
+    ''' that the server applies (as ServerAppliesTheLinesOfAClientToItsEvent sends them), takes the
+    ''' drop back, and gives a penalty.
     ''' </summary>
     <Fact>
     Public Sub ClientSendsResultsDropsAndPenalties()
@@ -336,8 +344,12 @@ Public Class ClientServerTests
             Try
                 Dim folder As String = Nothing
                 Dim main As Daddy = JoinAsClient(run, 6, True, server, port, folder)
-                Assert.Equal(1, FO(nx).program)
                 Dim a As Integer = Matches(nx, 1, 1).a
+                ' As a client that joined before the server paired: Refresh brings round 1.
+                DeleteCurrentPairings()
+                fNM.Button12.PerformClick()
+                Assert.Equal(1, FO(nx).program)
+                Assert.Equal(a, Matches(nx, 1, 1).a)
                 Dim b As Integer = Matches(nx, 1, 1).b
                 main.mnuResults.PerformClick()
                 Application.DoEvents()
@@ -346,8 +358,8 @@ Public Class ClientServerTests
                 R1.CheckBox2.Checked = True
                 R1.Button1.PerformClick()
                 Assert.Equal(1, Players(b).Drop)
-                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
                 Assert.Equal(CsLine(5, 1, b, Players(b).Sanct), ReceiveLine(server))
+                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
 
                 ' The table entered again shows the drop; cleared, the drop is taken back.
                 R1.TextBox1.Text = CStr(TableNo(1, 1))
@@ -357,8 +369,8 @@ Public Class ClientServerTests
                 R1.TextBox2.Text = "2" : R1.TextBox3.Text = "1" : R1.TextBox4.Text = "0"
                 R1.Button1.PerformClick()
                 Assert.Equal(0, Players(b).Status)
-                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
                 Assert.Equal(CsLine(6, b, Players(b).Sanct), ReceiveLine(server))
+                Assert.Equal(CsLine(4, 1, a, b, 2, 1, 0, 3, 0), ReceiveLine(server))
                 R1.Button2.PerformClick()
 
                 main.mnuPenalties.PerformClick()
