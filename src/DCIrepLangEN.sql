@@ -568,7 +568,7 @@ INSERT INTO Dialogs VALUES (614, 'Country');
 INSERT INTO Dialogs VALUES (615, 'Select &Tournament Folder');
 INSERT INTO Dialogs VALUES (616, 'Player                            Match  Points  Opponent                          Points');
 INSERT INTO Dialogs VALUES (619, 'The dropped teams have been removed.');
-INSERT INTO Dialogs VALUES (620, 'Status');
+INSERT INTO Dialogs VALUES (620, 'Tournaments');
 INSERT INTO Dialogs VALUES (624, 'Judge');
 INSERT INTO Dialogs VALUES (627, 'Team Number');
 INSERT INTO Dialogs VALUES (632, 'K-Value:');
