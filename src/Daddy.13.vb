@@ -431,6 +431,8 @@ Partial Public Class Daddy
             MsgBox(langL(46, 1), MsgBoxStyle.Information)
             Exit Sub
         End If
+        ' An event with clans groups its standings by clan, which by Clan numbers first.
+        If FO(nx).Clan Then mnuClan_Click(sender, e) : Exit Sub
         Provi = False
         mpswitch = 1
         SelRange = False

@@ -83,7 +83,8 @@ Module ModFiles
 
     ''' <summary>
     ''' Reads the players (302) into Players(1 to asp(nx)) and their penalties (317) into Warning(1
-    ''' to n) with one empty slot after them, then counts the players.
+    ''' to n) with one empty slot after them, the ratings file (327) into Ratings and the alert list
+    ''' (311) into AP, then counts the players.
     ''' </summary>
     Public Sub LoadPlayers()
         Dim n As Integer
@@ -101,6 +102,9 @@ Module ModFiles
             ReDim Preserve Warning(n + 1)
             Warning(n) = ReadRecord(Of penalty)(s)
         Next
+        ReDim Ratings(2)
+        If IO.File.Exists(fileRatings(nx)) Then frmNetworkManager.PopulateRatings2()
+        frmCellPhone.LoadAP()
         Count_Players()
     End Sub
 

@@ -1312,7 +1312,7 @@ ShowRadioButtons:
     ''' Reads the event's rating file (327, one player a line: number, Ratings Set 1 and Set 2 by
     ''' tabs, as frmImportRatings writes it) into Ratings 1 to n, two empty slots after them.
     ''' </summary>
-    Private Sub PopulateRatings2()
+    Friend Shared Sub PopulateRatings2()
         Dim n As Integer
         Dim v() As String
         Dim lines() As String = File.ReadAllLines(fileRatings(nx))

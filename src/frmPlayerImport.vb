@@ -25,7 +25,9 @@ Public Class frmPlayerImport
     ''' <summary>
     ''' One player a line, tab-separated: DCI number, first name, last name, then optionally the
     ''' country code and the byes. Lines without a number above 0 or without both names are
-    ''' skipped, and so is a number (other than 1) that a player of the event already has.
+    ''' skipped, and so is a number (other than 1) that a player of the event already has, that
+    ''' fails its check digit or that is the organizer's or head judge's, with the Players screen's
+    ''' messages.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim f, i, imported, skipped As Integer
@@ -39,6 +41,8 @@ Public Class frmPlayerImport
             If UBound(v) >= 2 Then pin = Val(v(0)) Else pin = 0
             If pin < 1 OrElse Len(v(1).Trim) = 0 OrElse Len(v(2).Trim) = 0 Then skipped += 1 : Continue Do
             If pin <> 1 AndAlso Players.Take(asp(nx) + 1).Any(Function(p) p.Sanct = pin AndAlso p.Status < 99) Then skipped += 1 : Continue Do
+            If pin <> 1 AndAlso Not ValidPin(pin) Then MsgBox(langL(1043, 1) & " " & pin, MsgBoxStyle.Exclamation) : skipped += 1 : Continue Do
+            If Not TjekOrganizers(pin) Then skipped += 1 : Continue Do
             i = asp(nx) + 1
             Players(i) = New person
             With Players(i)

@@ -106,9 +106,10 @@ Public Class AlertTests
             Register(4, "2065550005", "TMobile", "")
             Assert.Equal("2065551234", fCellPhone2.ListView1.Items(0).SubItems(4).Text)
             fCellPhone2.Close()
-            ' The list is kept in the event's alert file.
+            ' The list is kept in the event's alert file, which loading the event's players reads back.
+            SavePlayers()
             ReDim AP(UBound(AP))
-            frmCellPhone.LoadAP()
+            LoadPlayers()
             Assert.Equal(2065551234L, AP(1).phone)
             Assert.Equal("Verizon", AP(1).carrier)
             Assert.Equal("cy@example.org", AP(3).email)

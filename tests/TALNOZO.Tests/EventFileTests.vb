@@ -53,7 +53,7 @@ Public Class EventFileTests
     ''' <summary>
     ''' File > Open Tournament: activates the listed event with this ident.
     ''' </summary>
-    Private Shared Sub Open(ByVal main As Daddy, ByVal ident As String)
+    Friend Shared Sub Open(ByVal main As Daddy, ByVal ident As String)
         main.mnuTournament.PerformClick()
         Application.DoEvents()
         For Each it As ListViewItem In H2.ListView1.Items

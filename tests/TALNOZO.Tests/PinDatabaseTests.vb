@@ -306,6 +306,17 @@ Public Class PinDatabaseTests
             main.mnuCalcAwardByes.PerformClick()
             Assert.Equal(langL(1204, 1), run.Dialogs.Last())
             Assert.Null(fImportRatings)
+
+            ' Opened again after a restart, the event reads its ratings file: a late player whose
+            ' number it holds gets his ratings.
+            Dim ident As String = FO(nx).ident
+            main.Close()
+            main = StartIn(run)
+            EventFileTests.Open(main, ident)
+            UserConfig.UseRatings = True
+            main.mnuPlayers.PerformClick()
+            PlayerTests.Enter(MakeDigit2(777).ToString(), "Late", "Comer")
+            Assert.Equal({1750, 0}, {Players(6).Rating1, Players(6).Rating2})
         End Using
     End Sub
 

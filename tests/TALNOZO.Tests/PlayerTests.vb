@@ -62,7 +62,7 @@ Public Class PlayerTests
     End Sub
 
     ''' <summary>Enters one player on the Players screen (F2) in its current mode.</summary>
-    Private Shared Sub Enter(ByVal pin As String, ByVal first As String, ByVal last As String, Optional ByVal country As String = "")
+    Friend Shared Sub Enter(ByVal pin As String, ByVal first As String, ByVal last As String, Optional ByVal country As String = "")
         F2.TextBox3.Text = pin
         F2.TextBox2.Text = first
         F2.TextBox10.Text = last
@@ -175,34 +175,32 @@ Public Class PlayerTests
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
             UserConfig.PreRegistration = True
+            FO(nx).HeadJudgePin = Pin(14)
             Dim bad As Long = (Pin(13) + 1000000000) Mod 10000000000
             File.WriteAllLines("pre.txt", New String() {Pin(11) & vbTab & "Bea" & vbTab & "Cole" & vbTab & "US", _
-                Pin(12) & vbTab & "Al" & vbTab & "Dorn", bad & vbTab & "Cy" & vbTab & "Eck", _
+                Pin(12) & vbTab & "Al" & vbTab & "Dorn", bad & vbTab & "Cy" & vbTab & "Eck", Pin(14) & vbTab & "Hy" & vbTab & "Judge", _
                 Pin(11) & vbTab & "Bea" & vbTab & "Again", "no number" & vbTab & "X" & vbTab & "Y"})
             main.mnuImportPre.PerformClick()
             fImport1.TextBox1.Text = Path.GetFullPath("pre.txt")
             fImport1.Button2.PerformClick()
-            Assert.Equal("3", fImport1.TextBox2.Text)
-            Assert.Equal("2", fImport1.TextBox3.Text)
-            Assert.Equal(3, PreRegistered(nx))
+            ' A wrong check digit and the head judge's number are refused as the Players screen refuses them.
+            Assert.Equal("2", fImport1.TextBox2.Text)
+            Assert.Equal("4", fImport1.TextBox3.Text)
+            Assert.Equal(2, PreRegistered(nx))
+            Assert.Equal({langL(1043, 1) & " " & bad, langL(2061, 1)}, run.Dialogs)
             Assert.Equal("US", Players(1).CountryCode)
             fImport1.Close()
 
             main.mnuPlayers.PerformClick()
             Application.DoEvents()
-            Assert.Equal(New String() {"Al Dorn", "Bea Cole", "Cy Eck"}, Column(F2.AxMSFlexGrid2, 0))
+            Assert.Equal(New String() {"Al Dorn", "Bea Cole"}, Column(F2.AxMSFlexGrid2, 0))
             ' A double-click on a pre-registered player enrols him.
             DoubleClickRow(F2.AxMSFlexGrid2, 2)
             Assert.Equal(1, Players(1).Enrolled)
             Assert.Equal(New String() {"Bea Cole"}, Column(F2.AxMSFlexGrid1, 0))
-            Assert.Equal("2", F2.TextBox5.Text)
-            ' Enrolling the rest passes over the one whose check digit is wrong.
+            Assert.Equal("1", F2.TextBox5.Text)
             F2.Button14.PerformClick()
             Assert.Equal(New String() {"Al Dorn", "Bea Cole"}, Column(F2.AxMSFlexGrid1, 0))
-            Assert.Equal(New String() {"Cy Eck"}, Column(F2.AxMSFlexGrid2, 0))
-            DoubleClickRow(F2.AxMSFlexGrid2, 1)
-            Assert.Equal(0, Players(3).Enrolled)
-            Assert.Contains(langL(1043, 1) & " " & bad, run.Dialogs)
         End Using
     End Sub
 

@@ -307,8 +307,9 @@ Public Class StandingsTests
                 Assert.Equal(group, Players(CInt(row(1))).AgeGroup)
             Next
 
+            ' In an event with clans, by Age Group numbers the clans (as by Clan does) and shows them.
             FO(nx).Clan = True
-            Answering(run, Sub() main.mnuClan.PerformClick(), "Yes")
+            Answering(run, Sub() main.mnuStanAge.PerformClick(), "Yes")
             Assert.Contains("2" & langL(1770, 1), run.Dialogs)
             list = Rows()
             Assert.Equal(5, list.Count)
