@@ -398,7 +398,6 @@ Endline:
 
             Else 'if not fo(nx).team
                 linie = String.Format("{0,4}", z.ToString) & " " & lbox.Items(x).ToString
-                Exit Sub
             End If 'fo(nx).team
 
             rbox.Text &= linie & vbCrLf

@@ -381,6 +381,12 @@ Public Class PrintTests
                 text = Printed(Sub() main.mnupActTeams.PerformClick())
                 Assert.Contains("Team A", text)
                 Assert.DoesNotContain("Team D", text)
+                ' Print > Pre Registrations: a team not yet enrolled, a row for each member.
+                Team(3).enrolled = 0
+                text = Printed(Sub() main.pmnuPreName.PerformClick())
+                Assert.Contains("Dnn Lee5", text)
+                Assert.Contains("Cnn Lee6", text)
+                Assert.DoesNotContain("Team A", text)
             End Using
         End Using
     End Sub
