@@ -10,6 +10,7 @@ Namespace Global.System.Windows.Forms
         Private ReadOnly preview As New PrintPreviewControl With {.Dock = DockStyle.Fill}
         Friend ReadOnly PrintButton As New Button With {.Text = "Print", .Dock = DockStyle.Left}
         Friend ReadOnly CloseButton As New Button With {.Text = "Close", .Dock = DockStyle.Left}
+        Private printer As Printing.PrintController
 
         Public Sub New()
             ClientSize = New Size(400, 300)
@@ -18,7 +19,13 @@ Namespace Global.System.Windows.Forms
             bar.Controls.AddRange({CloseButton, PrintButton})
             Controls.Add(preview)
             Controls.Add(bar)
-            AddHandler PrintButton.Click, Sub() If Document IsNot Nothing Then Document.Print()
+            AddHandler PrintButton.Click, Sub()
+                                              If Document Is Nothing Then Return
+                                              Dim previewing As Printing.PrintController = Document.PrintController
+                                              Document.PrintController = printer
+                                              Document.Print()
+                                              Document.PrintController = previewing
+                                          End Sub
             AddHandler CloseButton.Click, Sub() Close()
         End Sub
 
@@ -27,7 +34,13 @@ Namespace Global.System.Windows.Forms
                 Return preview.Document
             End Get
             Set(ByVal value As Printing.PrintDocument)
+                ' Mono's print dialog gave the document a controller that prints, which the preview
+                ' control would print through (and so show no pages): it keeps that one for Print and
+                ' draws its own pages of this document.
+                printer = value.PrintController
+                value.PrintController = Nothing
                 preview.Document = value
+                preview.InvalidatePreview()
             End Set
         End Property
     End Class

@@ -2,7 +2,8 @@
 ' range of its text on a printed page (on Windows through the control's own page formatting,
 ' which Mono's RichTextBox lacks). Here the text is laid out with GDI+: each paragraph in the
 ' font of its first visible character (so a heading or footer given its own SelectionFont keeps
-' it), word-wrapped to the page's margins, as many lines as fit on the page.
+' it), word-wrapped to the page's margins, as many lines as fit on the page or up to a form feed
+' (Chr(12)), which ends the page.
 Imports System.Drawing.Printing
 
 Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
@@ -34,7 +35,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                 fmt.FormatFlags = StringFormatFlags.LineLimit
                 glyph.FormatFlags = glyph.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
                 Do While pos < charTo
-                    Dim paraEnd As Integer = s.IndexOf(ControlChars.Lf, pos)
+                    Dim paraEnd As Integer = s.IndexOfAny({ControlChars.Lf, ControlChars.FormFeed}, pos)
                     If paraEnd < 0 OrElse paraEnd > charTo Then paraEnd = charTo
                     Dim line As String = s.Substring(pos, paraEnd - pos).TrimEnd(ControlChars.Cr)
                     Dim lineFont As Font = ParagraphFont(s, pos, paraEnd)
@@ -57,6 +58,7 @@ Namespace Global.ClassLibrary1.RichTextBoxPrintCtrl
                     y += h
                     If fitted >= line.Length Then
                         pos = paraEnd + 1
+                        If paraEnd < charTo AndAlso s(paraEnd) = ControlChars.FormFeed Then Exit Do
                     Else
                         ' A wrapped line goes on after the spaces it broke at.
                         pos += fitted

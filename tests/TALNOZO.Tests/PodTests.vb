@@ -279,6 +279,29 @@ Public Class PodTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Runs action, answering its print preview with Print, then Close; returns the preview as it
+    ''' showed (drawn before Print): white where it shows a page.
+    ''' </summary>
+    Friend Shared Function Previewed(ByVal action As Action) As Drawing.Bitmap
+        Dim preview As Type = GetType(Daddy).Assembly.GetType("System.Windows.Forms.PrintPreviewDialog")
+        Dim shown As Drawing.Bitmap = Nothing
+        Using t As New Timer With {.Interval = 50, .Enabled = True}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType() Is preview).ToList()
+                                       Dim pages As PrintPreviewControl = f.Controls.OfType(Of PrintPreviewControl)().Single()
+                                       shown = New Drawing.Bitmap(pages.Width, pages.Height)
+                                       pages.DrawToBitmap(shown, pages.ClientRectangle)
+                                       For Each b As String In {"PrintButton", "CloseButton"}
+                                           CType(preview.GetField(b, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button).PerformClick()
+                                       Next
+                                   Next
+                               End Sub
+            action()
+        End Using
+        Return shown
+    End Function
+
     <Fact>
     Public Sub ShowsTeamDraftSeatingByTableAndByPlayer()
         Using run As New ProgramRun()
@@ -302,17 +325,7 @@ Public Class PodTests
             PlayoffTests.Answering(run, Sub() Pick(H1.mnupTDSBT), {})
             Assert.True(SeatingTests.PrintedSince(start, langL(172, 1) & "1", Players(12).FullName))
             start = Date.Now
-            Dim preview As Type = GetType(Daddy).Assembly.GetType("System.Windows.Forms.PrintPreviewDialog")
-            Using t As New Timer With {.Interval = 50, .Enabled = True}
-                AddHandler t.Tick, Sub()
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType() Is preview).ToList()
-                                           For Each b As String In {"PrintButton", "CloseButton"}
-                                               CType(preview.GetField(b, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button).PerformClick()
-                                           Next
-                                       Next
-                                   End Sub
-                PlayoffTests.Answering(run, Sub() Pick(H1.mnupTDSBP), {})
-            End Using
+            Previewed(Sub() PlayoffTests.Answering(run, Sub() Pick(H1.mnupTDSBP), {}))
             Assert.True(SeatingTests.PrintedSince(start, langL(172, 1) & "1", Players(12).FullName))
             Assert.Empty(run.Dialogs)
         End Using

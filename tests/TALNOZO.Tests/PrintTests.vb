@@ -322,6 +322,15 @@ Public Class PrintTests
                 Assert.True(LandedSince(start))
                 Assert.False(CollectedPrint)
 
+                ' Print > Pairings by Player: the preview shows the pages, and its Print prints
+                ' them, each name range's list from a page of its own.
+                main.mnupPBP.PerformClick()
+                start = Date.Now
+                Dim shown As Drawing.Bitmap = PodTests.Previewed(Sub() fWR.Button1.PerformClick())
+                Assert.Contains(Drawing.Color.White.ToArgb(), Enumerable.Range(0, shown.Height).Select(Function(y) shown.GetPixel(shown.Width \ 2, y).ToArgb()))
+                ' pdftotext ends each page with a form feed: the second range's heading starts one.
+                Assert.True(SeatingTests.PrintedSince(start, ", A - D ", ControlChars.FormFeed & AppShortName))
+
                 ' The ranges come back from the event's file (Reset), and Delete removes them.
                 FixNameRange = False : nRanges = 0
                 main.mnupNameRanges.PerformClick()
