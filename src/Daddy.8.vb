@@ -395,7 +395,9 @@ Err_Renamed:
         Menu_managementStart2()
         Exit Sub
 Err_Renamed:
-        Application.Exit()
+        ' The exit waits until the main window has been shown: Mono's application framework shows
+        ' the window after Load and fails on one that Load has already closed.
+        BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
     End Sub
     Private Sub MenuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Dim L As Integer

@@ -36,11 +36,8 @@ Friend NotInheritable Class ProgramRun
         Next
         nx = 0 : nTourns = 0 : Goodbye = False : SEActive = False : ActiveSideEvent = False
         Dim main As New Daddy
-        Try
-            main.Show()
-            Application.DoEvents()
-        Catch ex As ObjectDisposedException
-        End Try
+        main.Show()
+        Application.DoEvents()
         Return main
     End Function
 
