@@ -636,7 +636,7 @@ Slut:
             If fComposite IsNot Nothing Then fComposite.Close()
             ' The trailing separator is needed because vis_tfiles joins swissdir directly to file
             ' names.
-            ChDir(DirListBox1.Path) : swissdir = DirListBox1.Path & IO.Path.DirectorySeparatorChar : fbox.Path = DirListBox1.Path : fbox.Refresh()
+            swissdir = DirListBox1.Path & IO.Path.DirectorySeparatorChar : fbox.Path = DirListBox1.Path : fbox.Refresh()
             ' File.Delete does not fail on an absent file; the folder is written as the only line
             ' and read back on load and activation.
             System.IO.File.Delete(AppPath & "tsudir.txt") : ix = FreeFile() : FileOpen(ix, AppPath & "tsudir.txt", OpenMode.Output)

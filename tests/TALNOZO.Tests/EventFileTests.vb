@@ -315,6 +315,24 @@ Public Class EventFileTests
     End Sub
 
     ''' <summary>
+    ''' A double click on a folder in the tournaments window makes it the events folder; the user
+    ''' files stay in the working folder of the start, where US English finds its database.
+    ''' </summary>
+    <Fact>
+    Public Sub ChoosingTheEventsFolderKeepsTheUserFilesWhereTheStartPutThem()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            ' The program folder (tsudir.txt) is the test's, not the runner's.
+            AppPath = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+            H2.DirListBox1.Path = Directory.CreateDirectory("events").FullName
+            H2.GetType().GetMethod("DirListBox1_MouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(H2, New Object() {H2.DirListBox1, Nothing})
+            Assert.Equal(AppPath & "events" & Path.DirectorySeparatorChar, swissdir)
+            main.mnuEnglish.PerformClick()
+            Assert.DoesNotContain(run.Dialogs, Function(d) d.Contains("not found"))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' What the rounds, pods, penalties and prizes keep comes back exactly from the files, the
     ''' rounds also for entrants who joined late, in the layout frmMatchResults reads.
     ''' </summary>
