@@ -288,6 +288,9 @@ Public Class EventFileTests
             main.mnuBackUp.PerformClick()
             Application.DoEvents()
             Assert.Contains(old & "301.dat", fBackUp.ListBox1.Items.Cast(Of Object).Select(Function(x) x.ToString))
+            ' With no folder chosen, the target is the folder the list shows, here the events folder.
+            fBackUp.Button2.PerformClick()
+            Assert.Equal("The backup folder must not be the tournament folder.", run.Dialogs.Last())
             fBackUp.DirListBox1.Path = target
             fBackUp.Button2.PerformClick()
             Assert.True(File.Exists(Path.Combine(target, old & "301.dat")))
