@@ -395,8 +395,8 @@ Err_Renamed:
         Menu_managementStart2()
         Exit Sub
 Err_Renamed:
-        ' The exit waits until the main window has been shown: Mono's application framework shows
-        ' the window after Load and fails on one that Load has already closed.
+        ' The exit waits until the start has shown the main window: Mono's application framework
+        ' goes on showing it after Load and fails on one that Load has closed.
         BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
     End Sub
     Private Sub MenuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExit.Click

@@ -34,7 +34,7 @@ Public Class frmBackup
         Else
             DirListBox1.Path = Mid(swissdir, 1, 1) & ":\"
         End If
-        ' Where neither folder could be shown, the target is the one the list shows.
+        ' The target is the folder the list shows, also where neither folder above could be set.
         DirListBox1_Change(DirListBox1, EventArgs.Empty)
         ListBox1.Items.Clear() : ListBox1.BeginUpdate()
         Application.DoEvents()
