@@ -288,6 +288,9 @@ Public Class EventFileTests
             main.mnuBackUp.PerformClick()
             Application.DoEvents()
             Assert.Contains(old & "301.dat", fBackUp.ListBox1.Items.Cast(Of Object).Select(Function(x) x.ToString))
+            ' With no folder chosen, the target is the folder the list shows, here the events folder.
+            fBackUp.Button2.PerformClick()
+            Assert.Equal("The backup folder must not be the tournament folder.", run.Dialogs.Last())
             fBackUp.DirListBox1.Path = target
             fBackUp.Button2.PerformClick()
             Assert.True(File.Exists(Path.Combine(target, old & "301.dat")))
@@ -311,6 +314,24 @@ Public Class EventFileTests
             Assert.True(File.Exists(kept & "301.dat"))
             Assert.Equal(1, H2.ListView1.Items.Count)
             Assert.Equal(kept, H2.ListView1.Items(0).SubItems(6).Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A double click on a folder in the tournaments window makes it the events folder; the user
+    ''' files stay in the working folder of the start, where US English finds its database.
+    ''' </summary>
+    <Fact>
+    Public Sub ChoosingTheEventsFolderKeepsTheUserFilesWhereTheStartPutThem()
+        Using run As New ProgramRun()
+            Dim main As Daddy = run.Start()
+            ' The program folder (tsudir.txt) is the test's, not the runner's.
+            AppPath = Environment.CurrentDirectory & Path.DirectorySeparatorChar
+            H2.DirListBox1.Path = Directory.CreateDirectory("events").FullName
+            H2.GetType().GetMethod("DirListBox1_MouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(H2, New Object() {H2.DirListBox1, Nothing})
+            Assert.Equal(AppPath & "events" & Path.DirectorySeparatorChar, swissdir)
+            main.mnuEnglish.PerformClick()
+            Assert.DoesNotContain(run.Dialogs, Function(d) d.Contains("not found"))
         End Using
     End Sub
 
