@@ -163,7 +163,7 @@ Partial Public Class Daddy
             selim(nx, m, 3 * k - 1) = PlayoffSide(2 * m - 1, k - 1, True)
             selim(nx, m, 3 * k) = 0
         Next
-        If PlayoffRows(k) = 4 Then
+        If PlayoffRows(k) = 4 AndAlso k = FO(nx).POar Then
             selim(nx, 3, 3 * k - 1) = PlayoffSide(1, k - 1, False)
             selim(nx, 4, 3 * k - 1) = PlayoffSide(3, k - 1, False)
         End If

@@ -109,20 +109,26 @@ Public Class PlayoffTests
             ' Perform > Playoff Pairing ends the Swiss part, and the playoff window pairs the 8.
             Answering(run, Sub() H1.mnuPlayoffPairing.PerformClick(), {}, "Yes")
             Assert.Equal(2, FO(1).ar)
-            fPlayoff.Button6.PerformClick()
+            fPlayoff.CheckBox2.Checked = True
+            Answering(run, Sub() fPlayoff.Button6.PerformClick(), {}, "Yes")
             Assert.Equal(8, selimasp(1))
             Assert.Equal(3, FO(1).POar)
             Assert.Equal(top, Matches(1, 1, 3).a)
             fPlayoff.Button4.PerformClick()
             Application.DoEvents()
-            ' Results and F7 round by round: side A (the better seed's row) wins each match.
+            ' Results and F7 round by round: side A (the better seed's row) wins each match, table t
+            ' seats the winners of tables 2t - 1 and 2t, and only the final adds the match for third.
             For k As Integer = 1 To 3
                 If k > 1 Then H1.mnuPair.PerformClick()
                 Assert.Equal(k, FO(1).POProgram)
-                Assert.Equal(8 \ CInt(2 ^ k), OpenTables(2 + k).Count)
+                Assert.Equal(If(k = 3, 2, 8 \ CInt(2 ^ k)), OpenTables(2 + k).Count)
+                For t As Integer = 1 To If(k > 1, 8 \ CInt(2 ^ k), 0)
+                    Assert.Equal({Matches(1, 2 * t - 1, 1 + k).a, Matches(1, 2 * t, 1 + k).a}, {Matches(1, t, 2 + k).a, Matches(1, t, 2 + k).b})
+                Next
                 EnterAll(2 + k)
                 Assert.Equal(k, FO(1).POKampf)
             Next
+            Assert.Equal({Matches(1, 1, 4).b, Matches(1, 2, 4).b}, {Matches(1, 2, 5).a, Matches(1, 2, 5).b})
             Assert.Equal(top, PlayoffSide(1, 3, True))
             Answering(run, Sub() H1.mnuPair.PerformClick(), {}, "OK")
             Assert.Equal(3, FO(1).POProgram)
