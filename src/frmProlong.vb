@@ -137,6 +137,7 @@ Public Class frmProlong
         On Error GoTo FEL
         Dim i, p, fcp, pnr, enr, ScorecardNo As Integer
         Dim stemp As String
+        If CalcSwitch Then ComputePT() : CalcSwitch = False
         If CheckBox1.CheckState = CheckState.Unchecked Then
 
             ll = 1

@@ -218,34 +218,39 @@ Public Class EventFileTests
     End Sub
 
     ''' <summary>
-    ''' A finished event with three players, one deleted, as player entry and the rounds leave it.
+    ''' Five players, one deleted, as player entry leaves them; the four others play every round
+    ''' through Perform > Pairing and Edit > Results Entry.
     ''' </summary>
     Private Shared Sub Finish()
-        Dim names() As String = {"Ann Lee", "Bo Kim", "Cy Ray"}
-        For i As Integer = 1 To 3
+        Dim names() As String = {"Ann Lee", "Bo Kim", "Cy Ray", "Di Fox", "Ed Orr"}
+        For i As Integer = 1 To 5
             Players(i).id = i : Players(i).FullName = names(i - 1) : Players(i).Enrolled = 1
-            Players(i).Points = 3 * i : Players(i).Sanct = 1000000000 + i
+            Players(i).Sanct = 1000000000 + i
         Next
         Players(2).Status = 99
-        asp(nx) = 3
+        asp(nx) = 5
         SavePlayers()
-        FO(nx).kampf = FO(nx).ar : FO(nx).program = FO(nx).ar
-        SaveFO()
+        For r As Integer = 1 To FO(nx).ar
+            H1.mnuPair.PerformClick()
+            fSwissP.Button1.PerformClick()
+            PlayoffTests.EnterAll(r)
+        Next
     End Sub
 
     <Fact>
     Public Sub ProlongsAFinishedEventIntoADayTwoEventWithItsPlayersCarried()
         Using run As New ProgramRun()
             Dim main As Daddy = StartIn(run)
-            Create(main, 16, "Grand Prix", "03/15/24", "03/16/24", "2")
+            Create(main, 16, "Grand Prix", Format(Now, "MM/dd/yy"), Format(Now, "MM/dd/yy"), "2")
             Dim day1 As String = FO(nx).ident
             Finish()
+            Dim won() As Integer = {1, 3, 4, 5}.Select(Function(p) 3 * Enumerable.Range(1, 2).Count(Function(r) Oppon(nx, p, r).points > Oppon(nx, Oppon(nx, p, r).opponent, r).points)).ToArray()
 
             ' Number of rounds in a GP counts the enrolled players (under 50: its message).
             Dim n As Integer = run.Dialogs.Count
             main.mnuGPRounds.PerformClick()
             Application.DoEvents()
-            Assert.Equal("2", fGProunds.TextBox1.Text)
+            Assert.Equal("4", fGProunds.TextBox1.Text)
             Assert.Equal(langL(1872, 1), run.Dialogs(n))
             fGProunds.Close()
 
@@ -259,7 +264,7 @@ Public Class EventFileTests
             Assert.Null(fProlong)
             ' The open event is still day 1, reloaded.
             Assert.Equal(day1, FO(nx).ident)
-            Assert.Equal(3, asp(nx))
+            Assert.Equal(5, asp(nx))
 
             main.mnuClose.PerformClick()
             Open(main, day2)
@@ -267,9 +272,9 @@ Public Class EventFileTests
             Assert.Equal("Grand Prix Day 2", FO(nx).event_name)
             Assert.True(FO(nx).Prolong)
             Assert.Equal(0, FO(nx).kampf)
-            Assert.Equal(2, asp(nx))
+            Assert.Equal(4, asp(nx))
             Assert.Equal("Cy Ray", Players(2).FullName)
-            Assert.Equal(9, Players(2).Carried)
+            Assert.Equal(won, Enumerable.Range(1, 4).Select(Function(p) Players(p).Carried).ToArray())
             Assert.Equal(0, Players(2).Points)
         End Using
     End Sub

@@ -72,7 +72,7 @@ Public Class PlayoffTests
     End Sub
 
     ''' <summary>Edit > Results Entry: side A wins every open table of the round 2-0; then Close.</summary>
-    Private Shared Sub EnterAll(ByVal r As Integer)
+    Friend Shared Sub EnterAll(ByVal r As Integer)
         H1.mnuResults.PerformClick()
         Application.DoEvents()
         For Each t As Integer In OpenTables(r)
