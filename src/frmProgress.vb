@@ -526,8 +526,8 @@ Public Class frmProgress
                 End If
             Loop
 
+            .Rows = r1
             Label2.Text = Label2.Text & ", " & langL(375, 1) & CStr(.Rows - 1)
-            .Rows = r1 - 1
             .TopRow = 0
             .Row = 1
             Me.Cursor = Cursors.Default

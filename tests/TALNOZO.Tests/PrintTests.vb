@@ -479,9 +479,18 @@ Public Class PrintTests
                 Assert.Equal(fQuery.ListBox1.Items.Cast(Of Object).Select(Function(i) i.ToString), File.ReadAllLines(swissdir & "printfile.txt"))
                 Assert.True(LandedSince(start))
 
-                ' View > Progress Report: each player's rounds, found by name.
+                ' View > Progress Report: each player's rounds, to the last one, found by name; the
+                ' header counts the rows listed.
                 main.mnuProgress.PerformClick()
                 Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fProgress.AxMSFlexGrid1
+                Dim listed As Integer = 0
+                grid.Col = 0
+                For r As Integer = 1 To grid.Rows - 1
+                    grid.Row = r
+                    If grid.Text <> "" Then listed += 1
+                Next
+                Assert.Equal(7, listed)
+                Assert.EndsWith(langL(375, 1) & (grid.Rows - 1), fProgress.Label2.Text)
                 fProgress.TextBox1.Text = "Dnn"
                 grid.Col = 1
                 Assert.Equal(Players(4).FullName, grid.Text)
