@@ -431,7 +431,7 @@ INSERT INTO Dialogs VALUES (371, 'Drop player');
 INSERT INTO Dialogs VALUES (372, 'This player is paired in the current round. Drop him anyway?');
 INSERT INTO Dialogs VALUES (373, 'Players by DCI Number, ');
 INSERT INTO Dialogs VALUES (374, 'Continue?');
-INSERT INTO Dialogs VALUES (375, 'Matches: ');
+INSERT INTO Dialogs VALUES (375, 'Lines: ');
 INSERT INTO Dialogs VALUES (376, 'This player is not dropped.');
 INSERT INTO Dialogs VALUES (377, 'Team    Table  Team                              Result  Opponent');
 INSERT INTO Dialogs VALUES (380, 'The player has been reinstated.');
