@@ -51,7 +51,7 @@ Partial Public Class Daddy
     Private Sub SetDialogs(ByVal language As Integer, ByVal englishDB As String, ByVal chosenDB As String)
         Dim id As Integer
         Dim rd As OleDbDataReader
-        ReDim langL(2200, 2)
+        ReDim langL(2299, 2)
         For Each f As String In New String() {englishDB, chosenDB}
             rd = OpenLanguageTable(f, "SELECT ID, Caption FROM Dialogs")
             While rd.Read()

@@ -34,6 +34,7 @@ Partial Class frmCreateA
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -59,6 +60,7 @@ Partial Class frmCreateA
         Me.RadioButton1 = New System.Windows.Forms.RadioButton
         Me.RadioButton2 = New System.Windows.Forms.RadioButton
         Me.RadioButton3 = New System.Windows.Forms.RadioButton
+        Me.RadioButton4 = New System.Windows.Forms.RadioButton
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
@@ -198,19 +200,25 @@ Partial Class frmCreateA
         Me.RadioButton3.TabIndex = 21
         Me.RadioButton3.Text = "Double elimination"
         Me.Controls.Add(Me.RadioButton3)
+        Me.RadioButton4.Name = "RadioButton4"
+        Me.RadioButton4.Location = New System.Drawing.Point(168, 322)
+        Me.RadioButton4.Size = New System.Drawing.Size(200, 20)
+        Me.RadioButton4.TabIndex = 22
+        Me.RadioButton4.Text = "Manual entry"
+        Me.Controls.Add(Me.RadioButton4)
         Me.Button1.Name = "Button1"
-        Me.Button1.Location = New System.Drawing.Point(168, 332)
+        Me.Button1.Location = New System.Drawing.Point(168, 354)
         Me.Button1.Size = New System.Drawing.Size(96, 26)
-        Me.Button1.TabIndex = 22
+        Me.Button1.TabIndex = 23
         Me.Button1.Text = "Create"
         Me.Controls.Add(Me.Button1)
         Me.Button2.Name = "Button2"
-        Me.Button2.Location = New System.Drawing.Point(272, 332)
+        Me.Button2.Location = New System.Drawing.Point(272, 354)
         Me.Button2.Size = New System.Drawing.Size(96, 26)
-        Me.Button2.TabIndex = 23
+        Me.Button2.TabIndex = 24
         Me.Button2.Text = "Cancel"
         Me.Controls.Add(Me.Button2)
-        Me.ClientSize = New System.Drawing.Size(440, 368)
+        Me.ClientSize = New System.Drawing.Size(440, 390)
         Me.KeyPreview = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

@@ -17,6 +17,7 @@ Public Class frmCreateA
         TextBox5.Text = koord.Name
         If koord.Pin > 0 Then TextBox6.Text = koord.Pin.ToString
         TextBox7.Text = "5"
+        RadioButton4.Text = langL(2200, 1)
     End Sub
 
     ''' <summary>
@@ -108,7 +109,7 @@ Public Class frmCreateA
             .Miniature = (Games(g).Type = 2) : .BoardGame = (Games(g).Type = 3)
             .pc = Games(g).PointsConversion : .RT = Games(g).ResultType
             .Team = Games(g).Team : .team_size = Games(g).TeamSize : .Draft = Games(g).Draft
-            .Selim = RadioButton2.Checked : .DoubleElim = RadioButton3.Checked : .Clan = Games(g).Clan
+            .Selim = RadioButton2.Checked : .DoubleElim = RadioButton3.Checked : .Manual = RadioButton4.Checked : .Clan = Games(g).Clan
             .AdjudicatedScoring = Games(g).AdjudicatedScoring
             .pover = Games(g).ByePoints : .pmwon = Games(g).MatchWinPoints
             .pmdrawn = Games(g).MatchDrawPoints : .pmlost = Games(g).MatchLossPoints

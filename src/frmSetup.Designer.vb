@@ -43,6 +43,18 @@ Partial Class frmSetup
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox12 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox13 As System.Windows.Forms.CheckBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -77,6 +89,18 @@ Partial Class frmSetup
         Me.TextBox14 = New System.Windows.Forms.TextBox
         Me.Label15 = New System.Windows.Forms.Label
         Me.TextBox15 = New System.Windows.Forms.TextBox
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox
+        Me.CheckBox4 = New System.Windows.Forms.CheckBox
+        Me.CheckBox5 = New System.Windows.Forms.CheckBox
+        Me.CheckBox6 = New System.Windows.Forms.CheckBox
+        Me.CheckBox7 = New System.Windows.Forms.CheckBox
+        Me.CheckBox8 = New System.Windows.Forms.CheckBox
+        Me.CheckBox9 = New System.Windows.Forms.CheckBox
+        Me.CheckBox10 = New System.Windows.Forms.CheckBox
+        Me.CheckBox11 = New System.Windows.Forms.CheckBox
+        Me.CheckBox12 = New System.Windows.Forms.CheckBox
+        Me.CheckBox13 = New System.Windows.Forms.CheckBox
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.SuspendLayout()
@@ -266,19 +290,91 @@ Partial Class frmSetup
         Me.TextBox15.TabIndex = 30
         Me.TextBox15.Text = ""
         Me.Controls.Add(Me.TextBox15)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Location = New System.Drawing.Point(428, 8)
+        Me.CheckBox2.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox2.TabIndex = 31
+        Me.CheckBox2.Text = "Swiss Skin format"
+        Me.Controls.Add(Me.CheckBox2)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Location = New System.Drawing.Point(428, 34)
+        Me.CheckBox3.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox3.TabIndex = 32
+        Me.CheckBox3.Text = "Pro flag"
+        Me.Controls.Add(Me.CheckBox3)
+        Me.CheckBox4.Name = "CheckBox4"
+        Me.CheckBox4.Location = New System.Drawing.Point(428, 60)
+        Me.CheckBox4.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox4.TabIndex = 33
+        Me.CheckBox4.Text = "Age groups"
+        Me.Controls.Add(Me.CheckBox4)
+        Me.CheckBox5.Name = "CheckBox5"
+        Me.CheckBox5.Location = New System.Drawing.Point(428, 86)
+        Me.CheckBox5.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox5.TabIndex = 34
+        Me.CheckBox5.Text = "Player country codes"
+        Me.Controls.Add(Me.CheckBox5)
+        Me.CheckBox6.Name = "CheckBox6"
+        Me.CheckBox6.Location = New System.Drawing.Point(428, 112)
+        Me.CheckBox6.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox6.TabIndex = 35
+        Me.CheckBox6.Text = "Swiss spread codes"
+        Me.Controls.Add(Me.CheckBox6)
+        Me.CheckBox7.Name = "CheckBox7"
+        Me.CheckBox7.Location = New System.Drawing.Point(428, 138)
+        Me.CheckBox7.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox7.TabIndex = 36
+        Me.CheckBox7.Text = "Cell phone alerts"
+        Me.Controls.Add(Me.CheckBox7)
+        Me.CheckBox8.Name = "CheckBox8"
+        Me.CheckBox8.Location = New System.Drawing.Point(428, 164)
+        Me.CheckBox8.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox8.TabIndex = 37
+        Me.CheckBox8.Text = "E-mail alerts"
+        Me.Controls.Add(Me.CheckBox8)
+        Me.CheckBox9.Name = "CheckBox9"
+        Me.CheckBox9.Location = New System.Drawing.Point(428, 190)
+        Me.CheckBox9.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox9.TabIndex = 38
+        Me.CheckBox9.Text = "Prize support required"
+        Me.Controls.Add(Me.CheckBox9)
+        Me.CheckBox10.Name = "CheckBox10"
+        Me.CheckBox10.Location = New System.Drawing.Point(428, 216)
+        Me.CheckBox10.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox10.TabIndex = 39
+        Me.CheckBox10.Text = "Deck check used"
+        Me.Controls.Add(Me.CheckBox10)
+        Me.CheckBox11.Name = "CheckBox11"
+        Me.CheckBox11.Location = New System.Drawing.Point(428, 242)
+        Me.CheckBox11.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox11.TabIndex = 40
+        Me.CheckBox11.Text = "Deck swap"
+        Me.Controls.Add(Me.CheckBox11)
+        Me.CheckBox12.Name = "CheckBox12"
+        Me.CheckBox12.Location = New System.Drawing.Point(428, 268)
+        Me.CheckBox12.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox12.TabIndex = 41
+        Me.CheckBox12.Text = "Deck verification"
+        Me.Controls.Add(Me.CheckBox12)
+        Me.CheckBox13.Name = "CheckBox13"
+        Me.CheckBox13.Location = New System.Drawing.Point(428, 294)
+        Me.CheckBox13.Size = New System.Drawing.Size(236, 20)
+        Me.CheckBox13.TabIndex = 42
+        Me.CheckBox13.Text = "Names as last name, first name"
+        Me.Controls.Add(Me.CheckBox13)
         Me.Button1.Name = "Button1"
         Me.Button1.Location = New System.Drawing.Point(152, 432)
         Me.Button1.Size = New System.Drawing.Size(96, 26)
-        Me.Button1.TabIndex = 31
+        Me.Button1.TabIndex = 43
         Me.Button1.Text = "OK"
         Me.Controls.Add(Me.Button1)
         Me.Button2.Name = "Button2"
         Me.Button2.Location = New System.Drawing.Point(256, 432)
         Me.Button2.Size = New System.Drawing.Size(96, 26)
-        Me.Button2.TabIndex = 32
+        Me.Button2.TabIndex = 44
         Me.Button2.Text = "Close"
         Me.Controls.Add(Me.Button2)
-        Me.ClientSize = New System.Drawing.Size(424, 468)
+        Me.ClientSize = New System.Drawing.Size(672, 468)
         Me.KeyPreview = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' File > Tournament Setup: the current event's name, dates, sanctioning number, place, organizer,
-''' head judge and number of rounds, which the DCI report checks send the user back to. Button1
-''' saves them, Button2 closes without saving.
+''' head judge and number of rounds, which the DCI report checks send the user back to, and the
+''' event's options (CheckBox2 to CheckBox13). Button1 saves them, Button2 closes without saving.
 ''' </summary>
 Public Class frmSetup
 
@@ -19,7 +19,21 @@ Public Class frmSetup
             TextBox11.Text = .OrganizerName : TextBox13.Text = .HeadJudgeName : TextBox15.Text = .ar.ToString
             If .OrganizerPin > 0 Then TextBox12.Text = .OrganizerPin.ToString
             If .HeadJudgePin > 0 Then TextBox14.Text = .HeadJudgePin.ToString
+            CheckBox2.Checked = .SwissSkin : CheckBox3.Checked = .ProFlag : CheckBox4.Checked = .AgeGroup
+            CheckBox5.Checked = .PlayerCountryCode : CheckBox6.Checked = .SwissSpreadCode
+            CheckBox7.Checked = .CellPhoneAlert : CheckBox8.Checked = .CellEmailAlert
+            CheckBox9.Checked = .PrizeSupportRequired : CheckBox10.Checked = .DeckCheckUsed
+            CheckBox11.Checked = .Deckswap : CheckBox12.Checked = .DeckVerification : CheckBox13.Checked = .nSekvens
         End With
+        ' The options that the licence or a missing parameter file (Prizes.txt, Stature.txt) turns off are not shown.
+        CheckBox2.Visible = UserConfig.SwissSkin : CheckBox3.Visible = UserConfig.UseProFlag
+        CheckBox4.Visible = UserConfig.UseAgeModifiedSwiss : CheckBox5.Visible = UserConfig.UseCountryCode
+        CheckBox7.Visible = UserConfig.PhoneAlerts : CheckBox8.Visible = UserConfig.EmailAlerts
+        CheckBox9.Visible = UserConfig.ParaFilePrz
+        CheckBox10.Visible = UserConfig.ParaFileSta : CheckBox11.Visible = UserConfig.ParaFileSta : CheckBox12.Visible = UserConfig.ParaFileSta
+        For i As Integer = 2 To 13
+            Controls("CheckBox" & i).Text = langL(2199 + i, 1)
+        Next
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
@@ -47,6 +61,11 @@ Public Class frmSetup
             .OrganizerName = TextBox11.Text.Trim : .OrganizerPin = CLng(Val(TextBox12.Text))
             .HeadJudgeName = TextBox13.Text.Trim : .HeadJudgePin = CLng(Val(TextBox14.Text))
             .ar = rounds
+            .SwissSkin = CheckBox2.Checked : .ProFlag = CheckBox3.Checked : .AgeGroup = CheckBox4.Checked
+            .PlayerCountryCode = CheckBox5.Checked : .SwissSpreadCode = CheckBox6.Checked
+            .CellPhoneAlert = CheckBox7.Checked : .CellEmailAlert = CheckBox8.Checked
+            .PrizeSupportRequired = CheckBox9.Checked : .DeckCheckUsed = CheckBox10.Checked
+            .Deckswap = CheckBox11.Checked : .DeckVerification = CheckBox12.Checked : .nSekvens = CheckBox13.Checked
         End With
         SaveFO()
         H1.Text = FO(nx).ident & " " & FO(nx).event_name & " - " & AppLongName
