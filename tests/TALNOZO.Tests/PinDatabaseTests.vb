@@ -509,6 +509,34 @@ Public Class PinDatabaseTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Tournament Setup makes the finished event a Swiss Skin event; Edit > Swiss Skin Format Prizes
+    ''' pays a match won 10, 20 and 30 in rounds 1 to 3 and a draw 5 in round 2, and the check request
+    ''' file lists the prize money earned, highest first.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSwissSkinPrizesOfAnEventSetUpAsSwissSkinReachTheCheckRequestFile()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            UserConfig.DCIutilities = True : UserConfig.SwissSkin = True
+            FinishedEvent(main)
+            main.mnuSetup.PerformClick()
+            fSetup.CheckBox2.Checked = True
+            fSetup.Button1.PerformClick()
+            main.mnuSwissSkin.PerformClick()
+            With fSwissSkinPrizes.DataGridView1
+                For r As Integer = 0 To 2
+                    .Rows(r).Cells(1).Value = CStr(10 * (r + 1))
+                Next
+                .Rows(1).Cells(2).Value = "5"
+            End With
+            fSwissSkinPrizes.Button1.PerformClick()
+            ClickWithFile(AddressOf main.mnuCheckRequest.PerformClick, FullPath("check.txt"))
+            Assert.Equal({Pin(3) & " 40", Pin(5) & " 35", Pin(1) & " 30", Pin(2) & " 5"},
+                         File.ReadAllLines(FullPath("check.txt")).Skip(1).Take(4).Select(Function(l) l.Split(vbTab)(2) & " " & l.Split(vbTab)(4)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PlayerTeamAndJudgeEntryFillInTheNameOfANumberFromThePinDatabase()
         Using run As New ProgramRun()
