@@ -121,9 +121,9 @@ Public Class PinDatabaseTests
 
     ''' <summary>
     ''' File > Create Tournament, Magic - Standard (16) unless told: a sanctioned event (sanction
-    ''' number 1234567) with an organizer, and the number of rounds given.
+    ''' number 1234567) with an organizer, and the number of rounds given; Swiss unless manual entry.
     ''' </summary>
-    Private Shared Sub Create(main As Daddy, rounds As Integer, Optional format As Integer = 16)
+    Private Shared Sub Create(main As Daddy, rounds As Integer, Optional format As Integer = 16, Optional manual As Boolean = False)
         main.mnuCreate.PerformClick()
         Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fGameSelection.AxMSFlexGrid2
         grid.Col = 1
@@ -138,6 +138,7 @@ Public Class PinDatabaseTests
         f.TextBox1.Text = "Spring Open" : f.TextBox2.Text = "03/15/24" : f.TextBox3.Text = "03/16/24"
         f.TextBox4.Text = "1234567" : f.CheckBox1.Checked = True
         f.TextBox5.Text = "Olga Organizer" : f.TextBox6.Text = Pin(900) : f.TextBox7.Text = rounds.ToString
+        f.RadioButton4.Checked = manual
         f.Button1.PerformClick()
         Application.DoEvents()
     End Sub
@@ -534,6 +535,45 @@ Public Class PinDatabaseTests
             ClickWithFile(AddressOf main.mnuCheckRequest.PerformClick, FullPath("check.txt"))
             Assert.Equal({Pin(3) & " 40", Pin(5) & " 35", Pin(1) & " 30", Pin(2) & " 5"},
                          File.ReadAllLines(FullPath("check.txt")).Skip(1).Take(4).Select(Function(l) l.Split(vbTab)(2) & " " & l.Split(vbTab)(4)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A manual-entry event, as File > Create Tournament makes one: Edit > Manual Tournament
+    ''' Registration takes its round (1 beat 2, 3 drew with 4) and its finishing order, and the
+    ''' event's report lists the round's matches and the finishing order.
+    ''' </summary>
+    <Fact>
+    Public Sub RegistersAManualEventMadeAtItsCreationAndReportsIt()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 3, manual:=True)
+            AddPlayers(4)
+            main.MenuManual.PerformClick()
+            With fManual.AxMSFlexGrid2
+                For Each row() As String In {New String() {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, New String() {"2", "First3 Last3", "First4 Last4", "X", "3", "4"}}
+                    .Row = CInt(row(0))
+                    For c As Integer = 1 To 5
+                        .Col = c
+                        .Text = row(c)
+                    Next
+                Next
+            End With
+            fManual.Button4.PerformClick()
+            Assert.Equal(1, FO(nx).kampf)
+            main.mnuSetup.PerformClick()
+            fSetup.TextBox10.Text = "DK" : fSetup.TextBox13.Text = "Hugo Head" : fSetup.TextBox14.Text = Pin(901)
+            fSetup.Button1.PerformClick()
+            ClickOK(run, Sub() main.mnuDCIupload.PerformClick())
+            ClickWithFile(fDCIupload.Button4, FullPath("report.xml"))
+            Dim report As New Xml.XmlDocument
+            report.Load(FullPath("report.xml"))
+            Dim ev As Xml.XmlNode = report.SelectSingleNode("/eventupload/event")
+            Assert.Equal(2, ev.SelectNodes("matches/round[@number='1']/match").Count)
+            ' The winner first and the loser last; 3 and 4, who drew, between them.
+            Dim order As List(Of String) = ev.SelectNodes("participation/role[@type='PA']/ref").Cast(Of Xml.XmlElement).Select(Function(r) r.GetAttribute("person")).ToList()
+            Assert.Equal({Pin(1), Pin(2)}, {order(0), order(3)})
+            Assert.Equal(4, order.Count)
         End Using
     End Sub
 
