@@ -333,33 +333,33 @@ Partial Class frmSetup
         Me.CheckBox8.Text = "E-mail alerts"
         Me.Controls.Add(Me.CheckBox8)
         Me.CheckBox9.Name = "CheckBox9"
-        Me.CheckBox9.Location = New System.Drawing.Point(428, 190)
+        Me.CheckBox9.Location = New System.Drawing.Point(428, 216)
         Me.CheckBox9.Size = New System.Drawing.Size(236, 20)
-        Me.CheckBox9.TabIndex = 38
+        Me.CheckBox9.TabIndex = 39
         Me.CheckBox9.Text = "Prize support required"
         Me.Controls.Add(Me.CheckBox9)
         Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.Location = New System.Drawing.Point(428, 216)
+        Me.CheckBox10.Location = New System.Drawing.Point(428, 242)
         Me.CheckBox10.Size = New System.Drawing.Size(236, 20)
-        Me.CheckBox10.TabIndex = 39
+        Me.CheckBox10.TabIndex = 40
         Me.CheckBox10.Text = "Deck check used"
         Me.Controls.Add(Me.CheckBox10)
         Me.CheckBox11.Name = "CheckBox11"
-        Me.CheckBox11.Location = New System.Drawing.Point(428, 242)
+        Me.CheckBox11.Location = New System.Drawing.Point(428, 268)
         Me.CheckBox11.Size = New System.Drawing.Size(236, 20)
-        Me.CheckBox11.TabIndex = 40
+        Me.CheckBox11.TabIndex = 41
         Me.CheckBox11.Text = "Deck swap"
         Me.Controls.Add(Me.CheckBox11)
         Me.CheckBox12.Name = "CheckBox12"
-        Me.CheckBox12.Location = New System.Drawing.Point(428, 268)
+        Me.CheckBox12.Location = New System.Drawing.Point(428, 294)
         Me.CheckBox12.Size = New System.Drawing.Size(236, 20)
-        Me.CheckBox12.TabIndex = 41
+        Me.CheckBox12.TabIndex = 42
         Me.CheckBox12.Text = "Deck verification"
         Me.Controls.Add(Me.CheckBox12)
         Me.CheckBox13.Name = "CheckBox13"
-        Me.CheckBox13.Location = New System.Drawing.Point(428, 294)
+        Me.CheckBox13.Location = New System.Drawing.Point(428, 190)
         Me.CheckBox13.Size = New System.Drawing.Size(236, 20)
-        Me.CheckBox13.TabIndex = 42
+        Me.CheckBox13.TabIndex = 38
         Me.CheckBox13.Text = "Names as last name, first name"
         Me.Controls.Add(Me.CheckBox13)
         Me.Button1.Name = "Button1"
