@@ -521,9 +521,7 @@ Public Class PinDatabaseTests
             Dim main As Daddy = StartIn(run)
             UserConfig.DCIutilities = True : UserConfig.SwissSkin = True
             FinishedEvent(main)
-            main.mnuSetup.PerformClick()
-            fSetup.CheckBox2.Checked = True
-            fSetup.Button1.PerformClick()
+            PlayerTests.SetOptions(main, 2)
             main.mnuSwissSkin.PerformClick()
             With fSwissSkinPrizes.DataGridView1
                 For r As Integer = 0 To 2

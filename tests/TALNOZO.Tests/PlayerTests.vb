@@ -55,6 +55,15 @@ Public Class PlayerTests
         Return main
     End Function
 
+    ''' <summary>File > Tournament Setup with these option boxes ticked (CheckBox2 Swiss Skin, 3 pro flag, 4 age groups, 5 country codes, 7 and 8 alerts) and OK.</summary>
+    Friend Shared Sub SetOptions(ByVal main As Daddy, ByVal ParamArray boxes() As Integer)
+        main.mnuSetup.PerformClick()
+        For Each i As Integer In boxes
+            CType(fSetup.Controls("CheckBox" & i), CheckBox).Checked = True
+        Next
+        fSetup.Button1.PerformClick()
+    End Sub
+
     ''' <summary>Raises a control's event as a user's click or key would (OnDoubleClick, ...).</summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
         c.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
@@ -86,8 +95,7 @@ Public Class PlayerTests
     Public Sub EnrolsChangesListsLooksUpAndWithdrawsPlayers()
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
-            ' Players' countries are an option of the event's setup.
-            FO(nx).PlayerCountryCode = True
+            SetOptions(main, 5)
             main.mnuPlayers.PerformClick()
             Application.DoEvents()
             Assert.True(F2.Visible)
@@ -365,14 +373,17 @@ Public Class PlayerTests
         Return t
     End Function
 
+    ''' <summary>
+    ''' Edit > Import > Pro DCI Numbers flags the players of an event set up with the pro flag whom
+    ''' the file names, and the amateur standings leave them out.
+    ''' </summary>
     <Fact>
-    Public Sub ImportsProDCINumbers()
+    Public Sub ImportsProDCINumbersAndTheAmateurStandingsLeaveThemOut()
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
-            ' The event's Pro flag is a setting of Tournament Setup.
-            FO(nx).ProFlag = True
+            SetOptions(main, 3)
             main.mnuPlayers.PerformClick()
-            For n As Integer = 51 To 53
+            For n As Integer = 51 To 54
                 F2.TextBox12.Text = "0"
                 Enter(Pin(n).ToString, "P" & n, "Player")
             Next
@@ -381,8 +392,41 @@ Public Class PlayerTests
             Using answer As Timer = AnswerFileDialog(Path.GetFullPath("pros.txt"))
                 main.MenuProPins.PerformClick()
             End Using
-            Assert.Equal(New Integer() {0, 1, 1}, Enumerable.Range(1, 3).Select(Function(i) Players(i).ProFlag).ToArray())
+            Assert.Equal(New Integer() {0, 1, 1, 0}, Enumerable.Range(1, 4).Select(Function(i) Players(i).ProFlag).ToArray())
             Assert.Contains(langL(501, 1) & ": 2", run.Dialogs)
+            StandingsTests.PairNext()
+            StandingsTests.EnterRound()
+            main.mnuStanAma.PerformClick()
+            Assert.Equal({"1", "4"}, StandingsTests.Rows().Select(Function(row) row(1)).OrderBy(Function(v) v))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' In an event set up with age groups, the groups entered with the players on the Players screen
+    ''' make the groups of View > Standings by Age Group.
+    ''' </summary>
+    <Fact>
+    Public Sub StandingsByAgeGroupFollowTheGroupsEnteredWithThePlayers()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartWithEvent(run, 16)
+            SetOptions(main, 4)
+            main.mnuPlayers.PerformClick()
+            For n As Integer = 1 To 4
+                F2.TextBox4.Text = CStr(n Mod 2 + 1)
+                Enter(Pin(n).ToString, "P" & n, "Player")
+            Next
+            F2.Close()
+            StandingsTests.PairNext()
+            StandingsTests.EnterRound()
+            main.mnuStanAge.PerformClick()
+            ' A heading row for each group, then its players.
+            Dim group As String = ""
+            Dim listed As New List(Of String)
+            For Each row As String() In StandingsTests.Rows()
+                If row(0) = "" Then group = row(2) Else listed.Add(group & " " & row(1))
+            Next
+            Dim g As String = langL(1569, 1)
+            Assert.Equal({g & "1 2", g & "1 4", g & "2 1", g & "2 3"}, listed.OrderBy(Function(v) v))
         End Using
     End Sub
 End Class

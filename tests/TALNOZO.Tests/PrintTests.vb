@@ -186,7 +186,8 @@ Public Class PrintTests
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
             AddPlayers(8)
-            Players(2).Byes = 1 : Players(3).ProFlag = 1 : FO(nx).ProFlag = True
+            Players(2).Byes = 1 : Players(3).ProFlag = 1
+            PlayerTests.SetOptions(main, 3)
             PreRegister(9, "Ida Pre9", 2, 0)
             PreRegister(10, "Jon Pre10", 0, 1)
             Using a As New Answers(run)
@@ -422,7 +423,7 @@ Public Class PrintTests
                 Assert.Equal(2, EvPrizes(1).Round)
 
                 ' View > Tournament Summary lists them.
-                FO(nx).PrizeSupportRequired = True
+                PlayerTests.SetOptions(main, 9)
                 main.mnuTsummary.PerformClick()
                 Dim summary As String = fTsummary.TextBox1.Text
                 Assert.Contains("Invitation, winner " & PINmask(Players(first).Sanct, first) & " " & Players(first).FullName, summary)
@@ -431,7 +432,7 @@ Public Class PrintTests
 
                 ' Edit > Swiss Skin Format Prizes: a match won pays 10 in round 1 and 20 in round
                 ' 2, a draw 5; the players' prize money follows and the standings print it.
-                FO(nx).SwissSkin = True
+                PlayerTests.SetOptions(main, 2)
                 main.mnuSwissSkin.PerformClick()
                 With fSwissSkinPrizes.DataGridView1
                     Assert.Equal(FO(nx).ar, .Rows.Count)

@@ -44,7 +44,7 @@ Public Class StandingsTests
     End Sub
 
     ''' <summary>Perform > Pairing and the Pair button of the Swiss pairing form.</summary>
-    Private Shared Sub PairNext()
+    Friend Shared Sub PairNext()
         H1.mnuPair.PerformClick()
         Application.DoEvents()
         fSwissP.Button1.PerformClick()
@@ -55,7 +55,7 @@ Public Class StandingsTests
     ''' Edit > Results Entry of the first open tables of the current round: the player with the lower
     ''' number wins 2-0, 2-1 or draws 1-1-1, table by table in turn.
     ''' </summary>
-    Private Shared Sub EnterRound(Optional ByVal tables As Integer = 99)
+    Friend Shared Sub EnterRound(Optional ByVal tables As Integer = 99)
         Dim scores(,) As Integer = {{2, 0, 0}, {2, 1, 0}, {1, 1, 1}}
         Dim i As Integer
         H1.mnuResults.PerformClick()
@@ -145,7 +145,7 @@ Public Class StandingsTests
     End Function
 
     ''' <summary>The standings' rows as (rank, number, name, points, tiebreakers ...) from row 2 on.</summary>
-    Private Shared Function Rows() As List(Of String())
+    Friend Shared Function Rows() As List(Of String())
         Return Enumerable.Range(2, fStandings.AxMSFlexGrid1.Rows - 2).Select(Function(r) Enumerable.Range(0, fStandings.AxMSFlexGrid1.Cols).Select(Function(c) Cell(r, c)).ToArray()).ToList()
     End Function
 
@@ -243,8 +243,7 @@ Public Class StandingsTests
     ''' </summary>
     Private Shared Sub SpecialEvent(ByVal main As Daddy)
         NewEvent(main, "Special", 8)
-        ' As the event's setup leaves a pro event.
-        FO(nx).ProFlag = True
+        PlayerTests.SetOptions(main, 3)
         Players(2).ProFlag = 1 : Players(5).ProFlag = 1
         For p As Integer = 1 To 8
             Players(p).AgeGroup = p Mod 3
