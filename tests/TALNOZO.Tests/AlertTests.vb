@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports AlertHosts
 
 ''' <summary>
@@ -13,30 +12,18 @@ Public Class AlertTests
 
     ''' <summary>
     ''' A five-player event with phone and e-mail alerts (as the licence and the event's setup turn
-    ''' them on), set up in the global arrays as the event files and the player entry leave it, and
-    ''' its first round paired by Perform > Pairing: two tables and a bye.
+    ''' them on), made by File > Create Tournament and given its sanctioning number in its setup, its
+    ''' players set up in the global arrays as the player entry leaves them, and its first round
+    ''' paired by Perform > Pairing: two tables and a bye.
     ''' </summary>
-    Private Shared Sub OpenEventWithPairings()
-        ' An earlier program run's windows were disposed without closing, so nothing cleared these.
-        For Each fi As FieldInfo In GetType(Daddy).Assembly.GetType("TALNOZO.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If GetType(Form).IsAssignableFrom(fi.FieldType) AndAlso fi.FieldType IsNot GetType(Daddy) Then fi.SetValue(Nothing, Nothing)
-        Next
+    Private Shared Function OpenEventWithPairings(ByVal run As ProgramRun) As Daddy
+        Dim main As Daddy = PlayerTests.StartWithEvent(run, 16)
         UserConfig.PhoneAlerts = True
         UserConfig.EmailAlerts = True
-        Dim g As Integer = 1
-        Do Until Games(g).ResultType = 1 AndAlso Games(g).WinnerMaxGames = 2 AndAlso Not Games(g).Team
-            g += 1
-        Loop
-        nx = 1
-        strTourns(1) = "ALRT"
-        Gfmtix = g
-        swissdir = Environment.CurrentDirectory & Path.DirectorySeparatorChar
-        FO(1) = New EventData With {.ident = "ALRT", .event_name = "Alert Open", .event_sanct = "10-1234567", .sanct = True,
-            .event_date = Format(Now, "MM/dd/yy"), .EventEndDate = Format(Now, "MM/dd/yy"),
-            .CellPhoneAlert = True, .CellEmailAlert = True, .format = Games(g).format, .ar = 5, .RT = 1, .pc = True,
-            .pmwon = 3, .pmdrawn = 1, .pover = 3, .tbmw = 3, .tbmd = 1, .tbdw = 3, .tbdd = 1}
-        first()
-        asp(1) = 5
+        main.mnuSetup.PerformClick()
+        fSetup.TextBox4.Text = "10-1234567" : fSetup.CheckBox7.Checked = True : fSetup.CheckBox8.Checked = True
+        fSetup.Button1.PerformClick()
+        asp(nx) = 5
         Dim names() As String = {"Ann Able", "Bo Baker", "Cy Cole", "Di Dunn", "Ed Eton"}
         For i As Integer = 1 To 5
             Players(i) = New person With {.id = i, .Enrolled = 1, .FirstName = names(i - 1).Split(" "c)(0),
@@ -45,16 +32,17 @@ Public Class AlertTests
         H1.mnuPair.PerformClick()
         fSwissP.Button1.PerformClick()
         Application.DoEvents()
-    End Sub
+        Return main
+    End Function
 
     ''' <summary>Player p's alert for round 1 as the pairing left it: table and opponent, or the bye.</summary>
     Private Shared Function PairingOf(ByVal p As Integer) As String
-        If Oppon(1, p, 1).opponent = ByeNb Then Return langL(2026, 1)
+        If Oppon(nx, p, 1).opponent = ByeNb Then Return langL(2026, 1)
         For t As Integer = 1 To 2
-            Dim m As matchesLayout = Matches(1, t, 1)
+            Dim m As matchesLayout = Matches(nx, t, 1)
             If m.a = p OrElse m.b = p Then
                 Dim o As Integer = If(m.a = p, m.b, m.a)
-                Return langL(2025, 1) & (t + sTable(1, 1)) & " " & langL(2052, 1) & Players(o).FirstName & " " & Players(o).LastName
+                Return langL(2025, 1) & (t + sTable(nx, 1)) & " " & langL(2052, 1) & Players(o).FirstName & " " & Players(o).LastName
             End If
         Next
         Return Nothing
@@ -88,8 +76,7 @@ Public Class AlertTests
     <Fact>
     Public Sub RegistersPlayersThenSendsTheRoundsPairingsByPhoneAndEMail()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
-            OpenEventWithPairings()
+            Dim main As Daddy = OpenEventWithPairings(run)
             For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
             Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
 
@@ -154,7 +141,7 @@ Public Class AlertTests
             Assert.Contains(PairingOf(1), toAnn)
             Assert.Contains(PairingOf(3), Assert.Single(mails, Function(m) m.Contains("To: cy@example.org")))
             Assert.Contains(run.Dialogs, Function(d) d = "2" & langL(2029, 1))
-            Dim log As String = File.ReadAllText(filelog(1))
+            Dim log As String = File.ReadAllText(filelog(nx))
             Assert.Contains("3 Cell Phone pairing alerts round 1", log)
             Assert.Contains("2 e-mail pairing alerts round 1", log)
         End Using
@@ -168,8 +155,7 @@ Public Class AlertTests
     <Fact>
     Public Sub AsksForTheAccountReportsWhatFailsAndKeepsTwoMinutesBetweenUploads()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
-            OpenEventWithPairings()
+            Dim main As Daddy = OpenEventWithPairings(run)
             For Each f As String In Directory.GetFiles(MailFolder) : File.Delete(f) : Next
             Dim provider As New FtpStandIn(Path.Combine(Environment.CurrentDirectory, "provider"), 0)
             AP(1).carrier = "Verizon" : AP(1).phone = 2065551234 : AP(1).id = 1
@@ -196,7 +182,7 @@ Public Class AlertTests
             send(True, False)
             Assert.Contains(run.Dialogs, Function(d) d.StartsWith("InternetConnect Err: "))
             Assert.False(File.Exists(swissdir & "CPAtime.txt"))
-            Assert.DoesNotContain("Cell Phone", File.ReadAllText(filelog(1)))
+            Assert.DoesNotContain("Cell Phone", File.ReadAllText(filelog(nx)))
 
             txtServer = "127.0.0.1:" & provider.Port
             File.WriteAllText(swissdir & "CPAtime.txt", (DateAndTime.Timer - 100).ToString(Globalization.CultureInfo.InvariantCulture))
@@ -215,14 +201,13 @@ Public Class AlertTests
     <Fact>
     Public Sub PrintsTheDisclaimerAndSlipForTheAlertsTheEventUses()
         Using run As New ProgramRun()
-            Dim main As Daddy = run.Start()
-            OpenEventWithPairings()
+            Dim main As Daddy = OpenEventWithPairings(run)
             Dim pdf As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
             Dim started As Date = Now.AddSeconds(-1)
 
             main.mnupAlertSlip.PerformClick()
             Dim slip As String = fCellPhoneDisclaimer.TextBox1.Text
-            Assert.StartsWith("Alert Open", slip)
+            Assert.StartsWith("Test event", slip)
             Assert.Contains("Cell phone provider:", slip)
             Assert.Contains("E-mail address:", slip)
             fCellPhoneDisclaimer.Button1.PerformClick()
@@ -239,11 +224,11 @@ Public Class AlertTests
                     Next
                 End If
             Loop
-            Assert.Contains("ALERT REGISTRATION - Alert Open", page)
+            Assert.Contains("ALERT REGISTRATION - Test event", page)
             Assert.Contains("Cell phone provider:", page)
             fCellPhoneDisclaimer.Close()
 
-            FO(1).CellEmailAlert = False
+            main.mnuSetup.PerformClick() : fSetup.CheckBox8.Checked = False : fSetup.Button1.PerformClick()
             main.mnupAlertSlip.PerformClick()
             Assert.DoesNotContain("E-mail", fCellPhoneDisclaimer.TextBox1.Text)
             Assert.Contains("Cell phone number:", fCellPhoneDisclaimer.TextBox1.Text)

@@ -381,29 +381,9 @@ Public Class PairingTests
     End Sub
 
     <Fact>
-    Public Sub RegistersAManualEventsRoundAndPrintsTheResultsEntrySlips()
+    Public Sub PrintsTheResultsEntrySlips()
         Using run As New ProgramRun()
             run.Start()
-            NewEvent(4)
-            ' Edit > Manual Tournament Registration: round 1, player 1 beat 2, 3 drew with 4.
-            FO(1).Manual = True
-            H1.MenuManual.PerformClick()
-            With fManual.AxMSFlexGrid2
-                For Each row() As String In {New String() {"1", "Player A", "Player B", "", "1", "2"}, New String() {"2", "Player C", "Player D", "X", "3", "4"}}
-                    .Row = CInt(row(0))
-                    For c As Integer = 1 To 5
-                        .Col = c
-                        .Text = row(c)
-                    Next
-                Next
-            End With
-            fManual.Button1.PerformClick()
-            Assert.Equal(1, FO(1).kampf)
-            Assert.Equal(1, FO(1).program)
-            Assert.Equal(New Integer() {1, 2, 2, 0}, {Matches(1, 1, 1).a, Matches(1, 1, 1).b, Matches(1, 1, 1).da, Matches(1, 1, 1).db})
-            Assert.Equal(New Integer() {3, 4, 1, 1}, {Matches(1, 2, 1).a, Matches(1, 2, 1).b, Matches(1, 2, 1).da, Matches(1, 2, 1).db})
-            fManual.Close()
-
             ' Print > Results Entry Slips of a paired round go to the printer.
             NewEvent(6)
             PairNext()

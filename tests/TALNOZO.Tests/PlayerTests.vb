@@ -32,7 +32,7 @@ Public Class PlayerTests
     ''' Starts the program with the events folder in the test's working folder and creates a
     ''' sanctioned event of this format, which is then the open one.
     ''' </summary>
-    Private Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal format As Integer) As Daddy
+    Friend Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal format As Integer) As Daddy
         ForgetWindows()
         Goodbye = False
         Dim main As Daddy = run.Start()
@@ -374,28 +374,38 @@ Public Class PlayerTests
     End Function
 
     ''' <summary>
+    ''' An event of Magic - Standard set up with this option box ticked, four players entered on the
+    ''' Players screen (age groups 2, 1, 2, 1 and not pros, where the event asks for them), and its
+    ''' first round paired and played.
+    ''' </summary>
+    Private Shared Function PlayedEvent(ByVal run As ProgramRun, ByVal box As Integer) As Daddy
+        Dim main As Daddy = StartWithEvent(run, 16)
+        SetOptions(main, box)
+        main.mnuPlayers.PerformClick()
+        For n As Integer = 1 To 4
+            F2.TextBox4.Text = CStr(n Mod 2 + 1) : F2.TextBox12.Text = "0"
+            Enter(Pin(50 + n).ToString, "P" & n, "Player")
+        Next
+        F2.Close()
+        StandingsTests.PairNext()
+        StandingsTests.EnterRound()
+        Return main
+    End Function
+
+    ''' <summary>
     ''' Edit > Import > Pro DCI Numbers flags the players of an event set up with the pro flag whom
     ''' the file names, and the amateur standings leave them out.
     ''' </summary>
     <Fact>
     Public Sub ImportsProDCINumbersAndTheAmateurStandingsLeaveThemOut()
         Using run As New ProgramRun()
-            Dim main As Daddy = StartWithEvent(run, 16)
-            SetOptions(main, 3)
-            main.mnuPlayers.PerformClick()
-            For n As Integer = 51 To 54
-                F2.TextBox12.Text = "0"
-                Enter(Pin(n).ToString, "P" & n, "Player")
-            Next
-            F2.Close()
-            File.WriteAllLines("pros.txt", New String() {Pin(52) & vbTab & "P52 Player", Pin(60).ToString, Pin(53).ToString})
+            Dim main As Daddy = PlayedEvent(run, 3)
+            File.WriteAllLines("pros.txt", New String() {Pin(52) & vbTab & "P2 Player", Pin(60).ToString, Pin(53).ToString})
             Using answer As Timer = AnswerFileDialog(Path.GetFullPath("pros.txt"))
                 main.MenuProPins.PerformClick()
             End Using
             Assert.Equal(New Integer() {0, 1, 1, 0}, Enumerable.Range(1, 4).Select(Function(i) Players(i).ProFlag).ToArray())
             Assert.Contains(langL(501, 1) & ": 2", run.Dialogs)
-            StandingsTests.PairNext()
-            StandingsTests.EnterRound()
             main.mnuStanAma.PerformClick()
             Assert.Equal({"1", "4"}, StandingsTests.Rows().Select(Function(row) row(1)).OrderBy(Function(v) v))
         End Using
@@ -408,16 +418,7 @@ Public Class PlayerTests
     <Fact>
     Public Sub StandingsByAgeGroupFollowTheGroupsEnteredWithThePlayers()
         Using run As New ProgramRun()
-            Dim main As Daddy = StartWithEvent(run, 16)
-            SetOptions(main, 4)
-            main.mnuPlayers.PerformClick()
-            For n As Integer = 1 To 4
-                F2.TextBox4.Text = CStr(n Mod 2 + 1)
-                Enter(Pin(n).ToString, "P" & n, "Player")
-            Next
-            F2.Close()
-            StandingsTests.PairNext()
-            StandingsTests.EnterRound()
+            Dim main As Daddy = PlayedEvent(run, 4)
             main.mnuStanAge.PerformClick()
             ' A heading row for each group, then its players.
             Dim group As String = ""
