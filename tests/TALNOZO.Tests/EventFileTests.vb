@@ -140,7 +140,7 @@ Public Class EventFileTests
             fSetup.Button1.PerformClick()
             Assert.Equal(langL(2117, 1), run.Dialogs(n + 2))
             fSetup.TextBox2.Text = "03/16/24" : fSetup.TextBox10.Text = "dk"
-            fSetup.TextBox13.Text = "Head Judge" : fSetup.TextBox15.Text = "7"
+            fSetup.TextBox13.Text = "Head Judge" : fSetup.TextBox15.Text = "7" : fSetup.CheckBox6.Checked = True
             fSetup.Button1.PerformClick()
             Assert.Null(fSetup)
 
@@ -172,6 +172,9 @@ Public Class EventFileTests
             Assert.Equal("DK", FO(nx).country_code)
             Assert.Equal("Head Judge", FO(nx).HeadJudgeName)
             Assert.Equal(7, FO(nx).ar)
+            main.mnuSetup.PerformClick()
+            Assert.True(fSetup.CheckBox6.Checked)
+            fSetup.Close()
             Assert.Equal(4, FO(nx).pmwon)
             Assert.Equal(4, FO(nx).tbmw)
             Assert.Equal(100, sTable(nx, 1))
