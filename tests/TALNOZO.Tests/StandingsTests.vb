@@ -243,7 +243,8 @@ Public Class StandingsTests
     ''' </summary>
     Private Shared Sub SpecialEvent(ByVal main As Daddy)
         NewEvent(main, "Special", 8)
-        PlayerTests.SetOptions(main, 3)
+        ' As the event's setup leaves a pro event.
+        FO(nx).ProFlag = True
         Players(2).ProFlag = 1 : Players(5).ProFlag = 1
         For p As Integer = 1 To 8
             Players(p).AgeGroup = p Mod 3
