@@ -32,7 +32,7 @@ Public Class PlayerTests
     ''' Starts the program with the events folder in the test's working folder and creates a
     ''' sanctioned event of this format, which is then the open one.
     ''' </summary>
-    Private Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal format As Integer) As Daddy
+    Friend Shared Function StartWithEvent(ByVal run As ProgramRun, ByVal format As Integer) As Daddy
         ForgetWindows()
         Goodbye = False
         Dim main As Daddy = run.Start()
@@ -54,6 +54,15 @@ Public Class PlayerTests
         Application.DoEvents()
         Return main
     End Function
+
+    ''' <summary>File > Tournament Setup with these option boxes ticked (CheckBox2 Swiss Skin, 3 pro flag, 4 age groups, 5 country codes, 7 and 8 alerts) and OK.</summary>
+    Friend Shared Sub SetOptions(ByVal main As Daddy, ByVal ParamArray boxes() As Integer)
+        main.mnuSetup.PerformClick()
+        For Each i As Integer In boxes
+            CType(fSetup.Controls("CheckBox" & i), CheckBox).Checked = True
+        Next
+        fSetup.Button1.PerformClick()
+    End Sub
 
     ''' <summary>Raises a control's event as a user's click or key would (OnDoubleClick, ...).</summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
@@ -86,8 +95,7 @@ Public Class PlayerTests
     Public Sub EnrolsChangesListsLooksUpAndWithdrawsPlayers()
         Using run As New ProgramRun()
             Dim main As Daddy = StartWithEvent(run, 16)
-            ' Players' countries are an option of the event's setup.
-            FO(nx).PlayerCountryCode = True
+            SetOptions(main, 5)
             main.mnuPlayers.PerformClick()
             Application.DoEvents()
             Assert.True(F2.Visible)
@@ -363,24 +371,61 @@ Public Class PlayerTests
         Return t
     End Function
 
+    ''' <summary>
+    ''' An event of Magic - Standard set up with this option box ticked, four players entered on the
+    ''' Players screen (age groups 2, 1, 2, 1 and not pros, where the event asks for them), and its
+    ''' first round paired and played.
+    ''' </summary>
+    Private Shared Function PlayedEvent(ByVal run As ProgramRun, ByVal box As Integer) As Daddy
+        Dim main As Daddy = StartWithEvent(run, 16)
+        SetOptions(main, box)
+        main.mnuPlayers.PerformClick()
+        For n As Integer = 1 To 4
+            F2.TextBox4.Text = CStr(n Mod 2 + 1) : F2.TextBox12.Text = "0"
+            Enter(Pin(50 + n).ToString, "P" & n, "Player")
+        Next
+        F2.Close()
+        StandingsTests.PairNext()
+        StandingsTests.EnterRound()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Edit > Import > Pro DCI Numbers flags the players of an event set up with the pro flag whom
+    ''' the file names, and the amateur standings leave them out.
+    ''' </summary>
     <Fact>
-    Public Sub ImportsProDCINumbers()
+    Public Sub ImportsProDCINumbersAndTheAmateurStandingsLeaveThemOut()
         Using run As New ProgramRun()
-            Dim main As Daddy = StartWithEvent(run, 16)
-            ' The event's Pro flag is a setting of Tournament Setup.
-            FO(nx).ProFlag = True
-            main.mnuPlayers.PerformClick()
-            For n As Integer = 51 To 53
-                F2.TextBox12.Text = "0"
-                Enter(Pin(n).ToString, "P" & n, "Player")
-            Next
-            F2.Close()
-            File.WriteAllLines("pros.txt", New String() {Pin(52) & vbTab & "P52 Player", Pin(60).ToString, Pin(53).ToString})
+            Dim main As Daddy = PlayedEvent(run, 3)
+            File.WriteAllLines("pros.txt", New String() {Pin(52) & vbTab & "P2 Player", Pin(60).ToString, Pin(53).ToString})
             Using answer As Timer = AnswerFileDialog(Path.GetFullPath("pros.txt"))
                 main.MenuProPins.PerformClick()
             End Using
-            Assert.Equal(New Integer() {0, 1, 1}, Enumerable.Range(1, 3).Select(Function(i) Players(i).ProFlag).ToArray())
+            Assert.Equal(New Integer() {0, 1, 1, 0}, Enumerable.Range(1, 4).Select(Function(i) Players(i).ProFlag).ToArray())
             Assert.Contains(langL(501, 1) & ": 2", run.Dialogs)
+            main.mnuStanAma.PerformClick()
+            Assert.Equal({"1", "4"}, StandingsTests.Rows().Select(Function(row) row(1)).OrderBy(Function(v) v))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' In an event set up with age groups, the groups entered with the players on the Players screen
+    ''' make the groups of View > Standings by Age Group.
+    ''' </summary>
+    <Fact>
+    Public Sub StandingsByAgeGroupFollowTheGroupsEnteredWithThePlayers()
+        Using run As New ProgramRun()
+            Dim main As Daddy = PlayedEvent(run, 4)
+            main.mnuStanAge.PerformClick()
+            ' A heading row for each group, then its players.
+            Dim group As String = ""
+            Dim listed As New List(Of String)
+            For Each row As String() In StandingsTests.Rows()
+                If row(0) = "" Then group = row(2) Else listed.Add(group & " " & row(1))
+            Next
+            Dim g As String = langL(1569, 1)
+            Assert.Equal({g & "1 2", g & "1 4", g & "2 1", g & "2 3"}, listed.OrderBy(Function(v) v))
         End Using
     End Sub
 End Class
