@@ -416,7 +416,7 @@ Partial Public Class frmSideMain2
         Me.Command15.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Command15.Location = New System.Drawing.Point(128, 43)
         Me.Command15.Name = "Command15"
-        Me.Command15.Size = New System.Drawing.Size(104, 21)
+        Me.Command15.Size = New System.Drawing.Size(104, 23)
         Me.Command15.TabIndex = 3
         Me.Command15.Text = "Co&mpleted"
         Me.Command15.UseVisualStyleBackColor = False
@@ -428,7 +428,7 @@ Partial Public Class frmSideMain2
         Me.Command10.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Command10.Location = New System.Drawing.Point(8, 43)
         Me.Command10.Name = "Command10"
-        Me.Command10.Size = New System.Drawing.Size(112, 21)
+        Me.Command10.Size = New System.Drawing.Size(112, 23)
         Me.Command10.TabIndex = 2
         Me.Command10.Text = "&Running"
         Me.Command10.UseVisualStyleBackColor = False
@@ -440,7 +440,7 @@ Partial Public Class frmSideMain2
         Me.Command6.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Command6.Location = New System.Drawing.Point(128, 16)
         Me.Command6.Name = "Command6"
-        Me.Command6.Size = New System.Drawing.Size(104, 21)
+        Me.Command6.Size = New System.Drawing.Size(104, 23)
         Me.Command6.TabIndex = 1
         Me.Command6.Text = "F&ull"
         Me.Command6.UseVisualStyleBackColor = False
@@ -452,7 +452,7 @@ Partial Public Class frmSideMain2
         Me.Command9.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Command9.Location = New System.Drawing.Point(8, 16)
         Me.Command9.Name = "Command9"
-        Me.Command9.Size = New System.Drawing.Size(112, 21)
+        Me.Command9.Size = New System.Drawing.Size(112, 23)
         Me.Command9.TabIndex = 0
         Me.Command9.Text = "&Open"
         Me.Command9.UseVisualStyleBackColor = False
