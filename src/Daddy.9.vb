@@ -122,6 +122,8 @@ Partial Public Class Daddy
             Goodbye = True
             H2.Show()
             Goodbye = False
+            ' Load and Activated list nothing while Goodbye is set, so the folder is listed here.
+            H2.vis_tfiles()
         End If
         Cursor = Cursors.Default
     End Sub

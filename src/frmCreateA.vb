@@ -136,7 +136,9 @@ Public Class frmCreateA
         OpdatStatusBar()
         menu_management()
         OpdatStatus()
-        If H2 IsNot Nothing Then H2.NewTournament = True
+        ' The tournaments window lists the new event now, as Prolong does: File > Open Tournament
+        ' shows a window that exists without listing, and Mono raises no Activated there.
+        If H2 IsNot Nothing Then H2.vis_tfiles()
         mpswitch = 1 : CalcSwitch = True
         Me.Close()
     End Sub

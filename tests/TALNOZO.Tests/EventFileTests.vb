@@ -221,6 +221,28 @@ Public Class EventFileTests
     End Sub
 
     ''' <summary>
+    ''' The close lists the folder in a tournaments window that it makes anew, and an event made while
+    ''' the window exists is listed by File > Open Tournament; the newest date comes first.
+    ''' </summary>
+    <Fact>
+    Public Sub EventsMadeInThisSessionAreListedAfterTheCloseAndByOpenTournament()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 16, "Friday Night", "03/15/24", "03/15/24")
+            Dim first As String = FO(nx).ident
+            main.mnuClose.PerformClick()
+            Assert.Equal({first}, Listed())
+            Create(main, 16, "Saturday", "03/16/24", "03/16/24")
+            main.mnuTournament.PerformClick()
+            Assert.Equal({FO(nx).ident, first}, Listed())
+        End Using
+    End Sub
+
+    Private Shared Function Listed() As String()
+        Return H2.ListView1.Items.Cast(Of ListViewItem)().Select(Function(it) it.SubItems(it.SubItems.Count - 1).Text).ToArray()
+    End Function
+
+    ''' <summary>
     ''' Five players, one deleted, as player entry leaves them; the four others play every round
     ''' through Perform > Pairing and Edit > Results Entry.
     ''' </summary>
