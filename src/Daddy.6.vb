@@ -107,6 +107,10 @@ Partial Public Class Daddy
     End Sub
 
     Public Function PrevInstance() As Boolean
+        ' Under Mono this process bears the program's name, but another copy the runtime's
+        ' (mono-sgen), with the program's exe on its command line. A host that loads the program
+        ' (a test runner) is no copy of it and looks for none.
+        If Reflection.Assembly.GetEntryAssembly Is Reflection.Assembly.GetExecutingAssembly AndAlso System.Diagnostics.Process.GetProcessesByName("mono-sgen").Any(Function(p) File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(Path.GetFileName(Application.ExecutablePath))) Then Return True
         ' The count includes this process, so more than one means another process with the same
         ' name is running.
         If System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1 Then

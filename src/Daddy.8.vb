@@ -361,7 +361,8 @@ Err_Renamed:
                 ' an explicit OK.
                 B = MsgBox(langL(960, 1), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2)
                 If B <> MsgBoxResult.Ok Then
-                    Application.Exit()
+                    ' As at Err_Renamed, the exit waits until the start has shown the main window.
+                    BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
                     Exit Sub
                 End If
             End If
