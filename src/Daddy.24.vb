@@ -113,6 +113,7 @@ Partial Public Class Daddy
 											Players(asp(z)).Field4 = "0"
 											Aktive(nx) = Aktive(nx) + 1
 											Enrolled(nx) = Enrolled(nx) + 1
+											SavePlayers()
 											If F2 Is Nothing = False Then
 												F2.ServerInputUpdate()
 												F2.UpdateCounters()
@@ -283,6 +284,7 @@ Partial Public Class Daddy
 											If Players(z).Drop = 0 Then
 												Players(z).Drop = fnum1
 												Players(z).Status = 1
+												SavePlayers()
 											End If
 										End If
 									End If
@@ -300,6 +302,7 @@ Partial Public Class Daddy
 											If Players(z).Drop = FO(nx).program Then
 												Players(z).Drop = 0
 												Players(z).Status = 0
+												SavePlayers()
 											End If
 										End If
 									End If

@@ -104,7 +104,8 @@ Public Class ClientServerTests
     ''' <summary>
     ''' The program as the server, the test as a client that sends lines as a client copy does: a
     ''' new player and a chat line before round 1, then a result, a drop, a penalty (shown with its
-    ''' name) and the round's last results, which complete the round.
+    ''' name) and the round's last results, which complete the round. The new player and the drop
+    ''' are in the server's player file.
     ''' </summary>
     <Fact>
     Public Sub ServerAppliesTheLinesOfAClientToItsEvent()
@@ -134,6 +135,7 @@ Public Class ClientServerTests
                           "CPHT" & vbTab & "XXXX" & vbTab & "50" & vbTab & "other event",
                           CsLine(50, "Test message from table 4"))
                 RunUntil(Function() fNM.TextBox10.Text.StartsWith("Test message from table 4"), "the chat line")
+                Assert.Contains("Berg", File.ReadAllText(filedelt(nx)))
                 Assert.Equal(7, asp(nx))
                 Assert.Equal("J" & ChrW(246) & "rg Berg", Players(7).FullName)
                 Assert.Equal(MakeDigit2(7), Players(7).Sanct)
@@ -167,6 +169,8 @@ Public Class ClientServerTests
                 Assert.Equal(2, Matches(nx, 1, 1).da)
                 Assert.Equal(1, Matches(nx, 1, 1).db)
                 Assert.Equal(3, Oppon(nx, a, 1).points)
+                ' The players as a restart reads them from the player file.
+                LoadPlayers()
                 Assert.Equal(1, Players(c).Drop)
                 Assert.Equal(1, Players(c).Status)
                 Assert.Equal("a comment, with a comma", Warning(1).Comment)
