@@ -79,6 +79,7 @@ Partial Public Class Daddy
 												End If
 											Next j
 										End If
+										SavePlayers()
 
 										If F2 Is Nothing = False Then
 											F2.ServerInputUpdate()
