@@ -10,7 +10,7 @@ Module ModStandings
     ''' Shows the standings window (fStandings) of the open event as ComputePT last ranked it, in the
     ''' form the flags ask: Provi (provisional, computed here over the round being entered), mpswitch
     ''' 88 (after an earlier round), SelRange (a range of rounds), Amateur, swGroupStand (by age group
-    ''' or clan).
+    ''' or clan). A prolonged event's entries carry their start points in, as the print counts them.
     ''' </summary>
     Public Sub DisplayStandings()
         If nx = 0 Then Exit Sub
@@ -20,6 +20,7 @@ Module ModStandings
             ComputePT()
             CalcSwitch = True
         End If
+        If FO(nx).Prolong AndAlso Not SelRange AndAlso mpswitch = 1 Then AddStartPoints()
         If fStandings Is Nothing Then
             fStandings = New frmStandings
             fStandings.MdiParent = H1

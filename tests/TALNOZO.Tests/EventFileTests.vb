@@ -262,7 +262,7 @@ Public Class EventFileTests
             Dim pf As frmProlong = fProlong
             Invoke(pf, "frmProlong_Activated")
             Dim day2 As String = pf.Label2.Text
-            pf.TextBox1.Text = "Grand Prix Day 2"
+            pf.TextBox1.Text = "Grand Prix Day 2" : pf.RadioButton2.Checked = True
             pf.Button1.PerformClick()
             Assert.Null(fProlong)
             ' The open event is still day 1, reloaded.
@@ -279,6 +279,16 @@ Public Class EventFileTests
             Assert.Equal("Cy Ray", Players(2).FullName)
             Assert.Equal(won, Enumerable.Range(1, 4).Select(Function(p) Players(p).Carried).ToArray())
             Assert.Equal(0, Players(2).Points)
+
+            ' View > Standings after day 2's first round counts the carried points, as the print does.
+            H1.mnuPair.PerformClick()
+            fSwissP.Button1.PerformClick()
+            PlayoffTests.EnterAll(1)
+            main.mnuStandings.PerformClick()
+            Dim list As List(Of String()) = StandingsTests.Rows()
+            Dim totals() As Integer = list.Select(Function(row) CInt(row(3))).ToArray()
+            Assert.Equal(list.Select(Function(row) Players(CInt(row(1))).Points + Players(CInt(row(1))).Carried), totals)
+            Assert.Equal(totals.OrderByDescending(Function(t) t), totals)
         End Using
     End Sub
 
