@@ -1364,7 +1364,7 @@ INSERT INTO Dialogs VALUES (2080, 'The server files do not belong to this tourna
 INSERT INTO Dialogs VALUES (2081, 'No server is running.');
 INSERT INTO Dialogs VALUES (2082, 'Server code:');
 INSERT INTO Dialogs VALUES (2083, 'No server files found for this code.');
-INSERT INTO Dialogs VALUES (2084, 'The finishing order can only be entered when all rounds are entered.');
+INSERT INTO Dialogs VALUES (2084, 'The finishing order can only be entered when at least one round is entered.');
 INSERT INTO Dialogs VALUES (2087, 'The page setup has been reset.');
 INSERT INTO Dialogs VALUES (2088, 'Country');
 INSERT INTO Dialogs VALUES (2089, 'Please enter the finishing order first.');

@@ -482,9 +482,8 @@ fm10:
         End With
         H1.mnuDCIupload.Enabled = False
 
-        ' Stops when no row counted or the count equals the current FO(nx).ar; mnuDCIupload stays
-        ' disabled in that case.
-        If FO(nx).kampf = ar Or FO(nx).kampf <= 0 Then
+        ' Stops when no row counted; mnuDCIupload stays disabled in that case.
+        If FO(nx).kampf <= 0 Then
             MsgBox(langL(2084, 1), MsgBoxStyle.Information)
             AxMSFlexGrid2.redraw = True
             Exit Sub

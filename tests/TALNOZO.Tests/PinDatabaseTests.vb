@@ -548,15 +548,15 @@ Public Class PinDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' A manual-entry event, as File > Create Tournament makes one: Edit > Manual Tournament
-    ''' Registration takes its round (1 beat 2, 3 drew with 4) and its finishing order, and the
-    ''' event's report lists the round's matches and the finishing order.
+    ''' A manual-entry event of one round, as File > Create Tournament makes one: Edit > Manual
+    ''' Tournament Registration takes that round (1 beat 2, 3 drew with 4) and its finishing order,
+    ''' again on a second Save, and the event's report lists the round's matches and the finishing order.
     ''' </summary>
     <Fact>
     Public Sub RegistersAManualEventMadeAtItsCreationAndReportsIt()
         Using run As New ProgramRun()
             Dim main As Daddy = StartIn(run)
-            Create(main, 3, manual:=True)
+            Create(main, 1, manual:=True)
             AddPlayers(4)
             main.MenuManual.PerformClick()
             With fManual.AxMSFlexGrid2
@@ -570,6 +570,8 @@ Public Class PinDatabaseTests
             End With
             fManual.Button4.PerformClick()
             Assert.Equal(1, FO(nx).kampf)
+            fManual.Button1.PerformClick()
+            Assert.Equal({langL(1921, 1), langL(1921, 1)}, run.Dialogs)
             main.mnuSetup.PerformClick()
             fSetup.TextBox10.Text = "DK" : fSetup.TextBox13.Text = "Hugo Head" : fSetup.TextBox14.Text = Pin(901)
             fSetup.Button1.PerformClick()
