@@ -1219,7 +1219,6 @@ ShowRadioButtons:
                         File.Delete(fileRatings(nx))
                         File.Copy(fileCSFolder & "\" & strTourns(nx) & "327.dat", swissdir & strTourns(nx) & "327.dat")
                         Application.DoEvents()
-                        PopulateRatings2()
                     End If
                 End If
                 LoadPlayers()
