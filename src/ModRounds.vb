@@ -21,13 +21,22 @@ Module ModRounds
         For r = 1 To UBound(SMA, 2)
             If SMA(nx, r, 3) > 0 Then ranked.Add(CInt(SMA(nx, r, 3)))
         Next
-        ranked = ranked.OrderByDescending(Function(k) StartTotal(k)).ToList()
+        ranked = ranked.OrderByDescending(Function(k) StartTotal(k)).ThenByDescending(Function(k) TieKey(k), StringComparer.Ordinal).ToList()
         For r = 1 To ranked.Count
             SMA(nx, r, 1) = StartTotal(ranked(r - 1))
             SMA(nx, r, 3) = ranked(r - 1)
         Next
         ProlongedInclude(nx) = True
     End Sub
+
+    ''' <summary>ComputePT's sort key after the points: the event's tiebreakers, then the entry number.</summary>
+    Private Function TieKey(ByVal k As Integer) As String
+        Dim key As String = ""
+        For Each tbk As Integer In {Games(Gfmtix).Tiebreaker1, Games(Gfmtix).Tiebreaker2, Games(Gfmtix).Tiebreaker3}
+            If tbk > 0 Then key = key & FindTiebreakerValueString(k, tbk)
+        Next
+        Return key & Format$(10000 - k, "00000")
+    End Function
 
     ''' <summary>The standing points ComputePT gave an entry, with the points it carried.</summary>
     Private Function StartTotal(ByVal k As Integer) As Integer

@@ -302,15 +302,17 @@ Public Class EventFileTests
             Assert.Equal(won, Enumerable.Range(1, 4).Select(Function(p) Players(p).Carried).ToArray())
             Assert.Equal(0, Players(2).Points)
 
-            ' View > Standings after day 2's first round counts the carried points, as the print does.
+            ' View > Standings after day 2's first round counts the carried points, as the print does;
+            ' the lower carried points win each table, so equal totals follow the tiebreakers (OMWP first).
             H1.mnuPair.PerformClick()
             fSwissP.Button1.PerformClick()
-            PlayoffTests.EnterAll(1)
+            PlayoffTests.EnterAll(1, "0", "2")
             main.mnuStandings.PerformClick()
             Dim list As List(Of String()) = StandingsTests.Rows()
             Dim totals() As Integer = list.Select(Function(row) CInt(row(3))).ToArray()
             Assert.Equal(list.Select(Function(row) Players(CInt(row(1))).Points + Players(CInt(row(1))).Carried), totals)
-            Assert.Equal(totals.OrderByDescending(Function(t) t), totals)
+            Assert.Equal({6, 6, 3, 3}, totals)
+            Assert.True(Val(list(0)(4)) > Val(list(1)(4)) AndAlso Val(list(2)(4)) > Val(list(3)(4)))
         End Using
     End Sub
 

@@ -71,14 +71,14 @@ Public Class PlayoffTests
         End Try
     End Sub
 
-    ''' <summary>Edit > Results Entry: side A wins every open table of the round 2-0; then Close.</summary>
-    Friend Shared Sub EnterAll(ByVal r As Integer)
+    ''' <summary>Edit > Results Entry: every open table of the round gets games a-b (side A wins 2-0 unless told); then Close.</summary>
+    Friend Shared Sub EnterAll(ByVal r As Integer, Optional ByVal a As String = "2", Optional ByVal b As String = "0")
         H1.mnuResults.PerformClick()
         Application.DoEvents()
         For Each t As Integer In OpenTables(r)
             R1.TextBox1.Text = CStr(TableNo(r, t))
-            R1.TextBox2.Text = "2"
-            R1.TextBox3.Text = "0"
+            R1.TextBox2.Text = a
+            R1.TextBox3.Text = b
             R1.TextBox4.Text = "0"
             R1.Button1.PerformClick()
         Next
