@@ -143,6 +143,7 @@ Partial Public Class Daddy
 												Exit For
 											End If
 										Next j
+										SavePlayers()
 										If F2 Is Nothing = False Then
 											F2.ServerInputUpdate()
 										End If

@@ -103,9 +103,9 @@ Public Class ClientServerTests
 
     ''' <summary>
     ''' The program as the server, the test as a client that sends lines as a client copy does: a
-    ''' new player and a chat line before round 1, then a result, a drop, a penalty (shown with its
-    ''' name) and the round's last results, which complete the round. The new player and the drop
-    ''' are in the server's player file.
+    ''' new player, a change of a player and a chat line before round 1, then a result, a drop, a
+    ''' penalty (shown with its name) and the round's last results, which complete the round. The
+    ''' new player, the change and the drop are in the server's player file.
     ''' </summary>
     <Fact>
     Public Sub ServerAppliesTheLinesOfAClientToItsEvent()
@@ -128,14 +128,16 @@ Public Class ClientServerTests
                 ' The event's files are there for the clients.
                 Assert.Equal(File.ReadAllText(filedelt(nx)), File.ReadAllText(folder & "\" & ident & "302.dat"))
 
-                ' Before round 1, with the Players screen open: a new player comes; a line of
-                ' another event is left alone.
+                ' Before round 1, with the Players screen open: a new player comes, a player is
+                ' changed; a line of another event is left alone.
                 main.mnuPlayers.PerformClick()
                                 SendLines(port, CsLine(2, "J" & ChrW(246) & "rg", "Berg", "J" & ChrW(246) & "rg Berg", "DE", MakeDigit2(7), 0, 0, 0, "", ""),
+                          CsLine(3, Players(1).Sanct, "Ada", "Renamed", "Ada Renamed", "US", 0, 0, ""),
                           "CPHT" & vbTab & "XXXX" & vbTab & "50" & vbTab & "other event",
                           CsLine(50, "Test message from table 4"))
                 RunUntil(Function() fNM.TextBox10.Text.StartsWith("Test message from table 4"), "the chat line")
                 Assert.Contains("Berg", File.ReadAllText(filedelt(nx)))
+                Assert.Contains("Ada Renamed", File.ReadAllText(filedelt(nx)))
                 Assert.Equal(7, asp(nx))
                 Assert.Equal("J" & ChrW(246) & "rg Berg", Players(7).FullName)
                 Assert.Equal(MakeDigit2(7), Players(7).Sanct)
