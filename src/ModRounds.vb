@@ -21,7 +21,7 @@ Module ModRounds
         For r = 1 To UBound(SMA, 2)
             If SMA(nx, r, 3) > 0 Then ranked.Add(CInt(SMA(nx, r, 3)))
         Next
-        ranked = ranked.OrderByDescending(Function(k) StartTotal(k)).ThenByDescending(Function(k) TieKey(k), StringComparer.Ordinal).ToList()
+        ranked = ranked.OrderByDescending(Function(k) StartTotal(k)).ThenByDescending(Function(k) TieKey(k), StringComparer.CurrentCultureIgnoreCase).ToList()
         For r = 1 To ranked.Count
             SMA(nx, r, 1) = StartTotal(ranked(r - 1))
             SMA(nx, r, 3) = ranked(r - 1)
