@@ -1,6 +1,18 @@
 Option Strict Off
 Option Explicit On
 Module ModCompute
+    ''' <summary>
+    ''' ComputePT's sort key after the points: the tiebreaker strings of Games(Gfmtix), then 10000 -
+    ''' k in five digits. AddStartPoints breaks a prolonged event's equal totals by it too.
+    ''' </summary>
+    Friend Function TieKey(ByVal k As Integer) As String
+        Dim key As String = ""
+        For Each tbk As Integer In {Games(Gfmtix).Tiebreaker1, Games(Gfmtix).Tiebreaker2, Games(Gfmtix).Tiebreaker3}
+            If tbk > 0 Then key = key & FindTiebreakerValueString(k, tbk)
+        Next
+        Return key & Format$(10000 - k, "00000")
+    End Function
+
     '------------------------------------------------------------------
     'Main Points computation routine. SelRange and Lastcut switches decide
     'on the swiss round range of the routine - first, last or only one.
@@ -852,16 +864,10 @@ keepcalc:
                 ' The sort key is points in three digits, then each tiebreaker string, then 10000
                 ' - r in five digits. String order matches numeric order only while points stay
                 ' within 0..999 and r stays below 10000.
-                sortstring = Format$(Accum1(r).Points, "000")
-                For i = 1 To 3
-                    If TBreaker(i) > 0 Then
-                        sortstring = sortstring & FindTiebreakerValueString(r, TBreaker(i))
-                    End If
-                Next i
                 ' Example: 9 points for entry 12 gives "009" + tiebreakers + "09988", with 12
                 ' after the tab in column 1. On full ties the lower entry number gets the larger
                 ' suffix and ranks higher.
-                sortstring = sortstring & Format$(10000 - r, "00000") & vbTab & r.ToString
+                sortstring = Format$(Accum1(r).Points, "000") & TieKey(r) & vbTab & r.ToString
                 .AddItem(sortstring)
             Next r
             .Row = 1

@@ -29,15 +29,6 @@ Module ModRounds
         ProlongedInclude(nx) = True
     End Sub
 
-    ''' <summary>ComputePT's sort key after the points: the event's tiebreakers, then the entry number.</summary>
-    Private Function TieKey(ByVal k As Integer) As String
-        Dim key As String = ""
-        For Each tbk As Integer In {Games(Gfmtix).Tiebreaker1, Games(Gfmtix).Tiebreaker2, Games(Gfmtix).Tiebreaker3}
-            If tbk > 0 Then key = key & FindTiebreakerValueString(k, tbk)
-        Next
-        Return key & Format$(10000 - k, "00000")
-    End Function
-
     ''' <summary>The standing points ComputePT gave an entry, with the points it carried.</summary>
     Private Function StartTotal(ByVal k As Integer) As Integer
         If FO(nx).Team Then Return Team(k).Points + Team(k).Carried
