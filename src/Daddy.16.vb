@@ -320,6 +320,7 @@ Partial Public Class Daddy
         Exit Sub
 ' On error the cursor is restored, the message is shown, and the file number is closed.
 L11:
+        fStandings.AxMSFlexGrid1.Redraw = True
         Me.Cursor = Cursors.Default
         MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         FileClose(i3)
