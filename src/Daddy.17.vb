@@ -103,7 +103,16 @@ Partial Public Class Daddy
                         End If
                     End If
                 End If
-                If .ShowDialog <> DialogResult.OK Then Exit Sub
+                If .ShowDialog <> DialogResult.OK Then
+                    If da = 1 OrElse da = 6 Then
+                        M2.AxMSFlexGrid1.Redraw = True
+                        If Not M1 Is Nothing Then M1.Visible = True
+                    Else
+                        M1.AxMSFlexGrid1.Redraw = True
+                        If Not M2 Is Nothing Then M2.Visible = True
+                    End If
+                    Exit Sub
+                End If
                 Datz = .FileName
             End With
         Else 'Sideboard
@@ -629,7 +638,7 @@ Partial Public Class Daddy
                                         datei = datei & nam & "</td></tr>"
                                     Else
                                         datei = datei _
-                                        & VB6.Format(nam, "{0,-28}")
+                                        & String.Format("{0,-28}", nam)
                                     End If
                                 Else
                                     M1.AxMSFlexGrid1.Row = y
@@ -721,7 +730,7 @@ Partial Public Class Daddy
                                 If SB_switch = False Then
                                     For x = 1 To anr - 2
                                         M2.AxMSFlexGrid1.Col = x
-                                        datei = datei & VB6.Format(M2.AxMSFlexGrid1.Text, "{0,-28}") & " "
+                                        datei = datei & String.Format("{0,-28}", M2.AxMSFlexGrid1.Text) & " "
                                     Next
                                     M2.AxMSFlexGrid1.Col = anr - 1
                                     datei = datei & M2.AxMSFlexGrid1.Text
