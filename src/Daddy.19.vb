@@ -131,9 +131,9 @@ Partial Public Class Daddy
 
                 Case 2
                     For P = PRG - 1 To 0 Step -1
-                        ' "@@" pads the number to two characters, like {0,2} in the other
+                        ' {0,2} pads the number to two characters, as in the other
                         ' handlers.
-                        .Items.Add(Format(P + 1, "@@") & " " & langL(41, 1))
+                        .Items.Add(String.Format("{0,2}", (P + 1).ToString()) & " " & langL(41, 1))
                     Next
                 Case Else
 
@@ -177,7 +177,7 @@ Partial Public Class Daddy
 
                 Case 2
                     For P = PRG - 1 To 0 Step -1
-                        .Items.Add(Format(P + 1, "@@") & " " & langL(41, 1))
+                        .Items.Add(String.Format("{0,2}", (P + 1).ToString()) & " " & langL(41, 1))
                     Next
                 Case Else
 
