@@ -154,9 +154,9 @@ L0:
                             Else
                                 s = s & vbTab & " "
                             End If
-                            ' In a team event every member is marked with "*", whatever the
-                            ' player's own ProFlag.
-                            If FO(nx).ProFlag Then s = s & vbTab & "*"
+                            ' In a team event each member of a team whose ProFlag is 0 is marked
+                            ' with "*".
+                            If FO(nx).ProFlag AndAlso Team(ip).ProFlag = 0 Then s = s & vbTab & "*"
                             PrintLine(i1, s)
                         End If
                         If Team(ip).p2 > 0 Then
@@ -166,7 +166,7 @@ L0:
                             Else
                                 s = s & vbTab & " "
                             End If
-                            If FO(nx).ProFlag Then s = s & vbTab & "*"
+                            If FO(nx).ProFlag AndAlso Team(ip).ProFlag = 0 Then s = s & vbTab & "*"
                             PrintLine(i1, s)
                         End If
                         If FO(nx).team_size = 3 Then
@@ -177,7 +177,7 @@ L0:
                                 Else
                                     s = s & vbTab & " "
                                 End If
-                                If FO(nx).ProFlag Then s = s & vbTab & "*"
+                                If FO(nx).ProFlag AndAlso Team(ip).ProFlag = 0 Then s = s & vbTab & "*"
                                 PrintLine(i1, s)
                             End If
                         End If
@@ -189,6 +189,11 @@ L0:
         End If
 
         FileClose(i1)
+        If Err.Number <> 0 Then
+            Me.Cursor = Cursors.Default
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         ' After the file is closed, ComputePT runs again with mpswitch 1.
         If CalcOK And FO(nx).Prolong = False Then GoTo L2
         mpswitch = 1
