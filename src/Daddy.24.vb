@@ -388,8 +388,10 @@ Partial Public Class Daddy
 							End If
 
 						Case 50
-							fNM.TextBox10.Text = n1(3) & Chr(13) & Chr(10) & fNM.TextBox10.Text
-							Application.DoEvents()
+							If fNM Is Nothing = False Then
+								fNM.TextBox10.Text = n1(3) & Chr(13) & Chr(10) & fNM.TextBox10.Text
+								Application.DoEvents()
+							End If
 					End Select
 				End If
 			End If
