@@ -475,7 +475,7 @@ hell:
         End While
         FileClose(fnr)
         counter = counter - 1
-        If counter > 1 Then
+        If counter >= 1 Then
             ReDim Preserve FTprizes(counter)
         Else
             ReDim FTprizes(2)
