@@ -375,9 +375,16 @@ Err_Renamed:
             ' program folder.
             If File.Exists(AppPath & "tsudir.txt") Then
                 k = FreeFile()
-                FileOpen(k, AppPath & "tsudir.txt", OpenMode.Input)
-                Input(k, swissdir)
-                FileClose(k)
+                Try
+                    FileOpen(k, AppPath & "tsudir.txt", OpenMode.Input)
+                    Input(k, swissdir)
+                Catch E15 As Exception
+                    swissdir = AppPath
+                    Media.SystemSounds.Exclamation.Play()
+                    MsgBox(E15.Message, MsgBoxStyle.Exclamation)
+                Finally
+                    FileClose(k)
+                End Try
             Else
                 swissdir = AppPath
             End If
