@@ -1596,6 +1596,9 @@ skipex3:
             'part 1: opponents win %=====================================
             '-----------------------------------------------------------------
             If Not FO(nx).Team Then
+                Accum1(ix).OOMWP = 0
+                Accum1(ix).OOGWP = 0
+                m2 = 0
                 For g1 = tbsr4 To r4
                     e1 = Oppon(nx, ix, g1).opponent
                     ' Opponent numbers outside 1..y4, including 0 for no pairing, are skipped in
@@ -1603,9 +1606,6 @@ skipex3:
                     If e1 <= 0 OrElse e1 > y4 _
                             Then GoTo skiptfx
                     y2 = e1
-                    Accum1(ix).OOMWP = 0
-                    Accum1(ix).OOGWP = 0
-                    m2 = 0
                     For g2 = tbsr4 To r4
                         e2 = Oppon(nx, y2, g2).opponent
                         If e2 <= 0 OrElse e2 > y4 _
@@ -1625,25 +1625,25 @@ skipex3:
                         End If
 skiptfx2:
                     Next g2
-                    If m2 > 0 Then
-                        Accum1(ix).OOMWP = Accum1(ix).OOMWP / m2
-                        Accum1(ix).OOGWP = Accum1(ix).OOGWP / m2
-                    Else
-                        Accum1(ix).OOMWP = 0  'prevent division by 0!
-                        Accum1(ix).OOGWP = 0
-                    End If
 skiptfx:
                 Next g1
+                If m2 > 0 Then
+                    Accum1(ix).OOMWP = Accum1(ix).OOMWP / m2
+                    Accum1(ix).OOGWP = Accum1(ix).OOGWP / m2
+                Else
+                    Accum1(ix).OOMWP = 0  'prevent division by 0!
+                    Accum1(ix).OOGWP = 0
+                End If
             Else
                 'same for teams
+                Accum1(ix).OOMWP = 0
+                Accum1(ix).OOGWP = 0
+                m2 = 0
                 For g1 = tbsr4 To r4
                     e1 = Toppon(nx, ix, g1).opponent
                     If e1 <= 0 OrElse e1 > y4 _
                             Then GoTo skiptft
                     y2 = e1
-                    Accum1(ix).OOMWP = 0
-                    Accum1(ix).OOGWP = 0
-                    m2 = 0
                     For g2 = tbsr4 To r4
                         e2 = Toppon(nx, y2, g2).opponent
                         If e2 <= 0 OrElse e2 > y4 _
@@ -1656,13 +1656,13 @@ skiptfx:
                         End If
 skiptft2:
                     Next g2
-                    If m2 > 0 Then
-                        Accum1(ix).OOMWP = Accum1(ix).OOMWP / m2
-                    Else
-                        Accum1(ix).OOMWP = 0  'prevent division by 0!
-                    End If
 skiptft:
                 Next g1
+                If m2 > 0 Then
+                    Accum1(ix).OOMWP = Accum1(ix).OOMWP / m2
+                Else
+                    Accum1(ix).OOMWP = 0  'prevent division by 0!
+                End If
             End If
         End If
 
@@ -1705,7 +1705,7 @@ skiptft:
             Else
                 rx = 0 'number of matches played
                 Accum1(ix).DOMWP = 0
-                For g1 = 1 To FO(nx).kampf
+                For g1 = tbsr4 To r4
                     e1 = Toppon(nx, ix, g1).opponent
                     If e1 > 0 AndAlso e1 <= y4 Then
                         If Toppon(nx, ix, g1).points > Toppon(nx, e1, g1).points _
