@@ -1187,7 +1187,7 @@ ErrorHandler:
                         Case "Û"
                             MyX = "U"
                         Case "Ü"
-                            MyX = "Y"
+                            MyX = "U"
                         Case "Ý"
                             MyX = "Y"
 
@@ -1208,6 +1208,8 @@ ErrorHandler:
                         Case "ç"
                             MyX = "c"
                         Case "è"
+                            MyX = "e"
+                        Case "é"
                             MyX = "e"
                         Case "ê"
                             MyX = "e"
