@@ -41,6 +41,7 @@ Module ModSideEvents
                 dlgPS.Document = Rwinners
                 Call sPrintDialog()
                 dlgPD.Document = Rwinners
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -62,6 +63,7 @@ Module ModSideEvents
                 dlgPS.Document = RXrandom
                 Call sPrintDialog()
                 dlgPD.Document = RXrandom
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -81,6 +83,7 @@ Module ModSideEvents
                 dlgPS.Document = Ropen
                 Call sPrintDialog()
                 dlgPD.Document = Ropen
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -100,6 +103,7 @@ Module ModSideEvents
                 dlgPS.Document = Rrunning
                 Call sPrintDialog()
                 dlgPD.Document = Rrunning
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -119,6 +123,7 @@ Module ModSideEvents
                 dlgPS.Document = Rall
                 Call sPrintDialog()
                 dlgPD.Document = Rall
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -140,6 +145,7 @@ Module ModSideEvents
 
                 Call sPrintDialog()
                 dlgPD.Document = Rsummary
+                If dlgPD.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Application.DoEvents()
                 f8()
@@ -292,8 +298,8 @@ PROC_ERR:
         filnr = FreeFile()
         FileOpen(filnr, fileSEturn, OpenMode.Input)
         ' Records are stored from index 1, and slot 0 stays unused. A file with more than 1000
-        ' records raises an error at record 1001. The handler then closes the file without a
-        ' message, and ast keeps its earlier value.
+        ' records raises an error at record 1001. The handler then closes the file, shows the
+        ' error, and ast counts only the records read in full.
         ReDim SEturn(1000)
         kundebesked = 0
         While Not EOF(filnr)
@@ -319,6 +325,8 @@ PROC_ERR:
         Exit Sub
 PROC_ERR:
         If filnr > 0 Then FileClose(filnr)
+        If kundebesked > 0 Then ast = kundebesked - 1
+        MsgBox(Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
     Public Sub gem_Lturn()
@@ -456,7 +464,7 @@ PROC_ERR:
             Editorhovede = 6
             With dlgPS.PageSettings
 
-                iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(IIf(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Example: a paper height of 1100 with margins of 30 and 30 leaves 1040. With a
                 ' font height of 18 that gives Int(57.8) = 57, and minus 6 gives lpp 51. lpp must
                 ' be set before any list builder runs, which is why PrinterSetup calls this last.
@@ -718,7 +726,7 @@ PROC_ERR:
                     StandardFooter()
                     L = 0
                     sform = sform + 1
-                    RXrandomHeader(sform, antal)
+                    RXrandomHeader(sform, qq)
                 End If
             Next
             StandardFooter()
