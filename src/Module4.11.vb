@@ -37,7 +37,7 @@ Partial Module Module4
         On Error GoTo err_rtn
         r = 0 : Np = 1
 
-        pPlayersCCheader(1)
+        pPlayersABheader(1)
 
         With lbox
             If Benrolled = 1 Then
@@ -319,11 +319,11 @@ nextspr:
                             End If
                             ze = Space(spc) & String.Format("{0,4}", rn2.ToString) & "  " & Players(VB6.GetItemData(fSelect.ListBox2, i1)).FullName
                             If FO(nx).Play_Num Then ze = ze & " (#" & VB6.GetItemData(fSelect.ListBox2, i1) & ")"
+                            With rbox
+                                .Text = .Text & ze & vbCrLf
+                                tn = tn + 1
+                            End With
                         End If
-                        With rbox
-                            .Text = .Text & ze & vbCrLf
-                            tn = tn + 1
-                        End With
                     Next i1
                 End If
             Else
