@@ -114,10 +114,14 @@ Partial Module Module4
                 ' This check leaves room on the page for the next team's block. With lpp 60 and
                 ' team_size 3, a page ends once tc exceeds 54.
                 If tc > lpp - 2 - FO(nx).team_size - 1 Then
-                    Call StandardFooter()
-                    tc = 0
-                    pgn = pgn + 1
-                    pTeamMasterHeader1(pgn)
+                    ' After the last team the page stays open and is closed by the code after the
+                    ' loop.
+                    If a < lbox.Items.Count - 1 Then
+                        Call StandardFooter()
+                        tc = 0
+                        pgn = pgn + 1
+                        pTeamMasterHeader1(pgn)
+                    End If
                 Else
                     ' The blank separator line is written only when no page break happened, so a
                     ' new page never starts with an empty gap.
