@@ -16,12 +16,12 @@ Partial Module Module4
                     ' InStr gives a 1-based position but SelectionStart is 0-based, hence the
                     ' minus one.
                     .SelectionStart = InStr(i, .Text, WOTCcert) - 1
-                    If .SelectionStart < 10 Then .SelectionStart = .SelectionStart - 1
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then .SelectionStart = .SelectionStart - 1
                     .SelectionLength = WOTCLength
                     .SelectionFont = Font8
                     ' Next search starts one character past this match's start, in InStr's 1-based
                     ' positions.
-                    i = .SelectionStart + 2
+                    i = InStr(i, .Text, WOTCcert) + 1
                 Loop
             End With
         Catch ex As Exception
