@@ -345,24 +345,29 @@ Partial Module Module4
                 ' Unlike individual standings, this does not check mpswitch.
                 If FO(nx).Prolong AndAlso Not SelRange Then AddStartPoints()
                 If Not CollectedPrint Then
-                    ' A No answer leaves idrop and tb as they were, because neither is cleared in
-                    ' this branch.
+                    ' A No answer sets idrop or tb to 0.
                     If FO(nx).kampf = FO(nx).ar Then
                         answer = MsgBox(langL(798, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo, langL(644, 1))
                         If answer = MsgBoxResult.Yes Then
                             idrop = 1
+                        Else
+                            idrop = 0
                         End If
 
                     ElseIf FO(nx).lastcut > 0 Then
                         answer = MsgBox(langL(798, 1), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, langL(644, 1))
                         If answer = MsgBoxResult.Yes Then
                             idrop = 1
+                        Else
+                            idrop = 0
                         End If
                     End If
                     If FO(nx).kampf < FO(nx).ar Then
                         answer = MsgBox(langL(191, 1) & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                         If answer = MsgBoxResult.Yes Then
                             tb = 1
+                        Else
+                            tb = 0
                         End If
                     Else
                         tb = 1
@@ -668,6 +673,7 @@ Partial Module Module4
         Exit Sub
 
 Err_:
+        If fileToPrint IsNot Nothing Then fileToPrint.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
