@@ -44,9 +44,9 @@ Partial Module Module4
                 linecount = linecount + 1 'Increments the linecount
             Loop
 
-            ' line is still set only when the page filled up before the reader ran out. In that
-            ' case the print engine calls back for another page.
-            If Not line Is Nothing Then
+            ' line is still set only when the page filled up. If the reader also has text left,
+            ' the print engine calls back for another page.
+            If Not line Is Nothing AndAlso fileToPrint.Peek() <> -1 Then
                 'If you are in here, this means that more lines have to be printed
                 'So, set the hasMorePages property to true
                 e.HasMorePages = True
@@ -324,9 +324,8 @@ min3:
                 tl = i
                 ' Byes < r were already listed before the pairings.
                 If Not Players(tl).Byes >= r Then GoTo xmin
-                ' This section chooses its widths from LV, while the first bye section chooses
-                ' them from MBCS.
-                If LV < 2 Then
+                ' This section chooses its widths from MBCS, like the first bye section.
+                If Not MBCS Then
                     s1 = 38 : s2 = 65 : s0 = 6
                 Else
                     s1 = 43 : s2 = 70 : s0 = 10
