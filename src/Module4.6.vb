@@ -70,9 +70,9 @@ Partial Module Module4
                 With rbox
                     .Text = .Text & linie & vbNewLine
                 End With
-                b = b + 1
                 l = l + 1
             End If
+            b = b + 1
             ' The page breaks once the count exceeds lpp, so a page holds lpp+1 body lines before
             ' the footer and the next header.
             If lpp < l Then
