@@ -155,7 +155,7 @@ Partial Module Module4
                     Else
                         ' A trailing "*" marks a team with a point loss. The total is printed as
                         ' an integer.
-                        linie = linie & String.Format("{0,5}", Int(SMA(nx, r, 1)).ToString & "*")
+                        linie = linie & String.Format("{0,5}", Int(SMA(nx, r, 1)).ToString) & "*"
                     End If
 
                     If tb = 1 Then
