@@ -153,8 +153,8 @@ Partial Module Module4
 				.Sorted = CSng(1)
 				.EndUpdate()
 				' An empty list ends the routine before any header, footer or reset of H1.AcPl. In
-				' range mode, any later ranges are not printed.
-				If .Items.Count = CSng(0) Then Exit Sub
+				' range mode, an empty range still gets its page and later ranges follow.
+				If .Items.Count = CSng(0) And Not (FixNameRange And FO(nx).Draft And PreRegSwitch = 1) Then Exit Sub
 			End With
 			
 			
