@@ -139,7 +139,7 @@ Partial Module Module4
                     tot = 6
             End Select
             With dlgPS.PageSettings
-                iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Lines per page is printable height divided by font height, minus lines kept back
                 ' for headers: 8 for standings, 6 otherwise. For example, 1100 high with 30 top
                 ' and bottom margins gives 1040, and a font height of 19 gives 54 lines, so 48
