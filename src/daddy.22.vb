@@ -206,14 +206,14 @@ L2:     If bf > 0 Then FileClose(bf)
     End Sub
     Private Sub mnuSEprizes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEprizes.Click
         If SEActive = False Then Exit Sub
-        ' In this handler the ast check runs before the ActiveSideEvent check and shows 1515,
-        ' while the inactive branch shows 1513. This is the reverse of the other handlers.
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information) : Exit Sub
+        ' In this handler the ast check runs before the ActiveSideEvent check and shows 1513,
+        ' while the inactive branch shows 1515, the same messages as the other handlers.
+        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If ActiveSideEvent Then
             If fsidePrizes Is Nothing Then fsidePrizes = New frmSidePrizes : fsidePrizes.MdiParent = H1
             fsidePrizes.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information)
+            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEjudges_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEjudges.Click
