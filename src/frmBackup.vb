@@ -155,7 +155,7 @@ Uden: :
                     WriteLine(fnr, TimeStamp(), "Backup saved after the draw of round " & (FO(nx).ar + FO(nx).POProgram).ToString)
                 Else
                     If FO(nx).POKampf > 0 Then
-                        WriteLine(fnr, TimeStamp(), "Backup saved after round " & (FO(nx).POar + FO(nx).POKampf).ToString)
+                        WriteLine(fnr, TimeStamp(), "Backup saved after round " & (FO(nx).ar + FO(nx).POKampf).ToString)
                     Else
                         WriteLine(fnr, TimeStamp(), "Backup saved ")
                     End If
