@@ -334,6 +334,7 @@ Public Class frmCellPhone
                         If mbox = MsgBoxResult.Yes Then
 
                         Else
+                            Cursor = Cursors.Default
                             Exit Sub
                         End If
                     End If
@@ -434,7 +435,7 @@ Public Class frmCellPhone
                                 End If
                                 If Len(AP(nb2).Email) > 0 Then
                                     Dim m As String = AP(nb2).Email
-                                    Dim s As String = langL(2024, 2) & FO(nx).program.ToString
+                                    Dim s As String = langL(2024, 1) & FO(nx).program.ToString
                                     cp1 = Players(nb2).FirstName & " " & Players(nb2).LastName & vbCrLf & langL(2025, 1)
                                     cp1 &= Format(t + sTable(nx, FO(nx).program), "")
                                     cp1 &= " " & langL(2052, 1) & CellPhoneConv(Players(nb1).FirstName) & " " & CellPhoneConv(Players(nb1).LastName)
