@@ -178,6 +178,7 @@ Public Class frmCertificate
 		Dim x As Integer
 		Dim t As String
 		Dim o As Integer
+		Dim po As Integer
 		Dim ta2, ta3 As Boolean
 		Dim rx As Integer
 		Dim str As String
@@ -236,6 +237,7 @@ Public Class frmCertificate
 				Me.Cursor = Cursors.Default
 				Exit Sub
 			End If 'o<=asp(nx)
+			po = o
 			.Text &= "   " & langL(575, 1) & vbCrLf & vbCrLf
 			For ll = 1 To FO(nx).kampf
 				If Oppon(nx, chold, ll).opponent <> ByeNb Then
@@ -282,7 +284,7 @@ Public Class frmCertificate
 			End If
 			If FO(nx).POar > 0 AndAlso FO(nx).POKampf > 0 AndAlso selimasp(nx) > 0 Then
 				.Text &= vbCrLf
-				If o <= selimasp(nx) Then
+				If po <= selimasp(nx) Then
 					.Text &= "   " & langL(578, 1) & vbCrLf & vbCrLf
 				End If
 
@@ -293,7 +295,8 @@ Public Class frmCertificate
 						If Matches(nx, x, rx).match > 0 Then
 							If Matches(nx, x, rx).A = chold OrElse Matches(nx, x, rx).b = chold Then
 								' Any playoff match marks the player as the top finisher. Losing
-								' in the last playoff round lowers that to second.
+								' in the last playoff round lowers that to second, and losing in
+								' an earlier round removes it.
 								ta2 = False : ta3 = True
 								If rx = FO(nx).ar + FO(nx).POKampf Then
 									If Matches(nx, x, rx).A = chold AndAlso Matches(nx, x, rx).db > Matches(nx, x, rx).da Then
@@ -301,6 +304,8 @@ Public Class frmCertificate
 									ElseIf Matches(nx, x, rx).b = chold AndAlso Matches(nx, x, rx).da > Matches(nx, x, rx).db Then
 										ta2 = True : ta3 = False
 									End If
+								ElseIf (Matches(nx, x, rx).A = chold AndAlso Matches(nx, x, rx).db > Matches(nx, x, rx).da) OrElse (Matches(nx, x, rx).b = chold AndAlso Matches(nx, x, rx).da > Matches(nx, x, rx).db) Then
+									ta3 = False
 								End If
 								If Matches(nx, x, rx).A = chold Then
 									If Matches(nx, x, rx).da <> Matches(nx, x, rx).db Then
