@@ -534,6 +534,7 @@ Public Class frmF12
 
     Private Sub ListBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.Click
         TextBox1.Text = ""
+        If ListBox1.SelectedIndex > -1 Then Call lookup()
     End Sub
 
     ''' <summary>
