@@ -258,25 +258,25 @@ GemFNR:
             ' nRanges is the number of the first range whose end is Z.
             nRanges = 1
         End If
-        If fnr(4) <> 90 Then
+        If nRanges = 0 AndAlso fnr(4) <> 90 Then
             fnr(5) = HScrollBar5.Value
             fnr(6) = HScrollBar6.Value
         Else
             If nRanges = 0 Then nRanges = 2
         End If
-        If fnr(6) <> 90 Then
+        If nRanges = 0 AndAlso fnr(6) <> 90 Then
             fnr(7) = HScrollBar7.Value
             fnr(8) = HScrollBar8.Value
         Else
             If nRanges = 0 Then nRanges = 3
         End If
-        If fnr(8) <> 90 Then
+        If nRanges = 0 AndAlso fnr(8) <> 90 Then
             fnr(9) = HScrollBar9.Value
             fnr(10) = HScrollBar10.Value
         Else
             If nRanges = 0 Then nRanges = 4
         End If
-        If fnr(10) <> 90 Then
+        If nRanges = 0 AndAlso fnr(10) <> 90 Then
             fnr(11) = HScrollBar11.Value
             fnr(12) = HScrollBar12.Value
         Else
@@ -409,7 +409,7 @@ Optimering:
                 ' 26 and the loop stops.
                 matA(tæl) = i : tæl = tæl + 1 : If tæl > NofR Then matA(tæl - 1) = 26 : Exit For Else tot = 0
             ElseIf tot > f Then
-                matA(tæl) = i - 1 : tæl = tæl + 1 : If tæl > NofR Then matA(tæl - 1) = 26 : Exit For Else tot = Countery(i - 1)
+                matA(tæl) = i - 1 : tæl = tæl + 1 : If tæl > NofR Then matA(tæl - 1) = 26 : Exit For Else tot = Countery(i)
             End If
 
         Next i
@@ -513,7 +513,7 @@ Optimering:
             ' Setting the next start ripples down the chain. With each later range ending one
             ' letter after its start, ending range 1 at D gives E-F, G-H and so on, until Z is
             ' reached.
-            If .Value < 89 Then HScrollBar3.Value = .Value + 1
+            If .Value < 90 Then HScrollBar3.Value = .Value + 1
             ' An end at Z closes the list. Every later group is hidden, and hidden groups count as
             ' 0 and are not saved.
             If .Value = 90 Then
