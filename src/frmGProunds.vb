@@ -123,7 +123,7 @@ Public Class frmGProunds
 
         Dim P1 As Integer
         Dim i As Integer
-        If nx <= 0 OrElse asp(nx) <= 0 OrElse FO(nx).Team OrElse FO(nx).Selim Then P1 = 0 Else P1 = 1
+        If nx <= 0 OrElse asp(nx) <= 0 OrElse FO(nx).Team OrElse FO(nx).BoardGame OrElse FO(nx).Selim Then P1 = 0 Else P1 = 1
 
         If P1 Then
             For i = 1 To asp(nx)
