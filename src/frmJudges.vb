@@ -125,7 +125,7 @@ Public Class frmJudges
     End Sub
     Private Sub PinLookup()
         'hvis FODB eksisterer, så tjek pin i FODB
-        Dim cn1 As OleDbConnection
+        Dim cn1 As OleDbConnection = Nothing
         Dim cmd1 As OleDbCommand
         Dim myReader As OleDbDataReader
         Dim strSQL As String
@@ -198,7 +198,7 @@ Public Class frmJudges
 
                 ' Trimming before the last name avoids a double space when there is no middle
                 ' name: "Ann", "", "Lee" gives "Ann Lee".
-                Navn = Navn.Trim & " " & Lname
+                Navn = (Navn.Trim & " " & Lname).Trim
                 ' 28 matches the MaxLength of the name editor and the name column limit used
                 ' elsewhere.
                 Navn = Mid(Navn, 1, 28)
@@ -243,6 +243,7 @@ Public Class frmJudges
 ' Any runtime error lands here; the message is only shown when the current cell holds text, and
 ' painting is always turned back on.
 slut:
+        If cn1 IsNot Nothing Then cn1.Close()
         If Len(AxMSFlexGrid1.Text) Then
             MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         End If
@@ -362,6 +363,7 @@ slut:
             Else
                 gem_Lfaste()
             End If
+            Err.Clear()
             filenr = FreeFile()
             ' Open judge file for writing.
             If Not SEActive Then
@@ -416,6 +418,7 @@ slut:
                 End If
             Next i
             FileClose(filenr)
+            If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation)
             .Redraw = True
         End With
         ' Only for a normal event, the penalties form is refreshed by clicking its button, with
@@ -707,6 +710,8 @@ slut:
                 TextBox2.Height = VB6.TwipsToPixelsY(.CellHeight) + 1
                 If .Col = 2 Then
                     TextBox2.MaxLength = 28
+                ElseIf .Col = 1 Then
+                    TextBox2.MaxLength = 10
                 End If
                 TextBox2.Text = .Text
                 TextBox2.Visible = True
@@ -741,6 +746,8 @@ slut:
                     TextBox2.Height = VB6.TwipsToPixelsY(.CellHeight) + 1
                     If .Col = 2 Then
                         TextBox2.MaxLength = 28
+                    ElseIf .Col = 1 Then
+                        TextBox2.MaxLength = 10
                     End If
                     TextBox2.Text = .Text
                     TextBox2.Visible = True
@@ -773,7 +780,7 @@ slut:
                 ' In the PIN column the minus key is turned into a backspace.
                 e.Handled = True
                 If AxMSFlexGrid1.Col = 1 Then
-                    e.Handled = True
+                    e.SuppressKeyPress = True
                     SendKeys.Send("{BACKSPACE}")
                 End If
             End If
