@@ -790,9 +790,10 @@ L2:
                         d = 1
                     End If
                     .RemoveItem(I1)
-                    If I1 > .Rows - 2 Then Exit Do
+                    I1 -= 1
+                Else
+                    temp = Val(Me.AxMSFlexGrid1.Text)
                 End If
-                temp = Val(Me.AxMSFlexGrid1.Text)
             Loop
             .Redraw = True
         End With
@@ -1312,7 +1313,7 @@ L2:
 
                     If c > 0 AndAlso srow > 0 Then
                         .Col = 3
-                        .Row = c - 1
+                        .Row = c
                         .ColSel = 3
                         .RowSel = srow
                         .TopRow = c
@@ -1588,7 +1589,9 @@ L2:
                 If Len(.Text) < 1 Then
                     .RowSel = .Row
                     .ColSel = 3
+                    .Redraw = True
                     Cursor = System.Windows.Forms.Cursors.Default
+                    NulOpdat = False
                     Exit Sub
                 Else
                     .Col = 0
@@ -1596,7 +1599,9 @@ L2:
                         System.Media.SystemSounds.Beep.Play()
                         .RowSel = .Row
                         .ColSel = 0
+                        .Redraw = True
                         Cursor = System.Windows.Forms.Cursors.Default
+                        NulOpdat = False
                         Exit Sub
                     End If
                     d = 0
@@ -1633,6 +1638,7 @@ L2:
                         .ColSel = 0
                         .Redraw = True
                         Cursor = System.Windows.Forms.Cursors.Default
+                        NulOpdat = False
                         Exit Sub
                     End If
                     .Col = 3
@@ -1936,7 +1942,7 @@ L1:
                     Else
                         Cursor = System.Windows.Forms.Cursors.Default
                         mr = MsgBox(langL(297, 1), MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Critical)
-                        If mr <> MsgBoxResult.Ok Then Exit Sub
+                        If mr <> MsgBoxResult.Ok Then NulOpdat = False : Exit Sub
                         Cursor = System.Windows.Forms.Cursors.WaitCursor
                         Application.DoEvents()
                     End If
@@ -2483,7 +2489,7 @@ L1:
             If mr = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
-            If mr = MsgBoxResult.Ok Then
+            If mr = MsgBoxResult.Yes Then
                 SaveFile()
             Else
                 FileDirty = False
@@ -2581,6 +2587,7 @@ L1:
             fileToPrint.Close()
             File.Delete(swissdir & "printfile.txt")
         Catch ex As Exception
+            If fileToPrint IsNot Nothing Then fileToPrint.Close()
             MsgBox(ex.Message, vbExclamation, )
         End Try
     End Sub
