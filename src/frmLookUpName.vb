@@ -418,6 +418,7 @@ myend:
             rdr1.Close()
             rdr1 = Nothing
             conn1.Close()
+            conn.Close()
             Me.Cursor = Cursors.Default
             If (Len(last) > 0) OrElse (Len(first) > 0) Then
                 With AxMSFlexGrid1
