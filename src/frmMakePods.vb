@@ -499,7 +499,7 @@ Public Class frmMakePods
                 If RX(i, 1) > 0 Then
                     For j = 1 To PodSize - 1
                         Pod(nx, zaehler, j) = RX(i, j)
-                        If j > 1 AndAlso j < PodSize - 1 Then
+                        If j > 1 AndAlso j < PodSize Then
                             If Pod(nx, zaehler, j) > 0 Then Players(Pod(nx, zaehler, j)).Pod = zaehler
                         End If
                     Next
@@ -723,7 +723,7 @@ FehlerP2:
                         .Col = 3
                         If FO(nx).SwissSpreadCode Then .Text = UCase(Players(Matrix(i, j)).ScCode) Else .Text = ""
                         .Col = 4 : .Text = Players(Matrix(i, j)).Points.ToString
-                        .Col = 5 : .Text = Pod(nx, i, j).ToString
+                        .Col = 5 : .Text = Matrix(i, j).ToString
                     End If
                 Next
             Next
@@ -1680,7 +1680,7 @@ FehlerL1:
                     If Val(TextBox1.Text) <= VScrollBar1.Maximum Then VScrollBar1.Value = Val(TextBox1.Text)
                 Else
                     VScrollBar1.Maximum = FO(nx).pods
-                    VScrollBar1.Value = Val(TextBox1.Text)
+                    VScrollBar1.Value = FO(nx).pods
                 End If
             End If
         End If
