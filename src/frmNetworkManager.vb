@@ -80,6 +80,7 @@ Public Class frmNetworkManager
     End Sub
     Private Sub frmNetworkManager_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim AnswerByeBye As MsgBoxResult
+        Dim blnWasServer As Boolean = swServer
 
         If Not fInfo Is Nothing Then
             fInfo.Close()
@@ -111,7 +112,7 @@ Public Class frmNetworkManager
         Catch
         End Try
 
-        If swServer = True AndAlso Directory.Exists(fileCSFolder) = True Then
+        If blnWasServer = True AndAlso Directory.Exists(fileCSFolder) = True Then
             File.Delete(fileCSFolder & "\ActiveServer.txt")
         End If
 
@@ -529,6 +530,10 @@ ShowRadioButtons:
 
                 File.Copy(swissdir & "ActiveServer.txt", fileCSFolder & "\ActiveServer.txt", True)
                 File.Delete(swissdir & "ActiveServer.txt")
+
+                If Not mobjListener Is Nothing Then
+                    mobjListener.Stop()
+                End If
 
                 Dim ServerThread As New Thread(AddressOf DoListen)
                 ServerThread.Start()
