@@ -272,8 +272,13 @@ Partial Public Class frmPlayerEntry
                 .CellPicture = System.Drawing.Image.FromFile(JPdir & "44.jpg")
                 .Col = 3
                 If Not FO(nx).Clan Then
-                    MBCSjdraw(1327, gfc, gbc)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1327.jpg")
+                    If FO(nx).ProFlag Then
+                        MBCSjdraw(501, gfc, gbc)
+                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "501.jpg")
+                    Else
+                        MBCSjdraw(1327, gfc, gbc)
+                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "1327.jpg")
+                    End If
                 Else
                     .Text = "Clan"
                 End If
@@ -342,9 +347,9 @@ Partial Public Class frmPlayerEntry
             CheckBox2.Text = langL(686, 1)
             CheckBox3.Text = langL(1655, 1)
             CheckBox5.Text = langL(891, 1)
-            ' This runs after the database check, so when LV > 1 Label1 ends with caption 892 even
-            ' where caption 1504 was chosen above. Its visibility is not changed here.
-            Label1.Text = langL(892, 1)
+            ' This runs after the database check, so caption 892 is set again only when the
+            ' database file is in use. Its visibility is not changed here.
+            If Len(koord.pin_dbname) > 1 AndAlso System.IO.File.Exists(koord.pin_dbname) Then Label1.Text = langL(892, 1)
             Label3.Text = langL(695, 1)
             Label5.Text = langL(698, 1)
             Label6.Text = langL(697, 1)
