@@ -337,8 +337,8 @@ Partial Public Class frmPlayerEntry
 
         ElseIf FO(nx).Team Then
             ' Team Tournaments
-            If VB.Val(TextBox9.Text) > FO(nx).team_size Or VB.Val(TextBox9.Text) < 2 Then
-                ' A seat above team_size or below 2 is refused here.
+            If VB.Val(TextBox9.Text) > FO(nx).team_size Or VB.Val(TextBox9.Text) < 1 Then
+                ' A seat above team_size or below 1 is refused here.
                 System.Media.SystemSounds.Beep.Play()
                 If TextBox9.Visible Then
                     TextBox9.Focus()
@@ -446,12 +446,12 @@ Partial Public Class frmPlayerEntry
                             k = langL(986, 1) & CStr(i) & "?"
                             svar = MsgBox(k, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2)
                             If svar = MsgBoxResult.Yes Then
-                                Oppon(nx, asp(nx), i).opponent = byeNo
-                                Oppon(nx, asp(nx), i).points = FO(nx).pover
+                                Oppon(nx, asp(nx) + 1, i).opponent = byeNo
+                                Oppon(nx, asp(nx) + 1, i).points = FO(nx).pover
                             End If
                         Else
-                            Oppon(nx, asp(nx), i).opponent = byeNo
-                            Oppon(nx, asp(nx), i).points = FO(nx).pover
+                            Oppon(nx, asp(nx) + 1, i).opponent = byeNo
+                            Oppon(nx, asp(nx) + 1, i).points = FO(nx).pover
                         End If
                     Next i
 
@@ -729,20 +729,20 @@ Partial Public Class frmPlayerEntry
                         Oppon(nx, asp(nx), p).points = 0
                     Else
                         ' Any other combination clears the name and number of the new record,
-                        ' takes back the slot in asp, and stops with a message.
+                        ' takes back the raised counts, and stops with a message.
                         Players(asp(nx)).ScCode = " "
                         Players(asp(nx)).FullName = " "
                         Players(asp(nx)).Sanct = 0
                         System.Media.SystemSounds.Beep.Play()
                         asp(nx) = asp(nx) - 1
+                        Enrolled(nx) = Enrolled(nx) - 1
+                        Aktive(nx) = Aktive(nx) - 1
                         MsgBox(langL(363, 1), MsgBoxStyle.Exclamation)
                         If TextBox9.Visible Then
                             TextBox9.Focus()
                         End If
                         Exit Sub
                     End If
-
-                    Aktive(nx) = Aktive(nx) + 1
 
                     CheckMax()
                     Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -904,6 +904,7 @@ Partial Public Class frmPlayerEntry
                 ' A matched pre-registered player skips the new-record code and goes on to the
                 ' match save and label printing.
                 If found Then
+                    index = preIdx
                     GoTo OnyMatch2
                 End If
             End If
@@ -1129,14 +1130,14 @@ OnyMatch2:
 
                     If UseLabelBarCode(nx) = False Then
                         .Text = .Text & Chr(13) & Chr(10) & Chr(13) _
-                         & Chr(10) & PINmask(Players(asp(nx)).Sanct, asp(nx)) _
-                           & " " & Players(asp(nx)).FullName
+                         & Chr(10) & PINmask(Players(index).Sanct, index) _
+                           & " " & Players(index).FullName
                     Else
                         .Text = .Text & Chr(13) & Chr(10) _
-                        & PINmask(Players(asp(nx)).Sanct, asp(nx)) _
-                          & " " & Players(asp(nx)).FullName
+                        & PINmask(Players(index).Sanct, index) _
+                          & " " & Players(index).FullName
                         ' The barcode line is the number between asterisks.
-                        .Text = .Text & Chr(13) & Chr(10) & "*" & Format(Players(asp(nx)).Sanct, "") & "*"
+                        .Text = .Text & Chr(13) & Chr(10) & "*" & Format(Players(index).Sanct, "") & "*"
                         ' Only the last 12 characters get BarCodeFont. A 10-digit number makes a
                         ' barcode line of exactly 12 characters.
                         .SelectionStart = Len(.Text) - 12
@@ -1205,7 +1206,7 @@ OnyMatch2:
                                 If index > (.Rows - 1) Then Exit Do
                                 .Row = index
                             Loop Until VB.Val(.Text) = kampix
-                            If index < (.Rows - 1) Then
+                            If index < .Rows Then
                                 .TopRow = index
                                 .Row = index
                                 .Col = .Cols - 1
@@ -1341,7 +1342,7 @@ OnyMatch2:
             Players(asp(n)).PointLoss = 0
             Players(asp(n)).Rating2 = 0
 
-            Players(asp(n)).Clan = ""
+            If FO(nx).Clan = False Then Players(asp(n)).Clan = ""
             Players(asp(n)).Field3 = "0"
             Players(asp(n)).Field4 = "0"
 
