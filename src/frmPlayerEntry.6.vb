@@ -265,7 +265,8 @@ L3:     On Error GoTo L4
         Exit Sub
 ' Except after a Cancel answer, the error is shown and the name is cleared, so the next click asks
 ' for a file again.
-L4:     If xx <> MsgBoxResult.Cancel Then
+L4:     If cnPIN IsNot Nothing Then cnPIN.Close()
+        If xx <> MsgBoxResult.Cancel Then
             Media.SystemSounds.Beep.Play()
             Cursor = Cursors.Default
             MsgBox(Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
