@@ -294,7 +294,7 @@ Start:
 4:                  If Len(fMid) > 0 Then
                         TextBox2.Text = (fnam & " " & fMid).Trim
                     Else
-                        TextBox2.Text = fnam.Trim
+                        TextBox2.Text = Trim(fnam)
                     End If
                     TextBox10.Text = lnam.Trim
                     If FO(nx).PlayerCountryCode = True AndAlso FO(nx).JSS = False Then
