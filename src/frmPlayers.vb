@@ -155,8 +155,12 @@ Public Class frmPlayers
                         .Columns.Add(langL(780,1), 60, HorizontalAlignment.Center)
                     End If
                 Else
-                    .Columns.Add(langL(1413,1), 60, HorizontalAlignment.Center) ' extra column ?team?
-                    blois(3) = 1
+                    If UseRatings Then
+                        .Columns.Add(langL(1570,1) & " 2", 60, HorizontalAlignment.Center)
+                    Else
+                        .Columns.Add(langL(1413,1), 60, HorizontalAlignment.Center) ' extra column ?team?
+                        blois(3) = 1
+                    End If
                 End If
                 If FO(nx).Team OrElse FO(nx).DoubleElim Then
                     .Columns.Add(langL(1273,1), 60, HorizontalAlignment.Center) 'seed 
@@ -418,7 +422,7 @@ Public Class frmPlayers
                                 Else
                                     .Items(psi).SubItems.Add(" ")
                                 End If
-                                .Items(psi).SubItems.Add(i.ToString)
+                                .Items(psi).SubItems.Add(String.Format("{0,8}", i.ToString))
                                 ' In this mode only status 99 gets a label; every other status is
                                 ' blank.
                                 If Players(i).Status = 99 Then
