@@ -32,6 +32,8 @@ Public Class frmPlayoff1 'combined button matrix for Single Elimination plus Bra
         ' Both device contexts are released before either Graphics object is used again.
         g.ReleaseHdc(srcDeviceContext)
         dest.ReleaseHdc(destDeviceContext)
+        g.Dispose()
+        dest.Dispose()
     End Function
     ''' <summary>
     ''' Fills the buttons from selim for event nx. In each row, column 2 holds the entry index for
@@ -61,6 +63,22 @@ Public Class frmPlayoff1 'combined button matrix for Single Elimination plus Bra
         C29.Text = ""
         C30.Text = ""
         C31.Text = ""
+        ' The drop boxes are cleared for the same reason.
+        Check3.Checked = False
+        Check4.Checked = False
+        Check5.Checked = False
+        Check6.Checked = False
+        Check7.Checked = False
+        Check8.Checked = False
+        Check9.Checked = False
+        Check10.Checked = False
+        Check11.Checked = False
+        Check12.Checked = False
+        Check13.Checked = False
+        Check14.Checked = False
+        Check15.Checked = False
+        Check16.Checked = False
+        Check17.Checked = False
         ' Bracket 1 of a 32-entry event uses rows 1 to 16 on the same path as smaller events.
         ' Bracket 2 maps rows 17 to 32 onto the same buttons in the Else part.
         If selimasp(nx) <= 16 OrElse RadioButton1.Checked = True Then
@@ -282,7 +300,7 @@ Public Class frmPlayoff1 'combined button matrix for Single Elimination plus Bra
         End If
 
         ' The drop boxes add bnr, so bracket 2 reads rows 17 onwards. A box is only updated while
-        ' its winner button shows a name; otherwise it keeps whatever state it had.
+        ' its winner button shows a name; otherwise it stays clear.
         If Len(C17.Text) > 0 Then
             If selim(nx, 1 + bnr, 3) = 9 OrElse selim(nx, 2 + bnr, 3) = 9 Then
                 Check3.Checked = True
@@ -574,6 +592,7 @@ Public Class frmPlayoff1 'combined button matrix for Single Elimination plus Bra
         Command1.Focus()
         Exit Sub
 L0:
+        On Error GoTo nowrite
         fileno = FreeFile()
         FileOpen(fileno, swissdir + FO(nx).ident + "sepo.dat", OpenMode.Output)
 
@@ -621,6 +640,7 @@ L0:
             WriteLine(fileno, pinki(1), pinki(2), pinki(3))
         Next i
         FileClose(fileno)
+L1:
         ' Draft seating is offered only for 8 individual entries with FO(nx).Selim False and kampf
         ' equal to ar. This check runs only on the path that first writes the seeding file.
         If selimasp(nx) = 8 AndAlso FO(nx).kampf = FO(nx).ar AndAlso FO(nx).Team = False AndAlso FO(nx).Selim = False Then
@@ -650,6 +670,11 @@ nintendo:
             FileClose(fileno)
         End If
         Resume L0
+nowrite:
+        If fileno > 0 Then
+            FileClose(fileno)
+        End If
+        Resume L1
     End Sub
 
     ''' <summary>
@@ -891,6 +916,7 @@ nintendo:
         End If
         ' Command buttons are hidden and the certification text is shown, so the captured image
         ' holds the bracket only. DoEvents lets the form repaint before the screen is copied.
+        Dim draftShown As Boolean = Command5.Visible
         Command1.Visible = False
         Command2.Visible = False
         Command3.Visible = False
@@ -918,7 +944,9 @@ nintendo:
         Check19.Enabled = True
         System.Windows.Forms.Application.DoEvents()
         Try
+            If m_PrintBitmap IsNot Nothing Then m_PrintBitmap.Dispose()
             m_PrintBitmap = GetFormImage()
+            If m_PrintDocument IsNot Nothing Then m_PrintDocument.Dispose()
             m_PrintDocument = New System.Drawing.Printing.PrintDocument()
             m_PrintDocument.Print()
         Catch ex As Exception
@@ -931,7 +959,7 @@ nintendo:
         Command2.Visible = True
         Command3.Visible = True
         Command4.Visible = True
-        Command5.Visible = True
+        Command5.Visible = draftShown
 
         Check3.Enabled = False
         Check4.Enabled = False
