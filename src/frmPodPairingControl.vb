@@ -12,6 +12,12 @@ Public Class frmPodPairingControl
 
 	Dim startup As Boolean
 
+	Private Function LoadHeaderImage(ByVal path As String) As Image
+		Using img As Image = Drawing.Image.FromFile(path)
+			Return New Bitmap(img)
+		End Using
+	End Function
+
 	Private Sub fyld_grid()
 		Dim cntr, kntr, recnr, paired, pod2 As Integer
 		Dim Spr As Integer
@@ -218,23 +224,23 @@ Public Class frmPodPairingControl
 
 				.Col = 0
 				MBCSjdraw(805, Ftg, Bgc)
-				.CellPicture = Drawing.Image.FromFile(JPdir & "805.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "805.jpg")
 				.Col = 1
 				MBCSjdraw(33, Ftg, Bgc)
-				.CellPicture = Drawing.Image.FromFile(JPdir & "33.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "33.jpg")
 				.Col = 2
 				MBCSjdraw(34, Ftg, Bgc)
-				.CellPicture = Drawing.Image.FromFile(JPdir & "34.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "34.jpg")
 				.Col = 3
 				MBCSjdraw(422, Ftg, Bgc)
-				.CellPicture = Drawing.Image.FromFile(JPdir & "422.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "422.jpg")
 				.Col = 4
 				' Columns 4 to 6 reuse the header images loaded for columns 1 to 3.
-				.CellPicture = Drawing.Image.FromFile(JPdir & "33.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "33.jpg")
 				.Col = 5
-				.CellPicture = Drawing.Image.FromFile(JPdir & "34.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "34.jpg")
 				.Col = 6
-				.CellPicture = Drawing.Image.FromFile(JPdir & "422.jpg")
+				.CellPicture = LoadHeaderImage(JPdir & "422.jpg")
 
 			End If
 
@@ -391,7 +397,7 @@ Public Class frmPodPairingControl
 				' Walks up from the lowest-ranked slot to the first player with no bye from round
 				' Pod(nx, 1, PodSize) through FO(nx).kampf. If everyone has had one, nobody sits
 				' out and the pool stays odd.
-				bond = PodSize - 1 'as pod
+				bond = PodSize 'as pod
 				Do
 					int2 = 0
 					rowEvent = 0
@@ -1004,6 +1010,7 @@ errTop:
 		' A failed scroll still goes on to the selection.
 		Resume Mpdom
 endup:
+		AxMSFlexGrid1.Redraw = True
 	End Sub
 
 	Private Sub frmPodPairingControl_Click(sender As Object, e As EventArgs) Handles MyBase.Click
