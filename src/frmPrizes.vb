@@ -243,7 +243,7 @@ Public Class frmPrizes
                     SPX = FTprizes(Support.GetItemData(ListBox1, i)).RankingValue
                     ' RankingValue is the place, so row SPX - 1 of ListBox4 holds that finisher.
                     ' RankingValue 3 reads row 2.
-                    If SPX > 0 AndAlso SPX <= ListBox4.Items.Count - 1 Then
+                    If SPX > 0 AndAlso SPX <= ListBox4.Items.Count Then
                         x = Support.GetItemData(ListBox1, i)
                         ns = Support.GetItemData(ListBox4, SPX - 1)
                         ListBox3.Items.Add(FTprizes(x).Code & " " & FTprizes(x).PrizeName)
@@ -408,7 +408,7 @@ Public Class frmPrizes
             ' place.
             For s = 0 To ListBox1.Items.Count - 1
                 If String.Compare(Mid$(ListBox1.Items(s).ToString, 1, 2), code, True) = 0 Then
-                    If Val(Microsoft.VisualBasic.Right(ListBox1.Items.Item(s).ToString, 1)) > 0 Then
+                    If FTprizes(Support.GetItemData(ListBox1, s)).RankingValue > 0 Then
                         MsgBox(langL(302, 1), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                         TextBox2.Text = ""
                         TextBox2.Focus()
@@ -519,6 +519,7 @@ Public Class frmPrizes
     ''' Keeps the two parallel lists scrolled to and selected on the same row.
     ''' </summary>
     Private Sub ListBox3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox3.Click
+        If ListBox3.SelectedIndex < 0 Then Exit Sub
         ListBox2.TopIndex = ListBox3.TopIndex
         ListBox2.SetSelected(ListBox3.SelectedIndex, True)
     End Sub
