@@ -269,7 +269,7 @@ Public Class frmProlong
                 For fcp = 1 To nn
                     cc = FindWorldsCountry(t(fcp, 1))
                     Dim nac As String = FindWorldsCountryShort(t(fcp, 1))
-                    MsgBox(t(fcp, 1))
+                    System.Diagnostics.Debug.WriteLine(t(fcp, 1))
                     ' The summed points go in the Carried column, and the Points column is 0. The
                     ' column order matches the 307 team record written in the other branch.
                     stemp = fcp & charTab & 1 & charTab & 0 & charTab & 0 & charTab & cc & charTab & " " & charTab & " " & charTab & " " & charTab & nac & charTab & 0 & charTab & 0 & charTab & 0 & charTab & 0 & charTab & CInt(Val(t(fcp, 3))) & charTab & CInt(Val(t(fcp, 4))) & charTab & CInt(Val(t(fcp, 5))) & charTab & CInt(Val(t(fcp, 6))) & charTab & 0 _
@@ -388,7 +388,7 @@ Public Class frmProlong
 
         Cursor = Cursors.Default
         Dim fm As String = langL(195, 1) & nyident & langL(572, 1)
-        If RadioButton1.Checked Then
+        If RadioButton1.Checked Or CheckBox1.CheckState = CheckState.Unchecked Then
             fm = fm & kk & langL(1467, 1)
         Else
             fm = fm & hh & langL(749, 1)
