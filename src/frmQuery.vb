@@ -451,7 +451,7 @@ L1:
                             ElseIf at(ix2, 1) = "" Then
                                 at(ix2, 1) = ccp
                                 For ix3 = 1 To LkoderN
-                                    If ccp = Lkoder(ix3, 1) Then
+                                    If String.Compare(Lkoder(ix3, 1), ccp, True, Globalization.CultureInfo.CurrentCulture) = 0 Then
                                         at(ix2, 2) = Lkoder(ix3, 4)
                                         Exit For
                                     End If
@@ -628,8 +628,8 @@ L1:
         If rrd = 2 Then
             cc = 1
         End If
-        For ix = 2 To 9
-            ' CInt is needed because ^ returns a Double. Only exact powers of two from 4 to 512
+        For ix = 2 To 10
+            ' CInt is needed because ^ returns a Double. Only exact powers of two from 4 to 1024
             ' are matched here; 2 was handled above.
             If rrd = CInt(2 ^ ix) Then
                 cc = ix
@@ -703,7 +703,7 @@ L1:
             Button8.Text = langL(665, 1)
             Button9.Text = langL(652, 1)
             Button5.Text = langL(212, 1)
-            Button1.Text = langL(1101, 1).TrimStart
+            Button6.Text = langL(1101, 1).TrimStart
         End If
         ' nx = 0 means no event is selected. Visibility then falls back to the individual-event
         ' setting.
