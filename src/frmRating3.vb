@@ -138,6 +138,7 @@ Public Class frmRating3
             If X > 0 Then
                 Players(X).Rating1 = Val(TextBox1.Text)
                 ListBox1.Items.Item(ix) = String.Format("{0,10}", Players(X).Sanct.ToString) + String.Format("{0,5}", Players(X).Rating1.ToString) + " " + Players(X).FullName
+                SetItemData(ListBox1, ix, X)
 
                 SavePlayers()
                 TextBox1.Text = ""
@@ -189,7 +190,13 @@ Public Class frmRating3
         cnt3 = 1
 
         yy = FreeFile()
+        Err.Clear()
         FileOpen(yy, FileName, OpenMode.Input)
+        If Err.Number <> 0 Then
+            Me.Cursor = Cursors.Default
+            MsgBox(Err.Description, MsgBoxStyle.Information)
+            Exit Sub
+        End If
 
         Do While Not EOF(yy)
 
