@@ -69,6 +69,7 @@ Partial Public Class frmSeatAll
             If Len(.Text) > 0 Then
                 Cursor = Cursors.WaitCursor
                 .Redraw = False
+                On Error GoTo Blad
                 fnr = FreeFile()
                 FileOpen(fnr, fileseat(nx), OpenMode.Output)
                 ' The file starts with one line of the five check-box states; Button8 reads them
@@ -87,6 +88,7 @@ Partial Public Class frmSeatAll
                     WriteLine(fnr, .Text)
                 Next j
                 FileClose(fnr)
+                On Error Resume Next
                 .Row = 1
                 .Col = 1
                 .Redraw = True
@@ -97,6 +99,12 @@ Partial Public Class frmSeatAll
                 System.Media.SystemSounds.Beep.Play()
             End If
         End With
+        Exit Sub
+Blad:
+        FileClose(fnr)
+        AxMSFlexGrid1.Redraw = True
+        Cursor = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Information)
     End Sub
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim b1, b2, b3, b4, b5 As Boolean
