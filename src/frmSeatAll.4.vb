@@ -300,6 +300,8 @@ cont2:
                                 ' number.
                                 VB6.SetItemData(lbox, Tline, k)
                                 Tline = Tline + 1
+                            End If
+                        End If
                                 .Col = 4
                                 If Val(.Text) > 0 Then
                                     k = Val(.Text)
@@ -316,8 +318,6 @@ cont2:
                                         Tline = Tline + 1
                                     End If
                                 End If
-                            End If
-                        End If
                     End If
                 Next
             End If
@@ -396,7 +396,7 @@ cont2:
                             j = j + 1
                             If lpp < j Then
                                 If nl < .Items.Count Then
-                                    Tline = Tline + lpp
+                                    Tline = nl
                                     nl = Tline + lpp + 1
                                     StandardFooter()
                                     j = 0
@@ -549,6 +549,7 @@ cont2:
                 End With
                 StandardFooter()
             End If
+        End If
             If PBTable = False AndAlso FixNameRange = True AndAlso pbpin = False AndAlso (Not Me.CheckBox5.CheckState = 1) Then
                 ' Repeats the whole build for the next range. Each time, lbox is cleared and a new
                 ' header starts at page 1, while rbox keeps the earlier output.
@@ -559,6 +560,5 @@ cont2:
             PBName = False
             PBTable = False
             pbpin = False
-        End If
     End Sub
 End Class
