@@ -13,6 +13,7 @@ Partial Public Class frmSeatAll
         Dim nf As Integer
         Dim nword As String
         Dim nwordc As String
+        Dim nwordb As String
         Dim xmlmessage As String
         Dim worldfile As String
         Dim cstring As String
@@ -76,6 +77,11 @@ Partial Public Class frmSeatAll
             xmlmessage = "wizards-" & FO(nx).event_sanct & "-" & VB6.Format(Now, "yyyy-MM-dd") & ".xml"
             edpf = FreeFile()
             FileOpen(edpf, worldfile, OpenMode.Output)
+            If Err.Number <> 0 Then
+                Me.Cursor = Cursors.Default
+                MsgBox(Err.Description, MsgBoxStyle.Information)
+                Exit Sub
+            End If
             ngcell = 0
             ' The batch is built in a local work file. It is closed with </batch> and uploaded
             ' only when at least one message was written.
@@ -133,7 +139,7 @@ Partial Public Class frmSeatAll
                                 Call MakeEmail(nc, nword)
                                 ' abort2 stops the whole send at once. Nothing is uploaded, and no
                                 ' cooldown time is saved.
-                                If abort2 = True Then Exit Sub
+                                If abort2 = True Then StopSend(edpf) : Exit Sub
                                 neamail = neamail + 1
                             End If
                         End If
@@ -162,7 +168,7 @@ Partial Public Class frmSeatAll
                                 .Col = 0
                                 nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & langL(2046, 1) & CInt(Val(.Text)).ToString
                                 Call MakeEmail(nc, nword)
-                                If abort2 = True Then Exit Sub
+                                If abort2 = True Then StopSend(edpf) : Exit Sub
                                 neamail = neamail + 1
                             End If
                         End If
@@ -202,6 +208,7 @@ Partial Public Class frmSeatAll
                             nteam = CInt(Val(.Text))
                             .Row = nrow
                         End If
+                        .Row = nrow
                     End If
 
                     nc = 0
@@ -243,7 +250,7 @@ Partial Public Class frmSeatAll
                                         .Col = 0
                                         nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & langL(2046, 1) & CInt(Val(.Text)).ToString
                                         Call MakeEmail(nc, nword)
-                                        If abort2 = True Then Exit Sub
+                                        If abort2 = True Then StopSend(edpf) : Exit Sub
                                         neamail = neamail + 1
                                     End If
                                 End If
@@ -298,12 +305,13 @@ Partial Public Class frmSeatAll
                                 End If
                             End If
                             If FO(nx).CellEmailAlert = True Then
+                                nwordb = nword
                                 nc = Team(nteam).p1
                                 If nc > 0 And nc <= asp(nx) Then
                                     If Len(AP(nc).email) > 0 Then
-                                        nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nword
+                                        nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nwordb
                                         Call MakeEmail(nc, nword)
-                                        If abort2 = True Then Exit Sub
+                                        If abort2 = True Then StopSend(edpf) : Exit Sub
                                         neamail = neamail + 1
                                     End If
                                 End If
@@ -311,9 +319,9 @@ Partial Public Class frmSeatAll
                                 nc = Team(nteam).p2
                                 If nc > 0 And nc <= asp(nx) Then
                                     If Len(AP(nc).email) > 0 Then
-                                        nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nword
+                                        nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nwordb
                                         Call MakeEmail(nc, nword)
-                                        If abort2 = True Then Exit Sub
+                                        If abort2 = True Then StopSend(edpf) : Exit Sub
                                         neamail = neamail + 1
                                     End If
                                 End If
@@ -321,8 +329,9 @@ Partial Public Class frmSeatAll
                                     nc = Team(nteam).p3
                                     If nc > 0 And nc <= asp(nx) Then
                                         If Len(AP(nc).email) > 0 Then
+                                            nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nwordb
                                             Call MakeEmail(nc, nword)
-                                            If abort2 = True Then Exit Sub
+                                            If abort2 = True Then StopSend(edpf) : Exit Sub
                                             neamail = neamail + 1
                                         End If
                                     End If
@@ -388,7 +397,7 @@ Partial Public Class frmSeatAll
                                 If Len(AP(nc).email) > 0 Then
                                     nword = Players(nc).FirstName & " " & Players(nc).LastName & vbCrLf & nword
                                     Call MakeEmail(nc, nword)
-                                    If abort2 = True Then Exit Sub
+                                    If abort2 = True Then StopSend(edpf) : Exit Sub
                                     neamail = neamail + 1
                                 End If
                             End If
@@ -453,5 +462,11 @@ Partial Public Class frmSeatAll
                 MsgBox(neamail.ToString & langL(2047, 1), MsgBoxStyle.Information)
             End If
         End If
+    End Sub
+
+    Private Sub StopSend(ByVal edpf As Integer)
+        AxMSFlexGrid1.Redraw = True
+        Me.Cursor = Cursors.Default
+        If FO(nx).CellPhoneAlert = True Then FileClose(edpf)
     End Sub
 End Class
