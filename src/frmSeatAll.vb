@@ -17,20 +17,28 @@ Partial Public Class frmSeatAll
             With H1.RichTextBoxPrintCtrl1
                 While (InStr(start, .Text, word, CompareMethod.Text)) > 0
                     ' InStr counts from 1 and SelectionStart from 0, hence the minus one.
-                    .SelectionStart = InStr(start, .Text, word, CompareMethod.Text) - 1
+                    Dim pos As Integer = InStr(start, .Text, word, CompareMethod.Text)
+                    .SelectionStart = pos - 1
                     ' A match that starts before character index 10 is selected from one character
                     ' earlier.
-                    If .SelectionStart < 10 Then .SelectionStart -= 1
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then .SelectionStart -= 1
                     .SelectionLength = textlen
                     .SelectionFont = Font8
                     ' The next search starts one character after this match's start, so
                     ' overlapping matches are also found.
-                    start = .SelectionStart + 2
+                    start = pos + 1
                 End While
             End With
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Shared Function LoadHeadingImage(ByVal path As String) As System.Drawing.Image
+        Using img As System.Drawing.Image = System.Drawing.Image.FromFile(path)
+            Return New System.Drawing.Bitmap(img)
+        End Using
+    End Function
+
     Private file_dirty As Boolean
 
     Public Sub PrintJobS()
@@ -442,31 +450,31 @@ Partial Public Class frmSeatAll
                 Else
                     ' MBCSjdraw writes the image file that the next line loads from JPdir.
                     MBCSjdraw(156, iForeColor, iBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "156.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "156.jpg")
                     .Col = 1
                     If FO(nx).Draft AndAlso FO(nx).pods > 0 Then
                         MBCSjdraw(805, iForeColor, iBackColor) ' pod
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "805.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "805.jpg")
                     Else
                         MBCSjdraw(33, iForeColor, iBackColor)  'seed
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "33.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "33.jpg")
                     End If
                     .Col = 2
                     .Text = "B/P"
                     .Col = 3
                     MBCSjdraw(134, iForeColor, iBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "134.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "134.jpg")
                     .Col = 4
                     If FO(nx).Draft AndAlso FO(nx).pods > 0 Then
                         ' The second group reuses images already drawn for the first group.
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "805.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "805.jpg")
                     Else
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "33.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "33.jpg")
                     End If
                     .Col = 5
                     .Text = "B/P"
                     .Col = 6
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "134.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "134.jpg")
                 End If
             Else
 
@@ -517,39 +525,39 @@ Partial Public Class frmSeatAll
                 Else
 
                     MBCSjdraw(156, iForeColor, iBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "156.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "156.jpg")
                     .Col = 1
 
                     MBCSjdraw(33, iForeColor, iBackColor)  'seed
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "33.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "33.jpg")
                     .Col = 2
 
                     MBCSjdraw(722, iForeColor, iBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "722.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "722.jpg")
                     .Col = 3
 
                     MBCSjdraw(134, iForeColor, iBackColor)
 
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "134.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "134.jpg")
                     .Col = 4
 
                     MBCSjdraw(1273, iForeColor, iBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1273.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1273.jpg")
                     .Col = 5
 
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "33.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "33.jpg")
                     .Col = 6
 
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "722.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "722.jpg")
                     .Text = langL(722, 1)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "722.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "722.jpg")
 
                     .Col = 7
 
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "134.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "134.jpg")
 
                     .Col = 8
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1273.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1273.jpg")
                 End If
 
             End If
