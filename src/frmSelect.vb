@@ -29,6 +29,16 @@ Public Class frmSelect
 
     End Sub
 
+    Private Function HasActiveTeam() As Boolean
+
+        Dim t As Integer
+        For t = 1 To FO(nx).teams
+            If Team(t).Drop = 0 AndAlso Team(t).enrolled = 1 Then Return True
+        Next
+        Return False
+
+    End Function
+
     Private Sub frmSelect_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' Clears the shared reference so it no longer points at a closed form.
@@ -98,11 +108,15 @@ Public Class frmSelect
         'PLAYER PLAYER
 
         If Not RadioButton3.Checked Then
-            If FO(nx).Team AndAlso RadioButton4.Checked AndAlso FO(nx).teams > 0 Then
+            If FO(nx).Team AndAlso RadioButton4.Checked Then
+                If Not HasActiveTeam() Then
+                    System.Media.SystemSounds.Beep.Play()
+                    Exit Sub
+                End If
                 Do
                     ' The draw is repeated until it hits a team that is neither dropped nor
                     ' unenrolled, so at least one such team must exist for the loop to end. The
-                    ' guard only checks teams > 0.
+                    ' check above confirms one exists before the draw.
                     r = Int(FO(nx).teams * Rnd() + 1)
                 Loop While Team(r).Drop <> 0 OrElse Team(r).enrolled <> 1
 
@@ -241,8 +255,9 @@ Public Class frmSelect
                 ' above.
                 Exit Sub
 
-            ElseIf RadioButton1.Checked AndAlso Aktive(nx) > 0 Then
+            ElseIf RadioButton1.Checked Then
                 'SELECT PLAYER
+                If Aktive(nx) <= 0 Then Exit Sub
                 If Not FO(nx).Team Then
                     Do
                         ' Aktive(nx) > 0 is the only guard, so at least one undropped, enrolled
@@ -427,10 +442,12 @@ Public Class frmSelect
                             ok = 0
                             Do
                                 ' Int(n * Rnd() + 1) gives 1..n. A draw is retried until it hits a
-                                ' match with both players set at or below upper_table, so at least
-                                ' one such match must exist in range for this loop to end.
+                                ' match with both players set at or below upper_table, or until
+                                ' the three-second limit passes.
                                 r = Int(max_tables * Rnd() + 1)   'SELECT TABLE
+                                If DateAndTime.Timer - Laufzeit > 3 Then Exit Do
                             Loop While Not Matches(nx, r, FO(nx).program).match > 0 OrElse Not Matches(nx, r, FO(nx).program).a > 0 OrElse Not Matches(nx, r, FO(nx).program).b > 0 OrElse Not r <= upper_table
+                            If DateAndTime.Timer - Laufzeit > 3 Then Exit Do
                             With ListBox3
                                 If .Items.Count > 0 Then
                                     ' The stop test runs only after a table has been drawn, and
