@@ -17,6 +17,7 @@ Public Class frmSideDCImatches
         Dim ca As System.Drawing.Color
         Dim eb As Integer
         Dim ex As Integer
+        Dim cellImg As System.Drawing.Image
         Dim reph3a As System.Windows.Forms.ListBox
 
         reph3a = New System.Windows.Forms.ListBox
@@ -190,10 +191,14 @@ Public Class frmSideDCImatches
                             Else
                                 If eb = 1 Then
                                     MBCSjdraw(577, csb, ca)
-                                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "577.jpg")
+                                    cellImg = System.Drawing.Image.FromFile(JPdir & "577.jpg")
+                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
+                                    cellImg.Dispose()
                                 ElseIf ex = 1 Then
                                     MBCSjdraw(26, csb, ca)
-                                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "26.jpg")
+                                    cellImg = System.Drawing.Image.FromFile(JPdir & "26.jpg")
+                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
+                                    cellImg.Dispose()
                                 Else
                                     ' MBCSjdraw(1334) runs only once per load. Later normal
                                     ' results reload the same file, unlike 577 and 26, which are
@@ -202,7 +207,9 @@ Public Class frmSideDCImatches
                                         MBCSjdraw(1334, csb, ca)
                                         black = 1
                                     End If
-                                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1334.jpg")
+                                    cellImg = System.Drawing.Image.FromFile(JPdir & "1334.jpg")
+                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
+                                    cellImg.Dispose()
                                 End If
                             End If
                             ' Drawing is suspended while rows are added. It is switched on briefly
