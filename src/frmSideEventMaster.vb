@@ -366,14 +366,14 @@ Public Class frmSideEventMaster
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 4
-                    ' Counts sort descending as text.
-                    .Sort = 6 ' StringNoCaseDescending
+                    ' Counts sort descending as numbers.
+                    .Sort = 4 ' NumericDescending
                 ElseIf .MouseCol = 5 Then
                     .Col = 5
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 5
-                    .Sort = 6 ' StringNoCaseDescending
+                    .Sort = 4 ' NumericDescending
                 End If
                 .TopRow = 1
                 .Row = 1
