@@ -302,10 +302,10 @@ Partial Public Class frmSideMain2
                             s -= 1
                         Loop Until Mid(BracketText2, s, 1) = " "
                     End If
+                    If m = jmax Then s = BracketText2.Length + 1
                     .Text &= " " & Mid(BracketText2, n, s - n) & vbCrLf
                     n = s + 1
                     s += 70
-                    If m = jmax Then s = BracketText2.Length + 1
                 Next
             Else    'english and spanish have BracketText
                 .Text &= vbCrLf
@@ -317,10 +317,10 @@ Partial Public Class frmSideMain2
                             s -= 1
                         Loop Until Mid(BracketText, s, 1) = " "
                     End If
+                    If m = jmax Then s = Len(BracketText) + 1
                     .Text &= " " & Mid(BracketText, n, s - n) & vbCrLf
                     n = s + 1
                     s += 70
-                    If m = jmax Then s = Len(BracketText) + 1
                 Next
             End If
         End With
