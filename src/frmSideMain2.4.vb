@@ -152,7 +152,9 @@ demo2:
 					.Text = langL(634, 1)
 				Else
 					MBCSjdraw(634, SystemColors.WindowText, SystemColors.Window)
-					.CellPicture = System.Drawing.Image.FromFile(JPdir & "634.jpg")
+					Using pic634 As System.Drawing.Image = System.Drawing.Image.FromFile(JPdir & "634.jpg")
+						.CellPicture = New System.Drawing.Bitmap(pic634)
+					End Using
 				End If
 			Else
 				.Text = ""
