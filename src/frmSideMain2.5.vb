@@ -130,8 +130,9 @@ Partial Public Class frmSideMain2
 										SEturn(sttal).status = 1
 									Case 9, 10
 										.Row = 17
-										.Col = 1 : .Text = "" : .Col = 2 : .Text = "" : .Col = 3 : .Text = "" : .Col = 5 : .Text = ""
-										.Row = 16 : .Text = ""
+										.Col = 1 : .Text = "" : .Col = 2 : .Text = "" : .Col = 3 : .Text = "" : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
+										.Row = 16
+										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 19
 										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 20
@@ -215,7 +216,7 @@ Partial Public Class frmSideMain2
 									Case 3
 										.Col = 1 : snr = Val(.Text) : .Col = 2 : ts = .Text : .Col = 3 : lnr = .Text
 										.Row = 14
-										.Col = 1 : .Text = snr : .Col = 2 : .Text = ts : .Col = 3 : .Text = lnr : .Col = 5 : .Text = ""
+										.Col = 1 : .Text = snr : .Col = 2 : .Text = ts : .Col = 3 : .Text = lnr : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 13
 										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 19
@@ -227,7 +228,7 @@ Partial Public Class frmSideMain2
 									Case 4
 										.Col = 1 : snr = Val(.Text) : .Col = 2 : ts = .Text : .Col = 3 : lnr = .Text
 										.Row = 14
-										.Col = 1 : .Text = snr : .Col = 2 : .Text = ts : .Col = 3 : .Text = lnr : .Row = 13 : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
+										.Col = 1 : .Text = snr : .Col = 2 : .Text = ts : .Col = 3 : .Text = lnr : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 13
 										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 19
@@ -271,7 +272,7 @@ Partial Public Class frmSideMain2
 										.Row = 19
 										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 20
-										.Text = "" : .Col = 5 : .Text = ""
+										.Col = 1 : .Text = "" : .Col = 2 : .Text = "" : .Col = 3 : .Text = "" : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 									Case 10
 										.Col = 1 : snr = Val(.Text) : .Col = 2 : ts = .Text : .Col = 3 : lnr = .Text
 										.Row = 17
@@ -283,7 +284,7 @@ Partial Public Class frmSideMain2
 										.Row = 19
 										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 										.Row = 20
-										.Col = 5 : .Text = "" : .Col = 6 : .Text = ""
+										.Col = 1 : .Text = "" : .Col = 2 : .Text = "" : .Col = 3 : .Text = "" : .Col = 5 : .Text = "" : .Col = 6 : .Text = ""
 									Case 12
 										.Col = 1 : snr = Val(.Text) : .Col = 2 : ts = .Text : .Col = 3 : lnr = .Text
 										.Row = 19
