@@ -66,7 +66,7 @@ Partial Public Class frmSideMain2
         ' From here on, a runtime error such as an out-of-range SEturn index skips to the next
         ' statement instead of stopping the handler.
         On Error Resume Next
-        If ast > 1 Then
+        If ast > 0 Then
             Dim tt As Int64 : tt = Val(Text1.Text)
             For st = 1 To ast
                 KL = 0
@@ -129,6 +129,7 @@ Partial Public Class frmSideMain2
             If ok = False Then
                 System.Media.SystemSounds.Beep.Play()
                 MsgBox(langL(1044, 1), MsgBoxStyle.Exclamation)
+                .Redraw = True
                 If fPlayerMaster Is Nothing = False Then fPlayerMaster.Close()
                 Text1.Focus()
                 Exit Sub
@@ -142,6 +143,7 @@ Partial Public Class frmSideMain2
                 If IsNumeric(.Text) Then p = p + 1
             Next
             SEturn(Rki).players = p
+            .Redraw = True
         End With
         gem_Lturn() : gem_deltS() : gem_Ldelt()
         If fOpenEv Is Nothing Then
@@ -299,7 +301,6 @@ Partial Public Class frmSideMain2
         On Error Resume Next
         Dim turn As Integer
         Dim PIN5 As Int64
-        AxMSFlexGrid1.Redraw = False
         ' huskrk is the grid row this correction overwrites. Row 0 is the header and ends the
         ' handler.
         AxMSFlexGrid1.Row = huskrk
@@ -336,6 +337,7 @@ Partial Public Class frmSideMain2
                 End If
             End If
         Next
+        AxMSFlexGrid1.Redraw = False
         AxMSFlexGrid1.Row = huskrk
         AxMSFlexGrid1.Col = 1 : AxMSFlexGrid1.Text = Text1.Text
         AxMSFlexGrid1.Col = 2 : AxMSFlexGrid1.Text = tjek34(Text2.Text)
