@@ -405,7 +405,7 @@ Partial Public Class frmSideMain2
                     If .Text = "" Then
                         System.Media.SystemSounds.Beep.Play()
                         rm = MsgBox(langL(1166, 1), MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2)
-                        If rm <> MsgBoxResult.Ok Then Exit Sub
+                        If rm <> MsgBoxResult.Ok Then .Redraw = True : Exit Sub
                         Exit Do
                     End If
                     rb = rb + 1
