@@ -41,9 +41,9 @@ Partial Public Class frmSideMain2
                                 MsgRetur = MsgBox(langL(1171, 1), MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                                 If MsgRetur = MsgBoxResult.Yes Then
                                     Fj = FreeFile()
-                                    ' OpenMode.Output starts fileSElog afresh, so each such
-                                    ' deletion replaces what was written before.
-                                    FileOpen(Fj, fileSElog, OpenMode.Output)
+                                    ' OpenMode.Append adds to fileSElog, so each such
+                                    ' deletion is kept after what was written before.
+                                    FileOpen(Fj, fileSElog, OpenMode.Append)
                                     WriteLine(Fj, TimeStamp(), "Tournament " & Nr.ToString & ", deleted with fee paid.")
                                     FileClose(Fj)
                                 Else
@@ -356,7 +356,10 @@ Partial Public Class frmSideMain2
                 With AxMSFlexGrid1
                     .Redraw = False
                     .Row = Rad
-                    If .Row > 11 Then Exit Sub
+                    If .Row > 11 Then
+                        .Redraw = True
+                        Exit Sub
+                    End If
                     .Col = 1
                     ' Releasing over an empty row leaves both rows as they were, because a swap
                     ' needs a player at each end.
@@ -370,6 +373,7 @@ Partial Public Class frmSideMain2
                         HuskBet2 = .Text
                     Else
                         HuskPin2 = 0
+                        .Redraw = True
                         Exit Sub
                     End If
                     ' The source player is written into the target row first, then the remembered
