@@ -415,6 +415,7 @@ Public Class frmSidePrizes
                     .Items.Add(lbox.GetItemText(lbox.Items(a)))
                 Else
                     .Items.Add(Mid$(lbox.GetItemText(lbox.Items(a)), 1, Len(lbox.GetItemText(lbox.Items(a))) - 1))
+                    SetItemData(CheckedListBox1, j, GetItemData(lbox, a))
                     .SetItemChecked(j, True)
                 End If
                 SetItemData(CheckedListBox1, j, GetItemData(lbox, a))
@@ -433,11 +434,10 @@ Public Class frmSidePrizes
         ' FyldList resets SortOrder to 1, so the earlier value is kept to restore the name sort
         ' afterwards.
         FyldList()
-        If Out Then
-            Button2.PerformClick()
-        ElseIf SortBefore <> SortOrder Then
+        If SortBefore <> SortOrder Then
             Button4.PerformClick()
         End If
+        If Out Then Button2.PerformClick()
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
