@@ -253,8 +253,8 @@ Partial Public Class frmTeam
                                 Next ir
                             End If
                             ic = ii
-                            Players(ic).FirstName = TextBox2.Text
-                            Players(ic).LastName = TextBox3.Text
+                            Players(ic).FirstName = Mid(tjek34(TextBox2.Text.Trim), 1, 28)
+                            Players(ic).LastName = Mid(tjek34(TextBox3.Text.Trim), 1, 28)
                             If Not FO(nx).nSekvens Then
                                 Players(ic).FullName = Mid(Players(ic).FirstName & " " & Players(ic).LastName, 1, 28)
                             Else
@@ -265,8 +265,10 @@ Partial Public Class frmTeam
                                 ' A membership number of 1 gets a generated label, and the counter
                                 ' advances on each use. For example, JOE = 7 gives "JOE007" and
                                 ' leaves JOE at 8.
-                                Players(ic).JOEnumber = "JOE" & VB6.Format(FO(nx).JOE, "000")
-                                FO(nx).JOE += 1
+                                If Len(Players(ic).JOEnumber) <> 6 Then
+                                    Players(ic).JOEnumber = "JOE" & VB6.Format(FO(nx).JOE, "000")
+                                    FO(nx).JOE += 1
+                                End If
                             End If
                             Players(ic).Team = Val(TextBox4.Text)
                             Players(ic).TeamSeed = i
@@ -591,9 +593,9 @@ Partial Public Class frmTeam
                                         End If
 
                                     End With
-                                    ' Side-3 player edits save teams only; SavePlayers is not
-                                    ' called on this path.
+                                    ' Side-3 player edits save teams and players.
                                     SaveTeams()
+                                    SavePlayers()
                                     blank1()
                                     'tilret 20/04/2021
                                     If fPlayers IsNot Nothing Then Call fPlayers.Close()
