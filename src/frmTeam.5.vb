@@ -55,9 +55,9 @@ nyhandl:
                 If akode = MsgBoxResult.Ok Then
                     roundkod = 0
 
-                    ' A slot whose match is 0 is unused. Only slots 1 to teams \ 2 are searched,
-                    ' so 9 teams gives slots 1 to 4.
-                    For k = 1 To FO(nx).teams \ 2
+                    ' A slot whose match is 0 is unused. Only slots 1 to (teams + 1) \ 2 are
+                    ' searched, so 9 teams gives slots 1 to 5.
+                    For k = 1 To (FO(nx).teams + 1) \ 2
                         If TMatches(nx, k, FO(nx).program).match = 0 Then
                             roundkod = k
                             Exit For
@@ -227,12 +227,12 @@ nyhandl:
                 Me.Focus()
 
                 ' Byes is set to the current round number. Bye entries follow for round 1 and for
-                ' the current round when it is 2 or 3.
+                ' each later round up to the current one.
                 Team(FO(nx).teams).Byes = FO(nx).program
 
                 Toppon(nx, FO(nx).teams, 1).opponent = ByeNb
                 Toppon(nx, FO(nx).teams, 1).points = FO(nx).pover
-                If FO(nx).program = 2 Then
+                If FO(nx).program >= 2 Then
                     Toppon(nx, FO(nx).teams, 2).opponent = ByeNb
                     Toppon(nx, FO(nx).teams, 2).points = FO(nx).pover
                 End If
