@@ -424,11 +424,11 @@ skip:
             ' Remember the selected team numbers before the lists are rebuilt, so the same teams
             ' can be reselected afterwards.
             If .SelectedItems.Count > 0 Then
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
-                Loop Until .SelectedItems(x) Is .SelectedItem
+                Loop Until x = .SelectedIndex
                 If x < .Items.Count Then num1 = GetItemData(ListBox1, x)
             End If
         End With
@@ -484,11 +484,11 @@ skip:
         Dim num1, num3, x As Integer
         With ListBox1
             If .SelectedItems.Count > 0 Then
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
-                Loop Until .SelectedItems(x) Is .SelectedItem
+                Loop Until x = .SelectedIndex
                 If x < .Items.Count Then num1 = GetItemData(ListBox1, x)
             End If
         End With
