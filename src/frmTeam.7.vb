@@ -268,12 +268,11 @@ reinput1:
                         Team(B).p3 = Team(B + 1).p3
                         Team(B).p4 = Team(B + 1).p4
                         Team(B).p5 = Team(B + 1).p5
-                        ' Points and FixedSeat are reset on each moved team instead of being
-                        ' copied.
-                        Team(B).Points = 0
+                        ' Points and FixedSeat are copied with each moved team.
+                        Team(B).Points = Team(B + 1).Points
                         Team(B).PointLoss = Team(B + 1).PointLoss
                         Team(B).Byes = Team(B + 1).Byes
-                        Team(B).FixedSeat = 0
+                        Team(B).FixedSeat = Team(B + 1).FixedSeat
                         Team(B).State = Team(B + 1).State
                         Team(B).Rating1 = Team(B + 1).Rating1
                         Team(B).Rating2 = Team(B + 1).Rating2
