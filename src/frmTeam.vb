@@ -51,6 +51,7 @@ Partial Public Class frmTeam
     ''' </summary>
     Private Sub PINmdbLookup()
         Dim sql As String
+        Dim dbTried As Boolean = False
         On Error GoTo feil
         TextBox1.Text = TextBox1.Text.Trim()
         If Len(TextBox1.Text) <> 10 Then Exit Sub
@@ -60,9 +61,10 @@ Partial Public Class frmTeam
         If Len(koord.pin_dbname) < 2 Then
             If lasp > 0 Then GoTo LV2
         End If
-' This is also re-entered from LV2 when the number is not in the loaded list and a database path
-' is set.
+' This is also re-entered from LV2 when the number is not in the loaded list, a database path
+' is set and the database has not been tried yet.
 nxrec:
+        dbTried = True
         If Len(TextBox1.Text) = 10 Then
             If File.Exists(koord.pin_dbname) Then
                 ' The query text is built by concatenation, so only an all-digit number reaches
@@ -157,7 +159,7 @@ LV2:
             ln = LP(foundIdx).LastName.Trim
             tst = fn & ln
         Else
-            If Len(koord.pin_dbname) > 2 Then
+            If Len(koord.pin_dbname) > 2 AndAlso Not dbTried Then
                 GoTo nxrec
             End If
             MsgBox(langL(240, 1), 64, "")
@@ -171,6 +173,7 @@ feil:
             MsgBox(CStr(Err().Number) & " " & Err().Description, 48)
             Err().Clear()
         End If
+        If dbConn IsNot Nothing Then dbConn.Close()
         Resume LV2
     End Sub
 
@@ -511,13 +514,15 @@ feil:
                             If Team(i).Drop > 0 Then
                                 If Team(i).Status < 77 Then
                                     .Items.Add(" - " & langL(502, 1) & " / " & Team(i).Drop)
+                                    mn = mn + 1
                                 ElseIf Team(i).Status = 77 Then
                                     .Items.Add(" - " & langL(1217, 1))
+                                    mn = mn + 1
                                 End If
-                                mn = mn + 1
                             Else
                                 If Team(i).Status = 99 Then
                                     .Items.Add(" - " & langL(1339, 1))
+                                    mn = mn + 1
                                 End If
                             End If
                             .Items.Add(StrDup(30, "-"))
