@@ -127,17 +127,19 @@ Slut:
                         If System.IO.File.Exists(swissfile) Then
                             FirstPos = FreeFile()
                             FileOpen(FirstPos, swissfile, OpenMode.Input)
-                            swissfilenew = LineInput(FirstPos)
+                            If EOF(FirstPos) Then swissfilenew = Nothing Else swissfilenew = LineInput(FirstPos)
                             FileClose(FirstPos)
-                            With H1.AxMSFlexGrid1
-                                ' AddItem splits the first line at tabs into columns, then column
-                                ' 0 is replaced with the id. Cols = 99 keeps fields up to index
-                                ' 98, covering 88 and 89.
-                                .AddItem(swissfilenew)
-                                .Row = .Rows - 1
-                                .Col = 0
-                                .Text = nu
-                            End With
+                            If swissfilenew IsNot Nothing Then
+                                With H1.AxMSFlexGrid1
+                                    ' AddItem splits the first line at tabs into columns, then column
+                                    ' 0 is replaced with the id. Cols = 99 keeps fields up to index
+                                    ' 98, covering 88 and 89.
+                                    .AddItem(swissfilenew)
+                                    .Row = .Rows - 1
+                                    .Col = 0
+                                    .Text = nu
+                                End With
+                            End If
                         End If
 
                     End If
@@ -157,7 +159,7 @@ Slut:
                         .Row = i : .Col = 0 : nu = .Text
                         .Col = 3 : modD = .Text
                         .Col = 4 : orgdt = .Text
-                        If Len(orgdt) = 8 Then datex = orgdt Else datex = #1/1/1995#
+                        If Len(orgdt) = 8 Then datex = orgdt Else datex = ""
                         .Col = 5 : nooFmt = .Text
                         .Col = 12 : filfastl = Val(.Text)
                         .Col = 88 : fnavn = .Text
@@ -236,6 +238,7 @@ Slut:
 
         Dim ifile, filnr As String
         Dim dxL, nnm As Integer
+        Dim slotTaken As Boolean
         Dim itM As ListView.ListViewItemCollection
 
         If fBackUp IsNot Nothing Then fBackUp.Close()
@@ -302,7 +305,7 @@ Slut:
             ' Takes the first slot without a four-character id; nx stays 0 if none is free.
             For dxL = 1 To MaxTourns
                 If Len(strTourns(dxL)) <> 4 Then
-                    strTourns(dxL) = filnr : nx = dxL : Exit For
+                    strTourns(dxL) = filnr : nx = dxL : slotTaken = True : Exit For
                 End If
             Next
 
@@ -367,6 +370,7 @@ Slut:
             ' zero-round.
             If Not FO(nx).ZeroRoundEvent Then LoadOpponents() : LoadMatches() : If FO(nx).Draft Then LoadPods()
             LoadEventPrizes()
+            slotTaken = False
 
             Me.Cursor = Cursors.Default
             OpdatStatusBar() : If Not FO(nx).ZeroRoundEvent Then OpdatStatus()
@@ -403,6 +407,8 @@ Slut:
             Me.Hide()
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            If slotTaken Then strTourns(nx) = "" : nx = 0
             MsgBox(ex.Message, MsgBoxStyle.Exclamation) : GoTo Slut
         End Try
 
@@ -469,7 +475,7 @@ Slut:
             If System.IO.File.Exists(AppPath & "tsudir.txt") Then
                 ix = FreeFile()
                 FileOpen(ix, AppPath & "tsudir.txt", OpenMode.Input)
-                Input(ix, swissdir)
+                swissdir = LineInput(ix)
                 FileClose(ix)
             End If
 
@@ -513,7 +519,7 @@ Slut:
         If System.IO.File.Exists(AppPath & "tsudir.txt") Then
             ix = FreeFile()
             FileOpen(ix, AppPath & "tsudir.txt", OpenMode.Input)
-            Input(ix, swissdir)
+            swissdir = LineInput(ix)
             FileClose(ix)
         End If
 
