@@ -215,7 +215,7 @@ Public Class frmPlayoff
                                     Do
                                         u = u + 1
                                         If u > asp(nx) Then Exit Do
-                                    Loop Until Rand(u, 3) = Pods(i, z)
+                                    Loop Until SMA(nx, u, 3) = Pods(i, z)
                                     If u <= asp(nx) AndAlso Players(Pods(i, z)).Drop = 0 Then
 
                                         ' Sort key: points as three digits, then any tiebreaker
@@ -392,7 +392,7 @@ Weiter:
                     End If
                 Else
                     ' Selim events always write the random header, whatever RandomSeating holds.
-                    Print(q, "Randomly", vbCrLf)
+                    Print(q, "Randomly" & vbCrLf)
                 End If
                 Dim Country1 As String
                 ' Seeding tables list bracket slots in order, and each consecutive pair of slots
@@ -688,9 +688,9 @@ Fejl:
         If selimasp(nx) = 0 Then Exit Sub
 
         ' The bracket size comes from the current selimasp, except that 32 or more active players
-        ' always give 32. Rang serves only for the seed labels in the display. Slot order comes
-        ' from the shuffle below.
-        If Aktive(nx) < 32 Then
+        ' (or 32 or more active teams in a team event) always give 32. Rang serves only for the
+        ' seed labels in the display. Slot order comes from the shuffle below.
+        If (Not FO(nx).Team AndAlso Aktive(nx) < 32) OrElse (FO(nx).Team AndAlso Taktive(nx) < 32) Then
             If selimasp(nx) = 2 Then
                 Dim selp() As Integer = {1, 2}
                 Rang = selp
@@ -1210,7 +1210,11 @@ Fejl:
                         Print(ts, langL(216, 1) & vbCrLf)
                         For i = 0 To .Items.Count - 1
                             If Mid$(.Items.Item(i).ToString, 2, 1) <> "-" Then
-                                WriteLine(ts, Val(Mid$(.GetItemText(.Items.Item(i)), 1, 3)), Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4)), Players(Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4))).FullName)
+                                If Not FO(nx).Team Then
+                                    WriteLine(ts, Val(Mid$(.GetItemText(.Items.Item(i)), 1, 3)), Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4)), Players(Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4))).FullName)
+                                Else
+                                    WriteLine(ts, Val(Mid$(.GetItemText(.Items.Item(i)), 1, 3)), Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4)), Team(Val(Mid$(.GetItemText(.Items.Item(i)), 6, 4))).TeamName)
+                                End If
 
                             End If
                         Next i
