@@ -495,7 +495,7 @@ Error_Renamed:
 		Dim a, i, top As Integer
 		If FO(nx).program = 0 And ListBox3.Items.Count > 0 Then
 			If Not RadioButton1.Checked Then RadioButton1.Checked = True
-			top = 0
+			top = -1
 			' Each team takes team_size + 2 rows, so only team rows are visited. With team_size 3
 			' that is rows 0, 5, 10.
 			For a = 0 To ListBox3.Items.Count - 1 Step FO(nx).team_size + 2
@@ -514,7 +514,7 @@ Error_Renamed:
 					End If
 				End If
 			Next a
-			If top > 0 Then
+			If top >= 0 Then
 				ListBox3.TopIndex = top
 				ListBox3.SetSelected(top, True)
 			Else
