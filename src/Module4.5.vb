@@ -553,9 +553,10 @@ Partial Module Module4
                     ' the footer.
                     MsgBox(lbox.GetItemText(lbox.Items(i)) & " " & PID.ToString & " " & OPID.ToString)
                 End Try
-            Else
-                ' An empty list ends the routine at once: no footer, no later range passes, no
-                ' alert window, and lbox is not cleared.
+            ElseIf Not FixNameRange OrElse mpswitch = 10 Then
+                ' An empty list of a single pass ends the routine at once: no footer, no alert
+                ' window, and lbox is not cleared. An empty name range gets its page, and the
+                ' later ranges follow.
                 Exit Sub
             End If
             ' Unsplit lists and mpswitch 10 print in a single pass.

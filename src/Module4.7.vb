@@ -328,7 +328,7 @@ Partial Module Module4
                                 If Players(n).PointLoss = 0 Then
                                     linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString)
                                 Else
-                                    linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString & "*")
+                                    linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString) & "*"
                                 End If
                                 If tb = 1 Then
                                     If Players(n).PointLoss = 0 Then
@@ -474,7 +474,7 @@ L2:
                             If Players(n).PointLoss = 0 Then
                                 linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString)
                             Else
-                                linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString & "*")
+                                linie = linie & String.Format("{0,5}", Int(SMA(nx, m, 1)).ToString) & "*"
                             End If
                             If tb = 1 Then
 
