@@ -55,7 +55,7 @@ Public Class frmCertificate
 			With dlgPS.PageSettings
 				' For example, a paper height of 1100 with margins of 30 and 30 gives 1040. A font
 				' height of 18 then gives Int(57.7) - 6 = 51.
-				iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+				iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
 				lpp = CInt(Int(iPrintAreaHeight / dlgFD.Font.Height)) - iHeadmargin
 			End With
 		Catch ex As Exception

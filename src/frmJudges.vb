@@ -54,7 +54,7 @@ Public Class frmJudges
             With dlgPS.PageSettings
                 ' With the default 30 margins and a paper height of 1100 this gives 1040, and a
                 ' font height of 19 then gives lpp = Int(1040 / 19) - 6 = 48.
-                iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 lpp = Int(iPrintAreaHeight / dlgFD.Font.Height) - Linjer
             End With
         Catch ex As Exception

@@ -180,7 +180,7 @@ Partial Public Class frmSeatAll
             With dlgPS.PageSettings
                 ' PaperSize and Margins are in hundredths of an inch. For example, 1100 high with
                 ' 30 top and 30 bottom leaves 1040.
-                iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Six lines per page are held back from the count.
                 lpp = CInt(Int(iPrintAreaHeight / dlgFD.Font.Height)) - 6  'lines per page
 

@@ -74,7 +74,7 @@ Partial Public Class frmSideMain2
             With dlgPS.PageSettings
 
                 'Find the PrintableArea Height (I have to work with Pixels, rather than Inches or other Unit of Measure)
-                iPrintAreaHeight = Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Six lines are kept back for header text. Example: a height of 1169 with margins
                 ' of 30 and 30 gives 1109, and a font height of 15 gives Int(73.9) - 6 = 67.
                 lpp = Int(iPrintAreaHeight / dlgFD.Font.Height) - Bundtekst  ' 6) this is a toptekst
