@@ -524,10 +524,10 @@ PROC_ERR:
                 ' formatting. Errors are swallowed, which leaves the footer in the report font.
                 While InStr(st, .Text, WOTCcert, CompareMethod.Text) > 0
                     .SelectionStart = InStr(st, .Text, WOTCcert, CompareMethod.Text) - 1
-                    If .SelectionStart < 10 Then .SelectionStart = .SelectionStart - 1
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then .SelectionStart = .SelectionStart - 1
                     .SelectionLength = lng
                     .SelectionFont = Font8
-                    st = .SelectionStart + 2
+                    st = InStr(st, .Text, WOTCcert, CompareMethod.Text) + 1
                 End While
             End With
         Catch ex As Exception

@@ -115,12 +115,12 @@ Public Class frmCertificate
 				While InStr(a, .Text, WOTCcert, CompareMethod.Text) > 0
 					' InStr is 1-based and SelectionStart is 0-based, hence the minus one.
 					.SelectionStart = InStr(a, .Text, WOTCcert, CompareMethod.Text) - 1
-					If .SelectionStart < 10 Then .SelectionStart -= 1
+					If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then .SelectionStart -= 1
 					.SelectionLength = Len(WOTCcert)
 					.SelectionFont = Font8
 					' The next search starts one character after the start of this match, so each
 					' footer copy is found once.
-					a = .SelectionStart + 2
+					a = InStr(a, .Text, WOTCcert, CompareMethod.Text) + 1
 				End While
 			End With
 		Catch ex As Exception

@@ -112,12 +112,12 @@ Public Class frmJudges
                 ' search starts one character past this match.
                 Do While InStr(sPos, .Text, WOTCcert, CompareMethod.Text) > 0
                     .SelectionStart = InStr(sPos, .Text, WOTCcert, CompareMethod.Text) - 1
-                    If .SelectionStart < 10 Then
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then
                         .SelectionStart -= 1
                     End If
                     .SelectionLength = Len(WOTCcert)
                     .SelectionFont = Font8
-                    sPos = .SelectionStart + 2
+                    sPos = InStr(sPos, .Text, WOTCcert, CompareMethod.Text) + 1
                 Loop
             End With
         Catch

@@ -144,13 +144,13 @@ Public Class frmRating
                 ' same string in the text and you want all of them to be formated.
                 While Microsoft.VisualBasic.InStr(_start, .Text, WOTCcert, CompareMethod.Text) > 0
                     .SelectionStart = Microsoft.VisualBasic.InStr(_start, .Text, WOTCcert, CompareMethod.Text) - 1
-                    If .SelectionStart < 10 Then .SelectionStart = .SelectionStart - 1
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then .SelectionStart = .SelectionStart - 1
                     .SelectionLength = _length
                     .SelectionFont = Font8
                     ' InStr is 1-based and SelectionStart is 0-based. A match at position 50 gives
                     ' SelectionStart 49, and the next search starts at 51, past the start of this
                     ' match.
-                    _start = .SelectionStart + 2
+                    _start = Microsoft.VisualBasic.InStr(_start, .Text, WOTCcert, CompareMethod.Text) + 1
                 End While
             End With
         Catch

@@ -141,12 +141,12 @@ Partial Public Class frmSideMain2
             With Module1.H1.RichTextBoxPrintCtrl1
                 Do While InStr(lseek, .Text, WOTCcert, CompareMethod.Text) > 0
                     .SelectionStart = InStr(lseek, .Text, WOTCcert, CompareMethod.Text) - 1
-                    If .SelectionStart < 10 Then  '13/03/2008
+                    If .SelectionStart < 10 AndAlso .SelectionStart > 0 Then  '13/03/2008
                         .SelectionStart -= 1
                     End If
                     .SelectionLength = lWOTC
                     .SelectionFont = Font8
-                    lseek = .SelectionStart + 2  '13/03/2008
+                    lseek = InStr(lseek, .Text, WOTCcert, CompareMethod.Text) + 1  '13/03/2008
                 Loop
             End With
         Catch ex As Exception 'added 05/07/2010
