@@ -2613,8 +2613,8 @@ L1:
                 leftMargin, Ypos, New StringFormat())
                 cnt += 1
             End While
-            ' Another page is requested while the last read still returned a line.
-            If Not line Is Nothing Then e.HasMorePages = True
+            ' Another page is requested while the last read returned a line and the file has more.
+            If Not line Is Nothing AndAlso fileToPrint.Peek() <> -1 Then e.HasMorePages = True
         Catch ex As Exception
             MsgBox(ex.Message, vbExclamation, )
         End Try
