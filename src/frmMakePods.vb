@@ -609,6 +609,7 @@ Public Class frmMakePods
         Me.Close()
         Exit Sub
 FehlerP2:
+        AxMSFlexGrid1.Redraw = True
         Cursor = Cursors.Default
         System.Media.SystemSounds.Beep.Play() : MsgBox(langL(880, 1), MsgBoxStyle.Exclamation) : Exit Sub
 

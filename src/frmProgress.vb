@@ -793,6 +793,7 @@ Public Class frmProgress
         End If
         Exit Sub
 L0:
+        AxMSFlexGrid1.Redraw = True
         MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 

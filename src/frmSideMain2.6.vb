@@ -448,6 +448,7 @@ Partial Public Class frmSideMain2
                     Text1.Focus()
                 Else
                 End If
+                .Redraw = True
             End With
         End If
         If fRunEv Is Nothing Then

@@ -50,11 +50,13 @@ Partial Public Class frmSideMain2
                                     ' Declining the second prompt leaves the event as it was.
                                     ' Because of the Exit For below, the prompt comes up once
                                     ' however many rows are marked paid.
+                                    .Redraw = True
                                     Exit Sub
                                 End If
                                 Exit For
                             End If
                         Next Lh
+                        .Redraw = True
                     End With
                 End If
             Else
