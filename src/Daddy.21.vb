@@ -260,6 +260,11 @@ L3: 'swissskinupdate
             PrintLine(i1) : PrintLine(i1, " " & vbTab & "Total Amount" & vbTab & vbTab & vbTab & p)
         End With
         FileClose(i1)
+        If Err.Number <> 0 Then
+            Me.Cursor = Cursors.Default
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
 L2:
 
         Me.Cursor = Cursors.Default
