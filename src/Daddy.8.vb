@@ -371,13 +371,13 @@ Err_Renamed:
         ' With MaxTourns = 10 the status bar stays visible.
         If MaxTourns < 2 Then StatusBar1.Visible = False
         Try
-            ' The first field of tsudir.txt becomes swissdir. Without the file, swissdir is the
+            ' The first line of tsudir.txt becomes swissdir. Without the file, swissdir is the
             ' program folder.
             If File.Exists(AppPath & "tsudir.txt") Then
                 k = FreeFile()
                 Try
                     FileOpen(k, AppPath & "tsudir.txt", OpenMode.Input)
-                    Input(k, swissdir)
+                    swissdir = LineInput(k)
                 Catch E15 As Exception
                     swissdir = AppPath
                     Media.SystemSounds.Exclamation.Play()

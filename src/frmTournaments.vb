@@ -475,7 +475,7 @@ Slut:
             If System.IO.File.Exists(AppPath & "tsudir.txt") Then
                 ix = FreeFile()
                 FileOpen(ix, AppPath & "tsudir.txt", OpenMode.Input)
-                swissdir = LineInput(ix)
+                If Not EOF(ix) Then swissdir = LineInput(ix)
                 FileClose(ix)
             End If
 
@@ -519,7 +519,7 @@ Slut:
         If System.IO.File.Exists(AppPath & "tsudir.txt") Then
             ix = FreeFile()
             FileOpen(ix, AppPath & "tsudir.txt", OpenMode.Input)
-            swissdir = LineInput(ix)
+            If Not EOF(ix) Then swissdir = LineInput(ix)
             FileClose(ix)
         End If
 
