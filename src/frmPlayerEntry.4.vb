@@ -1234,7 +1234,7 @@ OnyMatch2:
                                 If index > (.Rows - 1) Then Exit Do
                                 .Row = index
                             Loop Until VB.Val(.Text) = kampix
-                            If index < (.Rows - 1) Then
+                            If index < .Rows Then
                                 .TopRow = index
                                 .Row = index
                                 .Col = .Cols - 1
