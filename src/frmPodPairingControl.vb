@@ -386,9 +386,9 @@ Public Class frmPodPairingControl
 			If FO(nx).kampf = 0 Then
 				indx = 0
 				Do
-					' Draws from slots 2 to 11 only. The loop ends because slot 2 is filled
+					' Draws from slots 2 to 12. The loop ends because slot 2 is filled
 					' whenever the count is positive.
-					indx = Int(10 * Rnd() + 2)
+					indx = Int(11 * Rnd() + 2)
 				Loop Until old_pod(indx) > 0
 				int_sacrifice = old_pod(indx)
 				old_pod(indx) = 0
@@ -446,7 +446,7 @@ Public Class frmPodPairingControl
 			If old_pod(1) > 0 Then
 				Do
 					Do
-						bond = Int(10 * Rnd() + 2)
+						bond = Int(11 * Rnd() + 2)
 					Loop Until old_pod(bond) > 0
 					tp_pl(cntr) = old_pod(bond)
 					old_pod(bond) = 0
@@ -645,7 +645,7 @@ NewTP3:
 				End With
 
 				If old_pod(1) Mod 2 <> 0 Then
-					bond = PodSize - 1
+					bond = PodSize
 					Do
 						bond = bond - 1
 						If bond < 2 Then Exit Do
