@@ -525,6 +525,7 @@ Public Class frmPrizes
     End Sub
 
     Private Sub ListBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.Click
+        If ListBox2.SelectedIndex < 0 Then Exit Sub
         ListBox3.TopIndex = ListBox2.TopIndex
         ListBox3.SetSelected(ListBox2.SelectedIndex, True)
     End Sub
@@ -590,6 +591,7 @@ Public Class frmPrizes
     Private Sub ListBox4_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox4.DoubleClick
         Dim s, tn As Integer
         s = ListBox4.SelectedIndex
+        If s < 0 Then Exit Sub
         With ListBox4
             ' A team row fills in its first member's PIN. Enter then gives the prize to the whole
             ' team.
@@ -660,6 +662,7 @@ Public Class frmPrizes
     End Sub
 
     Private Sub ListBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
+        If ListBox1.SelectedIndex < 0 Then Exit Sub
         With ListBox1
             ' Only prizes with RankingValue 0 can be copied into the code box.
             If FTprizes(Support.GetItemData(ListBox1, .SelectedIndex)).RankingValue = 0 Then
