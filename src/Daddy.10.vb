@@ -493,7 +493,7 @@ TESTENDE:
 							t3 = Aktive(nx)
 							plog = 0
 							If t3 = 2 Then plog = 1
-							For L2 = 2 To 9
+							For L2 = 2 To 10
 								If t3 = 2 ^ L2 Then
 									plog = L2
 								End If

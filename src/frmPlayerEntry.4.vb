@@ -403,9 +403,9 @@ Partial Public Class frmPlayerEntry
                     skriv = 0
 
                     If Aktive(nx) = 2 Then skriv = 1
-                    For i = 2 To 9
+                    For i = 2 To 10
                         ' skriv becomes 1 only when the active count is an exact power of two from
-                        ' 2 to 512. For example, 16 active gives 1 and 17 gives 0. With no playoff
+                        ' 2 to 1024. For example, 16 active gives 1 and 17 gives 0. With no playoff
                         ' round and p = 1 the player can then still be added.
                         If Aktive(nx) = 2 ^ i Then
                             skriv = 1

@@ -336,9 +336,9 @@ L4:     If cnPIN IsNot Nothing Then cnPIN.Close()
                 Call Count_Players()
                 w9 = 0
                 If Aktive(nx) = 2 Then w9 = 1
-                ' Seed 2 to 9 tests 4 to 512. Together with the check for 2, w9 is 1 when Aktive
+                ' Seed 2 to 10 tests 4 to 1024. Together with the check for 2, w9 is 1 when Aktive
                 ' is a power of two, e.g. 16 gives 1 and 12 gives 0.
-                For seed = 2 To 9
+                For seed = 2 To 10
                     If Aktive(nx) = 2 ^ seed Then w9 = 1 : Exit For
                 Next
                 If w9 = 1 OrElse FO(nx).program > 1 OrElse FO(nx).kampf > 0 Then
