@@ -70,6 +70,7 @@ Public Class frmOrderedTable
 
         ListBox1.Items.Item(k) = t1
         ListBox1.Items.Item(j) = t2
+        SetItemData(ListBox1, j, j + 1) : SetItemData(ListBox1, k, k + 1)
 
         SaveMatches()
         n = FreeFile()
