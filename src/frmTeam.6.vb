@@ -436,11 +436,11 @@ skip:
             ' ListBox3 is only captured and refilled while FO(nx).program is 0.
             If FO(nx).program = 0 Then
                 If .SelectedItems.Count > 0 Then
-                    x = 0
+                    x = -1
                     Do
                         x += 1
                         If x > .Items.Count - 1 Then Exit Do
-                    Loop Until .SelectedItems(x) Is .SelectedItem
+                    Loop Until x = .SelectedIndex
                     If x < .Items.Count Then num3 = GetItemData(ListBox3, x)
                 End If
             End If
@@ -459,7 +459,7 @@ skip:
         blank_tekst() : VScrollBar1.Value = 0
         If num1 > 0 Then
             With ListBox1
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
@@ -469,7 +469,7 @@ skip:
         End If
         If num3 > 0 Then
             With ListBox3
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
@@ -495,11 +495,11 @@ skip:
         With ListBox3
             If FO(nx).program = 0 Then
                 If .SelectedItems.Count > 0 Then
-                    x = 0
+                    x = -1
                     Do
                         x += 1
                         If x > .Items.Count - 1 Then Exit Do
-                    Loop Until .SelectedItems(x) Is .SelectedItem
+                    Loop Until x = .SelectedIndex
                     If x < .Items.Count Then num3 = GetItemData(ListBox3, x)
                 End If
             End If
@@ -512,7 +512,7 @@ skip:
         blank_tekst() : VScrollBar1.Value = 0
         If num1 > 0 Then
             With ListBox1
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
@@ -522,7 +522,7 @@ skip:
         End If
         If num3 > 0 Then
             With ListBox3
-                x = 0
+                x = -1
                 Do
                     x += 1
                     If x > .Items.Count - 1 Then Exit Do
