@@ -105,4 +105,14 @@ Module ModStart
             bmp.Save(JPdir & id & ".jpg", Imaging.ImageFormat.Jpeg)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A copy of the picture in the file, which is let go at once, so MBCSjdraw can write the file
+    ''' again when a grid is filled the next time.
+    ''' </summary>
+    Public Function LoadHeadingImage(ByVal path As String) As Image
+        Using img As Image = Image.FromFile(path)
+            Return New Bitmap(img)
+        End Using
+    End Function
 End Module

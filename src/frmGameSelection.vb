@@ -37,7 +37,7 @@ Public Class frmGameSelection
                     .Text = langL(938, 1)
                 Else
                     Call MBCSjdraw(938, lcv, icv)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "938.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "938.jpg")
                 End If
 
                 ' A family heading row is added whenever InternalGameCode changes, so Games must

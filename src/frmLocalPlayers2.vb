@@ -140,25 +140,25 @@ Public Class frmLocalPlayers2
             Else
                 .Col = 0
                 Call MBCSjdraw(44, ThisColor, BackColor)
-                .CellPicture = Image.FromFile(JPdir & "44.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "44.jpg")
                 If UserConfig.UseCountryCode Then
                     .Col = 1
                     Call MBCSjdraw(614, ThisColor, BackColor)
                     .CellPictureAlignment = 4
-                    .CellPicture = Image.FromFile(JPdir & "614.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "614.jpg")
                 End If
 
                 .Col = 2
                 Call MBCSjdraw(979, ThisColor, BackColor)
-                .CellPicture = Image.FromFile(JPdir & "979.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "979.jpg")
 
                 .Col = 3
                 Call MBCSjdraw(980, ThisColor, BackColor)
-                .CellPicture = Image.FromFile(JPdir & "980.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "980.jpg")
 
                 .Col = 4
                 Call MBCSjdraw(2088, ThisColor, BackColor)
-                .CellPicture = Image.FromFile(JPdir & "2088.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "2088.jpg")
             End If
             .Col = 0
 

@@ -95,34 +95,34 @@ Public Class frmLookUpName
             Else
                 .Col = 0
                 MBCSjdraw(980, col1, col2)
-                .CellPicture = Image.FromFile(JPdir & "980.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "980.jpg")
                 .Col = 1
                 MBCSjdraw(979, col1, col2)
-                .CellPicture = Image.FromFile(JPdir & "979.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "979.jpg")
                 .Col = 2
                 MBCSjdraw(852, col1, col2)
-                .CellPicture = Image.FromFile(JPdir & "852.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "852.jpg")
                 .Col = 3
                 MBCSjdraw(44, col1, col2)
-                .CellPicture = Image.FromFile(JPdir & "44.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "44.jpg")
                 .Col = 4
                 MBCSjdraw(614, col1, col2)
                 .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                .CellPicture = Image.FromFile(JPdir & "614.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "614.jpg")
                 .Col = 5
                 MBCSjdraw(585, col1, col2)
                 .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                .CellPicture = Image.FromFile(JPdir & "585.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "585.jpg")
                 .Col = 6
                 MBCSjdraw(1297, col1, col2)
                 .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                .CellPicture = Image.FromFile(JPdir & "1297.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1297.jpg")
                 If UseRatings Then
                     .Col = 7
                     MBCSjdraw(1570, col1, col2)
-                    .CellPicture = Image.FromFile(JPdir & "1570.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1570.jpg")
                     .Col = 8
-                    .CellPicture = Image.FromFile(JPdir & "1570.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1570.jpg")
                 End If
             End If
             .Redraw = True

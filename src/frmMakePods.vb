@@ -153,23 +153,23 @@ Public Class frmMakePods
             Else
                 .Col = 0 'Horzalignement did not work
                 MBCSjdraw(805, SystemBackgroundColor, SystemFileBackColor)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "805.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "805.jpg")
                 .Col = 1 'Horzalignement did not work
                 If FO(nx).podseat > 0 Then
                     MBCSjdraw(1326, SystemBackgroundColor, SystemFileBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1326.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1326.jpg")
                 Else
                     .Text = ""
                 End If
-                .Col = 2 : MBCSjdraw(34, SystemBackgroundColor, SystemFileBackColor) : .CellPicture = System.Drawing.Image.FromFile(JPdir & "34.jpg")
+                .Col = 2 : MBCSjdraw(34, SystemBackgroundColor, SystemFileBackColor) : .CellPicture = LoadHeadingImage(JPdir & "34.jpg")
                 .Col = 3
                 If FO(nx).SwissSpreadCode Then
                     MBCSjdraw(1327, SystemBackgroundColor, SystemFileBackColor)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1327.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1327.jpg")
                 Else
                     .Text = ""
                 End If
-                .Col = 4 : MBCSjdraw(422, SystemBackgroundColor, SystemFileBackColor) : .CellPicture = System.Drawing.Image.FromFile(JPdir & "422.jpg")
+                .Col = 4 : MBCSjdraw(422, SystemBackgroundColor, SystemFileBackColor) : .CellPicture = LoadHeadingImage(JPdir & "422.jpg")
                 .Text = langL(422, 1)
             End If
             .Col = 5 : .Text = "#"

@@ -158,23 +158,23 @@ Partial Public Class frmPlayerEntry
                 ' fixed header row.
                 gfc = SystemColors.ControlText
                 gbc = SystemColors.Control
-                ' MBCSjdraw must run before FromFile for the same number, because FromFile loads
-                ' JPdir & "<number>.jpg". FromFile throws if that file does not exist.
+                ' MBCSjdraw must run before LoadHeadingImage for the same number, because that loads
+                ' JPdir & "<number>.jpg". LoadHeadingImage throws if that file does not exist.
                 MBCSjdraw(34, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "34.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "34.jpg")
                 .Col = 1 : .Text = "#"
                 .Col = 2
                 MBCSjdraw(44, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "44.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "44.jpg")
                 .Col = 3
                 If Not FO(nx).Team Then
                     If Not FO(nx).Clan Then
                         If FO(nx).ProFlag Then
                             MBCSjdraw(501, gfc, gbc)
-                            .CellPicture = System.Drawing.Image.FromFile(JPdir & "501.jpg")
+                            .CellPicture = LoadHeadingImage(JPdir & "501.jpg")
                         Else
                             MBCSjdraw(1327, gfc, gbc)
-                            .CellPicture = System.Drawing.Image.FromFile(JPdir & "1327.jpg")
+                            .CellPicture = LoadHeadingImage(JPdir & "1327.jpg")
                         End If
                     Else
                         .Text = "Clan"
@@ -183,23 +183,23 @@ Partial Public Class frmPlayerEntry
                     If Not FO(nx).DoubleElim Then
                         MBCSjdraw(35, gfc, gbc)
                         .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "35.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "35.jpg")
                     Else
                         MBCSjdraw(1273, gfc, gbc)
                         .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "1273.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "1273.jpg")
                     End If
                 Else
                     .Col = 3
                     MBCSjdraw(780, gfc, gbc)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "780.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "780.jpg")
                     .Col = 4
                     MBCSjdraw(1273, gfc, gbc)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1273.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1273.jpg")
                 End If
                 .Col = 5
                 MBCSjdraw(699, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "699.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "699.jpg")
             End If
             .Redraw = True
         End With
@@ -265,19 +265,19 @@ Partial Public Class frmPlayerEntry
                 gfc = SystemColors.ControlText
                 gbc = SystemColors.Control
                 MBCSjdraw(34, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "34.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "34.jpg")
                 .Col = 1 : .Text = "#"
                 .Col = 2
                 MBCSjdraw(44, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "44.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "44.jpg")
                 .Col = 3
                 If Not FO(nx).Clan Then
                     If FO(nx).ProFlag Then
                         MBCSjdraw(501, gfc, gbc)
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "501.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "501.jpg")
                     Else
                         MBCSjdraw(1327, gfc, gbc)
-                        .CellPicture = System.Drawing.Image.FromFile(JPdir & "1327.jpg")
+                        .CellPicture = LoadHeadingImage(JPdir & "1327.jpg")
                     End If
                 Else
                     .Text = "Clan"
@@ -286,15 +286,15 @@ Partial Public Class frmPlayerEntry
                 If Not FO(nx).DoubleElim Then
                     MBCSjdraw(35, gfc, gbc)
                     .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "35.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "35.jpg")
                 Else
                     MBCSjdraw(1273, gfc, gbc)
                     .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "1273.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1273.jpg")
                 End If
                 .Col = 5
                 MBCSjdraw(699, gfc, gbc)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "699.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "699.jpg")
             End If
             .Redraw = True
         End With

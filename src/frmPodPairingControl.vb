@@ -12,12 +12,6 @@ Public Class frmPodPairingControl
 
 	Dim startup As Boolean
 
-	Private Function LoadHeaderImage(ByVal path As String) As Image
-		Using img As Image = Drawing.Image.FromFile(path)
-			Return New Bitmap(img)
-		End Using
-	End Function
-
 	Private Sub fyld_grid()
 		Dim cntr, kntr, recnr, paired, pod2 As Integer
 		Dim Spr As Integer
@@ -224,23 +218,23 @@ Public Class frmPodPairingControl
 
 				.Col = 0
 				MBCSjdraw(805, Ftg, Bgc)
-				.CellPicture = LoadHeaderImage(JPdir & "805.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "805.jpg")
 				.Col = 1
 				MBCSjdraw(33, Ftg, Bgc)
-				.CellPicture = LoadHeaderImage(JPdir & "33.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "33.jpg")
 				.Col = 2
 				MBCSjdraw(34, Ftg, Bgc)
-				.CellPicture = LoadHeaderImage(JPdir & "34.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "34.jpg")
 				.Col = 3
 				MBCSjdraw(422, Ftg, Bgc)
-				.CellPicture = LoadHeaderImage(JPdir & "422.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "422.jpg")
 				.Col = 4
 				' Columns 4 to 6 reuse the header images loaded for columns 1 to 3.
-				.CellPicture = LoadHeaderImage(JPdir & "33.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "33.jpg")
 				.Col = 5
-				.CellPicture = LoadHeaderImage(JPdir & "34.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "34.jpg")
 				.Col = 6
-				.CellPicture = LoadHeaderImage(JPdir & "422.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "422.jpg")
 
 			End If
 

@@ -21,7 +21,7 @@ Public Class frmProgress
         Dim s1, s5 As String
         Dim p, p1, p2, r, r1, v1 As Integer
 
-        ' Any failing statement, such as Image.FromFile on a missing picture, is skipped and the
+        ' Any failing statement, such as LoadHeadingImage on a missing picture, is skipped and the
         ' fill carries on, which can leave that cell blank.
         On Error Resume Next
         Me.Cursor = Cursors.WaitCursor
@@ -165,7 +165,7 @@ Public Class frmProgress
                                             ' after MBCSjdraw with the same n. Keep the two
                                             ' numbers equal everywhere this pattern appears.
                                             MBCSjdraw(502, gfc, gbc)
-                                            .CellPicture = Image.FromFile(JPdir & "502.jpg") 'Set "Drop" in 3rd column available for all rounds
+                                            .CellPicture = LoadHeadingImage(JPdir & "502.jpg") 'Set "Drop" in 3rd column available for all rounds
                                         End If
                                     ElseIf Players(p1).Status = 77 AndAlso u = FO(nx).lastcut Then 'found place 
                                         .Col = 3
@@ -173,7 +173,7 @@ Public Class frmProgress
                                             .Text = langL(189, 1)
                                         Else
                                             MBCSjdraw(189, gfc, gbc)
-                                            .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                            .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                         End If
 
                                     End If
@@ -264,7 +264,7 @@ Public Class frmProgress
                                                     .Text = langL(502, 1)
                                                 Else
                                                     MBCSjdraw(502, gfc, gbc)
-                                                    .CellPicture = Image.FromFile(JPdir & "502.jpg")
+                                                    .CellPicture = LoadHeadingImage(JPdir & "502.jpg")
                                                 End If
                                             ElseIf Players(p1).Status = 77 Then
                                                 If u = FO(nx).lastcut Then 'found place 
@@ -276,7 +276,7 @@ Public Class frmProgress
                                                         .Text = langL(189, 1)
                                                     Else
                                                         MBCSjdraw(189, gfc, gbc)
-                                                        .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                                        .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                                     End If
                                                 End If
                                             End If
@@ -295,7 +295,7 @@ Public Class frmProgress
                                                 .Text = langL(502, 1)
                                             Else
                                                 MBCSjdraw(502, gfc, gbc)
-                                                .CellPicture = Image.FromFile(JPdir & "502.jpg")
+                                                .CellPicture = LoadHeadingImage(JPdir & "502.jpg")
                                             End If
                                         ElseIf Players(p1).Status = 77 AndAlso u = FO(nx).lastcut Then 'found place 
                                             r1 = r1 + 1
@@ -306,7 +306,7 @@ Public Class frmProgress
                                                 .Text = langL(189, 1)
                                             Else
                                                 MBCSjdraw(189, gfc, gbc)
-                                                .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                                .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                             End If
 
                                         End If
@@ -357,7 +357,7 @@ Public Class frmProgress
                                             .Text = langL(502, 1)
                                         Else
                                             MBCSjdraw(502, gfc, gbc)
-                                            .CellPicture = Image.FromFile(JPdir & "502.jpg") 'Set "Drop" in 3rd column available for all rounds
+                                            .CellPicture = LoadHeadingImage(JPdir & "502.jpg") 'Set "Drop" in 3rd column available for all rounds
                                         End If
                                     ElseIf Team(p1).Status = 77 AndAlso u = FO(nx).lastcut Then 'found place 
                                         r1 = r1 + 1
@@ -368,7 +368,7 @@ Public Class frmProgress
                                             .Text = langL(189, 1)
                                         Else
                                             MBCSjdraw(189, gfc, gbc)
-                                            .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                            .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                         End If
 
                                     End If
@@ -448,7 +448,7 @@ Public Class frmProgress
                                                     .Text = langL(502, 1)
                                                 Else
                                                     MBCSjdraw(502, gfc, gbc)
-                                                    .CellPicture = Image.FromFile(JPdir & "502.jpg")
+                                                    .CellPicture = LoadHeadingImage(JPdir & "502.jpg")
                                                 End If
                                             ElseIf Team(p1).Status = 77 AndAlso u = FO(nx).lastcut Then 'found place 
                                                 r1 = r1 + 1
@@ -459,7 +459,7 @@ Public Class frmProgress
                                                     .Text = langL(189, 1)
                                                 Else
                                                     MBCSjdraw(189, gfc, gbc)
-                                                    .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                                    .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                                 End If
 
                                             End If
@@ -478,7 +478,7 @@ Public Class frmProgress
                                                 .Text = langL(502, 1)
                                             Else
                                                 MBCSjdraw(502, gfc, gbc)
-                                                .CellPicture = Image.FromFile(JPdir & "502.jpg")
+                                                .CellPicture = LoadHeadingImage(JPdir & "502.jpg")
                                             End If
                                         ElseIf Team(p1).Status = 77 AndAlso u = FO(nx).lastcut Then
                                             r1 = r1 + 1
@@ -489,7 +489,7 @@ Public Class frmProgress
                                                 .Text = langL(189, 1)
                                             Else
                                                 MBCSjdraw(189, gfc, gbc)
-                                                .CellPicture = Image.FromFile(JPdir & "189.jpg")
+                                                .CellPicture = LoadHeadingImage(JPdir & "189.jpg")
                                             End If
 
                                         End If
@@ -609,26 +609,26 @@ Public Class frmProgress
                 .Col = 1
                 If Not FO(nx).Team Then
                     MBCSjdraw(134, gfc, gbc)
-                    .CellPicture = Image.FromFile(JPdir & "134.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "134.jpg")
                 Else
                     MBCSjdraw(780, gfc, gbc)
-                    .CellPicture = Image.FromFile(JPdir & "780.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "780.jpg")
                 End If
                 .Col = 2
                 .Text = "#"
                 .Col = 3
                 MBCSjdraw(465, gfc, gbc)
-                .CellPicture = Image.FromFile(JPdir & "465.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "465.jpg")
                 .Col = 4
                 MBCSjdraw(41, gfc, gbc)
-                .CellPicture = Image.FromFile(JPdir & "41.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "41.jpg")
                 .Col = 5
                 MBCSjdraw(98, gfc, gbc)
-                .CellPicture = Image.FromFile(JPdir & "98.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "98.jpg")
                 If Not (FO(nx).Selim OrElse FO(nx).DoubleElim) Then
                     .Col = 6
                     MBCSjdraw(1747, gfc, gbc)
-                    .CellPicture = Image.FromFile(JPdir & "1747.jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "1747.jpg")
                 End If
             End If
             .Redraw = True

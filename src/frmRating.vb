@@ -370,35 +370,35 @@ Public Class frmRating
                 .Col = 2
                 Call MBCSjdraw(1636, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1636.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1636.jpg")
                 .Col = 3
                 Call MBCSjdraw(1570, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1570.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1570.jpg")
                 .Col = 4
                 Call MBCSjdraw(1936, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1936.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1936.jpg")
                 .Row = 1
                 .Col = 0
                 Call MBCSjdraw(33, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "33.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "33.jpg")
                 .Col = 1
                 Call MBCSjdraw(34, cf, cb)
-                .CellPicture = Image.FromFile(JPdir & "34.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "34.jpg")
                 .Col = 2
                 Call MBCSjdraw(1570, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1570.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1570.jpg")
                 .Col = 3
                 Call MBCSjdraw(1626, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1626.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1626.jpg")
                 .Col = 4
                 Call MBCSjdraw(1570, cf, cb)
                 .CellPictureAlignment = 4
-                .CellPicture = Image.FromFile(JPdir & "1570.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1570.jpg")
             End If
             .Redraw = True
         End With

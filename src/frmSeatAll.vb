@@ -33,12 +33,6 @@ Partial Public Class frmSeatAll
         End Try
     End Sub
 
-    Private Shared Function LoadHeadingImage(ByVal path As String) As System.Drawing.Image
-        Using img As System.Drawing.Image = System.Drawing.Image.FromFile(path)
-            Return New System.Drawing.Bitmap(img)
-        End Using
-    End Function
-
     Private file_dirty As Boolean
 
     Public Sub PrintJobS()

@@ -17,7 +17,6 @@ Public Class frmSideDCImatches
         Dim ca As System.Drawing.Color
         Dim eb As Integer
         Dim ex As Integer
-        Dim cellImg As System.Drawing.Image
         Dim reph3a As System.Windows.Forms.ListBox
 
         reph3a = New System.Windows.Forms.ListBox
@@ -83,20 +82,20 @@ Public Class frmSideDCImatches
                 ' MBCSjdraw is called with the same number.
                 MBCSjdraw(787, csb, ca)
                 .CellPictureAlignment = CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "787.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "787.jpg")
                 .Col = 1
                 MBCSjdraw(635, csb, ca)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "635.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "635.jpg")
                 .Col = 2
                 MBCSjdraw(25, csb, ca)
                 .CellPictureAlignment = CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "25.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "25.jpg")
                 .Col = 3
                 MBCSjdraw(41, csb, ca)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "41.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "41.jpg")
                 .Col = 4
                 MBCSjdraw(1333, csb, ca)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "1333.jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "1333.jpg")
             End If
 
             .Redraw = True
@@ -191,14 +190,10 @@ Public Class frmSideDCImatches
                             Else
                                 If eb = 1 Then
                                     MBCSjdraw(577, csb, ca)
-                                    cellImg = System.Drawing.Image.FromFile(JPdir & "577.jpg")
-                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
-                                    cellImg.Dispose()
+                                    .CellPicture = LoadHeadingImage(JPdir & "577.jpg")
                                 ElseIf ex = 1 Then
                                     MBCSjdraw(26, csb, ca)
-                                    cellImg = System.Drawing.Image.FromFile(JPdir & "26.jpg")
-                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
-                                    cellImg.Dispose()
+                                    .CellPicture = LoadHeadingImage(JPdir & "26.jpg")
                                 Else
                                     ' MBCSjdraw(1334) runs only once per load. Later normal
                                     ' results reload the same file, unlike 577 and 26, which are
@@ -207,9 +202,7 @@ Public Class frmSideDCImatches
                                         MBCSjdraw(1334, csb, ca)
                                         black = 1
                                     End If
-                                    cellImg = System.Drawing.Image.FromFile(JPdir & "1334.jpg")
-                                    .CellPicture = New System.Drawing.Bitmap(cellImg)
-                                    cellImg.Dispose()
+                                    .CellPicture = LoadHeadingImage(JPdir & "1334.jpg")
                                 End If
                             End If
                             ' Drawing is suspended while rows are added. It is switched on briefly

@@ -277,28 +277,28 @@ Public Class frmSideEventMaster
                 vVb = System.Drawing.SystemColors.Control
                 .Col = 1
                 MBCSjdraw(44, vVf, vVb)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "44" & ".jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "44" & ".jpg")
                 If FOL.nsekvens = 0 Then
                     .Col = 2
                     MBCSjdraw(979, vVf, vVb)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "979" & ".jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "979" & ".jpg")
                     .Col = 3
                     MBCSjdraw(980, vVf, vVb)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "980" & ".jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "980" & ".jpg")
                 Else
                     .Col = 3
                     MBCSjdraw(979, vVf, vVb)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "979" & ".jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "979" & ".jpg")
                     .Col = 2
                     MBCSjdraw(980, vVf, vVb)
-                    .CellPicture = System.Drawing.Image.FromFile(JPdir & "980" & ".jpg")
+                    .CellPicture = LoadHeadingImage(JPdir & "980" & ".jpg")
                 End If
                 .Col = 4
                 MBCSjdraw(620, vVf, vVb)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "620" & ".jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "620" & ".jpg")
                 .Col = 5
                 MBCSjdraw(842, vVf, vVb)
-                .CellPicture = System.Drawing.Image.FromFile(JPdir & "842" & ".jpg")
+                .CellPicture = LoadHeadingImage(JPdir & "842" & ".jpg")
 
             End If
             .Redraw = True

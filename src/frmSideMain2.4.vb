@@ -152,9 +152,7 @@ demo2:
 					.Text = langL(634, 1)
 				Else
 					MBCSjdraw(634, SystemColors.WindowText, SystemColors.Window)
-					Using pic634 As System.Drawing.Image = System.Drawing.Image.FromFile(JPdir & "634.jpg")
-						.CellPicture = New System.Drawing.Bitmap(pic634)
-					End Using
+					.CellPicture = LoadHeadingImage(JPdir & "634.jpg")
 				End If
 			Else
 				.Text = ""
@@ -528,32 +526,32 @@ demo2:
 			Else
 				.Col = 1
 				MBCSjdraw(44, EditCellForecolor, EditCellBackcolor)
-				.CellPicture = System.Drawing.Image.FromFile(JPdir & "44.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "44.jpg")
 				If FOL.nsekvens = 0 Then
 					.Col = 2
 					MBCSjdraw(979, EditCellForecolor, EditCellBackcolor)
-					.CellPicture = System.Drawing.Image.FromFile(JPdir & "979.jpg")
+					.CellPicture = LoadHeadingImage(JPdir & "979.jpg")
 					.Col = 3
 					MBCSjdraw(980, EditCellForecolor, EditCellBackcolor)
-					.CellPicture = System.Drawing.Image.FromFile(JPdir & "980.jpg")
+					.CellPicture = LoadHeadingImage(JPdir & "980.jpg")
 				Else
 					.Col = 2
 					MBCSjdraw(980, EditCellForecolor, EditCellBackcolor)
-					.CellPicture = System.Drawing.Image.FromFile(JPdir & "980.jpg")
+					.CellPicture = LoadHeadingImage(JPdir & "980.jpg")
 					.Col = 3
 					MBCSjdraw(979, EditCellForecolor, EditCellBackcolor)
-					.CellPicture = System.Drawing.Image.FromFile(JPdir & "979.jpg")
+					.CellPicture = LoadHeadingImage(JPdir & "979.jpg")
 				End If
 				.Col = 4
 				MBCSjdraw(634, EditCellForecolor, EditCellBackcolor)
-				.CellPicture = System.Drawing.Image.FromFile(JPdir & "634.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "634.jpg")
 				.Col = 5
 				MBCSjdraw(635, EditCellForecolor, EditCellBackcolor)
-				.CellPicture = System.Drawing.Image.FromFile(JPdir & "635.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "635.jpg")
 				.Col = 6
 				MBCSjdraw(577, EditCellForecolor, EditCellBackcolor)
 				.CellPictureAlignment = 4
-				.CellPicture = System.Drawing.Image.FromFile(JPdir & "577.jpg")
+				.CellPicture = LoadHeadingImage(JPdir & "577.jpg")
 			End If
 			.Redraw = True
 		End With
