@@ -181,6 +181,11 @@ Public Class frmCellPhone
             fnavn = swissdir & fnavn2
             fnr = FreeFile()
             FileOpen(fnr, fnavn, OpenMode.Output)
+            If Err.Number <> 0 Then
+                Cursor = Cursors.Default
+                MsgBox(Err.Description, MsgBoxStyle.Information)
+                Exit Sub
+            End If
             cnt = 0
             ' The batch is the XML header plus an opening batch element. Each recipient line takes
             ' the text returned by CellPhoneString1, adds a subject attribute and closes the tag
