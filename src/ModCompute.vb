@@ -876,7 +876,7 @@ keepcalc:
             .ColSel = 0
             ' Sorts column 0 over rows 1 to Rows - 1 as case-insensitive ascending strings; the
             ' fixed row 0 stays in place.
-            .Sort = 5
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
             ' Clears columns 1 to 4 for the ranked entries; only 1 and 3 are filled below.
             For r = 1 To scr 'initialize
                 For q = 1 To 4

@@ -145,7 +145,7 @@ Public Class frmFixedSeating
                 ' Selecting column 1 across all rows makes the sort that follows use the names.
                 .Row = 0 : .Col = 1 : .RowSel = .Rows - 1 : .ColSel = 1
                 ' Sort value 5 is a case-insensitive ascending string sort.
-                .Sort = 5 'nach Namen sortieren
+                .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending 'nach Namen sortieren
             Else
                 '----- Teamliste aufbauen
                 For index As Integer = 1 To FO(nx).teams
@@ -160,7 +160,7 @@ Public Class frmFixedSeating
                 Next
                 .Rows = som
                 .Row = 0 : .Col = 1 : .RowSel = .Rows - 1 : .ColSel = 1
-                .Sort = 5 'nach TeamNames sortieren
+                .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending 'nach TeamNames sortieren
             End If
             .TopRow = 0
             .Col = 0

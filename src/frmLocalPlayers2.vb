@@ -328,7 +328,7 @@ Public Class frmLocalPlayers2
             ' Sort 5 is MSFlexGrid's case-insensitive ascending string sort over rows Row..RowSel,
             ' keyed on Col..ColSel. Row 0 stays out because Row starts at 1. Pins compare as text,
             ' so 10000 sorts before 9999.
-            .Sort = 5
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
             .TopRow = 1
             .LeftCol = 0
             .Row = 1
@@ -351,7 +351,7 @@ Public Class frmLocalPlayers2
             .Col = 2
             .RowSel = .Rows - 1
             .ColSel = 2
-            .Sort = 5
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
             .TopRow = 1
             .LeftCol = 0
             SOrder = 2
@@ -374,7 +374,7 @@ Public Class frmLocalPlayers2
             .Col = 3
             .RowSel = .Rows - 1
             .ColSel = 3
-            .Sort = 5
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
             .TopRow = 1
             .LeftCol = 0
             SOrder = 2
@@ -398,7 +398,7 @@ Public Class frmLocalPlayers2
             .Col = 1
             .RowSel = .Rows - 1
             .ColSel = 1
-            .Sort = 5
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
             .TopRow = 1
             .LeftCol = 0
             SOrder = 1

@@ -348,32 +348,32 @@ Public Class frmSideEventMaster
                     .RowSel = antal
                     .ColSel = 1
                     ' Names and ids sort ascending as text.
-                    .Sort = 5 ' StringNoCaseAscending
+                    .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
                 ElseIf .MouseCol = 2 Then
                     .Col = 2
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 2
-                    .Sort = 5 ' StringNoCaseAscending
+                    .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
                 ElseIf .MouseCol = 3 Then
                     .Col = 3
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 3
-                    .Sort = 5 ' StringNoCaseAscending
+                    .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
                 ElseIf .MouseCol = 4 Then
                     .Col = 4
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 4
                     ' Counts sort descending as numbers.
-                    .Sort = 4 ' NumericDescending
+                    .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
                 ElseIf .MouseCol = 5 Then
                     .Col = 5
                     .Row = 1
                     .RowSel = antal
                     .ColSel = 5
-                    .Sort = 4 ' NumericDescending
+                    .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
                 End If
                 .TopRow = 1
                 .Row = 1

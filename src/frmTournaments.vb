@@ -47,7 +47,7 @@ Public Class frmTournaments
                 ' descending. Dates are built as yyyy/mm/dd, so a string sort is also
                 ' chronological.
                 If stype = 1 Then
-                    .Sort = 5
+                    .Sort = MSFlexGridLib.SortSettings.flexSortStringNoCaseAscending
                 Else
                     .Sort = 6
                 End If
