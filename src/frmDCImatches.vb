@@ -70,8 +70,8 @@ Public Class frmDCImatches
             .set_ColWidth(3, 800)
             .set_ColWidth(4, 1000)
             For t = 0 To 4
-                .set_ColAlignment(t, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-                .set_FixedAlignment(t, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
+                .set_ColAlignment(t, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+                .set_FixedAlignment(t, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
             Next
             .Row = 0
             .Col = 0 : .Text = langL(787, 1)

@@ -170,7 +170,7 @@ Public Class frmRating
             .RowSel = 2
             .Col = 1
             .ColSel = 1
-            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortStringAscending)
+            .Sort = MSFlexGridLib.SortSettings.flexSortStringAscending
             System.Windows.Forms.Application.DoEvents()
 
             '//  #2: Print the form
@@ -509,35 +509,35 @@ Public Class frmRating
                             .RowSel = .Rows - 1
                             .Col = 0
                             .ColSel = 0
-                            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortNumericAscending)
+                            .Sort = MSFlexGridLib.SortSettings.flexSortNumericAscending
 
                         Case 1
                             .Row = 2
                             .RowSel = .Rows - 1
                             .Col = 1
                             .ColSel = 1
-                            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortStringAscending)
+                            .Sort = MSFlexGridLib.SortSettings.flexSortStringAscending
 
                         Case 2
                             .Row = 2
                             .RowSel = .Rows - 1
                             .Col = 2
                             .ColSel = 2
-                            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortNumericDescending)
+                            .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
 
                         Case 3
                             .Row = 2
                             .RowSel = .Rows - 1
                             .Col = 3
                             .ColSel = 3
-                            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortNumericDescending)
+                            .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
 
                         Case 4
                             .Row = 2
                             .RowSel = .Rows - 1
                             .Col = 4
                             .ColSel = 4
-                            .Sort = CShort(MSFlexGridLib.SortSettings.flexSortNumericDescending)
+                            .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
 
                     End Select
 
@@ -838,7 +838,7 @@ Public Class frmRating
                 .Col = 3
                 .RowSel = .Rows - 1
                 .ColSel = 3
-                .Sort = CShort(MSFlexGridLib.SortSettings.flexSortNumericDescending)
+                .Sort = MSFlexGridLib.SortSettings.flexSortNumericDescending
                 .TopRow = 2
                 .Row = 2
                 .Col = 3

@@ -49,17 +49,17 @@ Public Class frmSideDCImatches
             .set_ColWidth(3, 800)
             .set_ColWidth(4, 800)
 
-            .set_FixedAlignment(0, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_FixedAlignment(1, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_FixedAlignment(2, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_FixedAlignment(3, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_FixedAlignment(4, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
+            .set_FixedAlignment(0, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_FixedAlignment(1, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_FixedAlignment(2, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_FixedAlignment(3, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_FixedAlignment(4, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
 
-            .set_ColAlignment(0, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_ColAlignment(1, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_ColAlignment(2, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_ColAlignment(3, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
-            .set_ColAlignment(4, CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter))
+            .set_ColAlignment(0, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_ColAlignment(1, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_ColAlignment(2, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_ColAlignment(3, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+            .set_ColAlignment(4, MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
 
             .Row = 0
 
@@ -81,14 +81,14 @@ Public Class frmSideDCImatches
                 ' In this branch the headers are pictures. Each is loaded from JPdir right after
                 ' MBCSjdraw is called with the same number.
                 MBCSjdraw(787, csb, ca)
-                .CellPictureAlignment = CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+                .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
                 .CellPicture = LoadHeadingImage(JPdir & "787.jpg")
                 .Col = 1
                 MBCSjdraw(635, csb, ca)
                 .CellPicture = LoadHeadingImage(JPdir & "635.jpg")
                 .Col = 2
                 MBCSjdraw(25, csb, ca)
-                .CellPictureAlignment = CShort(MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter)
+                .CellPictureAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
                 .CellPicture = LoadHeadingImage(JPdir & "25.jpg")
                 .Col = 3
                 MBCSjdraw(41, csb, ca)
