@@ -69,17 +69,17 @@ Partial Module Module4
 				.Sorted = False
 				.BeginUpdate()
 				ktr = 0
-				If FO(nx).Draft = CSng(0) Then
-					If H1.AcPl = CSng(0) Then
+				If FO(nx).Draft = 0 Then
+					If H1.AcPl = 0 Then
 						For p = 1 To CInt(asp(nx))
-							If Not (Players(p).Status >= CSng(99)) And Players(p).Enrolled = 1 Then
-								If PreRegSwitch = CSng(1) Then
+							If Not (Players(p).Status >= 99) And Players(p).Enrolled = 1 Then
+								If PreRegSwitch = 1 Then
 									.Items.Add(Players(p).FullName)
 									VB6.SetItemData(lbox, ktr, p)
 									ktr = ktr + 1
 									
-								ElseIf PreRegSwitch = CSng(3) Then 
-									If Players(p).Sanct > CSng(1) Then
+								ElseIf PreRegSwitch = 3 Then 
+									If Players(p).Sanct > 1 Then
 										' Right-aligning to 10 characters makes the text sort
 										' follow numeric order, e.g. "         7" sorts before "
 										' 12" because a space sorts before a digit.
@@ -93,10 +93,10 @@ Partial Module Module4
 							End If
 						Next 
 					Else
-						If H1.AcPl And PreRegSwitch = CSng(1) Then
+						If H1.AcPl And PreRegSwitch = 1 Then
 							If Not FO(nx).DoubleElim Then
 								For p = 1 To CInt(asp(nx))
-									If Players(p).Drop = CSng(0) And Players(p).Enrolled = 1 Then
+									If Players(p).Drop = 0 And Players(p).Enrolled = 1 Then
 										.Items.Add(Players(p).FullName)
 										VB6.SetItemData(lbox, ktr, p)
 										ktr = ktr + 1
@@ -104,7 +104,7 @@ Partial Module Module4
 								Next 
 							Else
 								For p = 1 To CInt(asp(nx))
-									If Players(p).Drop = CSng(0) And Players(p).Enrolled = 1 Then
+									If Players(p).Drop = 0 And Players(p).Enrolled = 1 Then
 										' The one-digit bracket prefix makes the sort group
 										' players by bracket first and then by name.
 										.Items.Add(VB6.Format(Players(p).DoubleBracket, "0") & Players(p).FullName)
@@ -117,44 +117,44 @@ Partial Module Module4
 					End If
 				Else
 					For p = 1 To CInt(asp(nx))
-						r = CSng(0)
-						If Players(p).Drop = CSng(0) And Players(p).Enrolled = 1 Then
-							If PreRegSwitch = CSng(1) Then
+						r = 0
+						If Players(p).Drop = 0 And Players(p).Enrolled = 1 Then
+							If PreRegSwitch = 1 Then
 								If FixNameRange = True Then
 									' In this pass, only players whose uppercased first letter
 									' equals an entry of Y1 are listed.
 									y = UCase(Mid(Players(p).FullName, 1, 1))
 									For i = 1 To UBound(Y1) - 1
 										If y = Y1(i) Then
-											r = CSng(1)
+											r = 1
 											.Items.Add(Players(p).FullName)
 											Exit For
 										End If
 									Next 
 								Else 
 									.Items.Add(Players(p).FullName)
-									r = CSng(1)
+									r = 1
 								End If
-							ElseIf PreRegSwitch = CSng(3) Then 
-								If Players(p).Sanct > CSng(1) Then
+							ElseIf PreRegSwitch = 3 Then 
+								If Players(p).Sanct > 1 Then
 									.Items.Add(PINmask(Players(p).Sanct, p).TrimStart)
 								Else
 									.Items.Add(Players(p).JOEnumber)
 								End If
-								r = CSng(1)
+								r = 1
 							End If
-							If r = CSng(1) Then
+							If r = 1 Then
 								VB6.SetItemData(lbox, ktr, p)
 								ktr = ktr + 1
 							End If
 						End If
 					Next 
 				End If
-				.Sorted = CSng(1)
+				.Sorted = 1
 				.EndUpdate()
 				' An empty list ends the routine before any header, footer or reset of H1.AcPl. In
 				' range mode, an empty range still gets its page and later ranges follow.
-				If .Items.Count = CSng(0) And Not (FixNameRange And FO(nx).Draft And PreRegSwitch = 1) Then Exit Sub
+				If .Items.Count = 0 And Not (FixNameRange And FO(nx).Draft And PreRegSwitch = 1) Then Exit Sub
 			End With
 			
 			
@@ -166,51 +166,51 @@ Partial Module Module4
 				i = VB6.GetItemData(lbox, p)
 				' Item data 0 is skipped, since player indices start at 1.
 				If i > CInt(0) Then
-					With Players(CInt(i))
+					With Players(i)
 						
-						If FO(nx).Draft = CSng(0) Then
+						If FO(nx).Draft = 0 Then
 							linie = String.Format("{0,4}", i.ToString) & "   "
 						Else
-							If H1.AcPl = CSng(0) Then
-								linie = String.Format("{0,3}", Players(CInt(i)).Pod.ToString) & " "
+							If H1.AcPl = 0 Then
+								linie = String.Format("{0,3}", Players(i).Pod.ToString) & " "
 							Else
-								linie = String.Format("{0,3}", Players(CInt(i)).Pod.ToString) & String.Format("{0,5}", i.ToString) & " "
+								linie = String.Format("{0,3}", Players(i).Pod.ToString) & String.Format("{0,5}", i.ToString) & " "
 							End If
 						End If
-						If H1.AcPl = CSng(0) Then
-							linie = linie & Mid(Players(CInt(i)).FullName, 1, 28)
+						If H1.AcPl = 0 Then
+							linie = linie & Mid(Players(i).FullName, 1, 28)
 						Else
 							' With AcPl the prefix is 9 characters (3 pod, 5 number, 1 space), so
 							' the name is cut to 22 instead of 28.
-							linie = linie & Mid(Players(CInt(i)).FullName, 1, 22)
+							linie = linie & Mid(Players(i).FullName, 1, 22)
 						End If
 						linie = linie & SpaceSet(36, linie)
-						If Players(CInt(i)).Sanct > CSng(1) Then
-							linie = linie & PINmask(Players(CInt(i)).Sanct, i)
+						If Players(i).Sanct > 1 Then
+							linie = linie & PINmask(Players(i).Sanct, i)
 						Else
-							linie = linie & String.Format("{0,13}", Players(CInt(i)).JOEnumber)
+							linie = linie & String.Format("{0,13}", Players(i).JOEnumber)
 						End If
 						
 						If FO(nx).ProFlag = True Then
-							If Players(CInt(i)).ProFlag > 0 Then
+							If Players(i).ProFlag > 0 Then
 								linie = linie & String.Format("{0,6}", "Pro")
 							Else
 								linie = linie & Space(6)
 							End If
 							
 						ElseIf FO(nx).Team = True Then 
-							linie = linie & String.Format("{0,6}", VB6.Format(Players(CInt(i)).Team, "") & "/" & VB6.Format(Players(CInt(i)).TeamSeed, ""))
+							linie = linie & String.Format("{0,6}", VB6.Format(Players(i).Team, "") & "/" & VB6.Format(Players(i).TeamSeed, ""))
 							
 						ElseIf FO(nx).SwissSpreadCode = True Then 
-							linie = linie & String.Format("{0,6}", Players(CInt(i)).ScCode, "{0,6}")
+							linie = linie & String.Format("{0,6}", Players(i).ScCode, "{0,6}")
 						ElseIf FO(nx).AgeGroup = True Then 
-							linie = linie & String.Format("{0,6}", Players(CInt(i)).AgeGroup.ToString)
+							linie = linie & String.Format("{0,6}", Players(i).AgeGroup.ToString)
 						ElseIf FO(nx).Clan = True Then 
-							linie = linie & String.Format("{0,6}", Players(CInt(i)).Clan)
+							linie = linie & String.Format("{0,6}", Players(i).Clan)
 						ElseIf FO(nx).DoubleElim = True Then 
-							linie = linie & String.Format("{0,6}", Players(CInt(i)).DoubleSeed.ToString)
+							linie = linie & String.Format("{0,6}", Players(i).DoubleSeed.ToString)
 						ElseIf FO(nx).PlayerCountryCode = True Then 
-							linie = linie & String.Format("{0,6}", Find3Letter(Players(CInt(i)).CountryCode))
+							linie = linie & String.Format("{0,6}", Find3Letter(Players(i).CountryCode))
 						Else
 							linie = linie & Space(6)
 						End If
@@ -219,16 +219,16 @@ Partial Module Module4
 						' Team events show the team's byes instead.
 						If Not(FO(nx).Team = True Or FO(nx).Selim = True Or FO(nx).DoubleElim = True) Then
 							If Players(i).Byes > 0 Then
-								linie = linie & String.Format("{0,5}", Players(CInt(i)).Byes.ToString) & " "
+								linie = linie & String.Format("{0,5}", Players(i).Byes.ToString) & " "
 							Else
 								linie = linie & Space(6)
 							End If
 						ElseIf FO(nx).Team = True And FO(nx).Selim = False Then 
 							' The team number must lie in 1..teams before it is used to index
 							' Team.
-							If Players(CInt(i)).Team > CSng(0) And Players(CInt(i)).Team <= FO(nx).teams Then
-								If Team(Players(CInt(i)).Team).Byes > 0 Then
-									linie = linie & String.Format("{0,5}", Team(Players(CInt(i)).Team).Byes.ToString) & " "
+							If Players(i).Team > 0 And Players(i).Team <= FO(nx).teams Then
+								If Team(Players(i).Team).Byes > 0 Then
+									linie = linie & String.Format("{0,5}", Team(Players(i).Team).Byes.ToString) & " "
 								Else
 									linie = linie & Space(6)
 								End If
@@ -241,22 +241,22 @@ Partial Module Module4
 						linie = linie & " "
 						' Statuses 77, 78, 99 and 101 have fixed texts. Any other positive status
 						' prints a text followed by the Drop value.
-						If Players(CInt(i)).Status > CSng(0) Then
-							If Players(CInt(i)).Status = CSng(77) Then 
+						If Players(i).Status > 0 Then
+							If Players(i).Status = 77 Then 
 								linie = linie & langL(37, 1)
-							ElseIf Players(CInt(i)).Status = CSng(78) Then 
+							ElseIf Players(i).Status = 78 Then 
 								linie = linie & langL(959, 1)
-							ElseIf Players(CInt(i)).Status = CSng(99) Then 
+							ElseIf Players(i).Status = 99 Then 
 								linie = linie & langL(38, 1)
-							ElseIf Players(CInt(i)).Status = CSng(101) Then 
+							ElseIf Players(i).Status = 101 Then 
 								linie = linie & langL(1332, 1)
 							Else
-								linie = linie & langL(39, 1) & Players(CInt(i)).Drop
+								linie = linie & langL(39, 1) & Players(i).Drop
 							End If
 						Else
 							' The bracket remark appears only for status 0 and bracket 1 or 2.
-							If FO(nx).DoubleElim = True And Players(CInt(i)).DoubleBracket > 0 And Players(CInt(i)).DoubleBracket < 3 Then
-								linie = linie & langL(1388, 1) & Players(CInt(i)).DoubleBracket
+							If FO(nx).DoubleElim = True And Players(i).DoubleBracket > 0 And Players(i).DoubleBracket < 3 Then
+								linie = linie & langL(1388, 1) & Players(i).DoubleBracket
 							End If
 						End If
 						
@@ -304,7 +304,7 @@ errorhandler:
 		
 		With rbox
 			' Page 1 replaces the box contents, and later pages append.
-			If pnr = CSng(1) Then
+			If pnr = 1 Then
 				.Text = ""
 				.Text = .Text & vbNewLine
 			Else
@@ -323,7 +323,7 @@ errorhandler:
 			Else
 				' LV 4 selects German titles, and every other value selects English.
 				Select Case LV
-					Case CSng(4)
+					Case 4
 						linie = "Nummer Name" & Space(32) & "PIN"
 						If FO(nx).ProFlag = True Then
 							linie = linie & "    Pro"
@@ -385,7 +385,7 @@ errorhandler:
 			.BeginUpdate()
 			ktr = 0
 			' Single elimination sorts by name, and other formats sort by player number.
-			If FO(nx).Selim = CSng(0) Then
+			If FO(nx).Selim = 0 Then
 				For p = 1 To CInt(asp(nx))
 					If Players(p).Enrolled = 1 Then
 						' The "0000" prefix makes the sort follow player number, e.g. 0007 before
@@ -410,13 +410,13 @@ errorhandler:
 		
 		For n = 0 To lbox.Items.Count - 1
 			Indx = VB6.GetItemData(lbox, n)
-			If gefunden(Indx) = CSng(0) Then
+			If gefunden(Indx) = 0 Then
 				With Players(Indx)
 					linie = String.Format("{0,4}", Indx.ToString) & "   " & Mid(Players(Indx).FullName, 1, 28)
 					
 					linie = linie & SpaceSet(37, linie)
 					
-					If Players(Indx).Sanct > CSng(1) Then
+					If Players(Indx).Sanct > 1 Then
 						linie = linie & PINmask(Players(Indx).Sanct, Indx)
 					Else
 						linie = linie & String.Format("{0,13}", Players(Indx).JOEnumber)
@@ -445,14 +445,14 @@ errorhandler:
 					
 					' Unlike the first list, player byes are shown here for elimination formats
 					' too.
-					If FO(nx).Team = CSng(0) Then
+					If FO(nx).Team = 0 Then
 						If Players(Indx).Byes > 0 Then
 							linie = linie & String.Format("{0,5}", Players(Indx).Byes.ToString) & " "
 						Else
 							linie = linie & Space(6)
 						End If
 					ElseIf FO(nx).Team Then 
-						If Players(Indx).Team > CSng(0) And Players(Indx).Team <= FO(nx).teams Then
+						If Players(Indx).Team > 0 And Players(Indx).Team <= FO(nx).teams Then
 							If Team(Players(Indx).Team).Byes > 0 Then
 								linie = linie & String.Format("{0,5}", Team(Players(Indx).Team).Byes.ToString) & " "
 							Else
@@ -466,14 +466,14 @@ errorhandler:
 					End If
 					
 					linie = linie & " "
-					If Players(Indx).Status > CSng(0) Then
-						If Players(Indx).Status = CSng(77) Then 
+					If Players(Indx).Status > 0 Then
+						If Players(Indx).Status = 77 Then 
 							linie = linie & langL(37, 1)
-						ElseIf Players(Indx).Status = CSng(78) Then 
+						ElseIf Players(Indx).Status = 78 Then 
 							linie = linie & langL(959, 1)
-						ElseIf Players(Indx).Status = CSng(99) Then 
+						ElseIf Players(Indx).Status = 99 Then 
 							linie = linie & langL(38, 1)
-						ElseIf Players(Indx).Status = CSng(101) Then 
+						ElseIf Players(Indx).Status = 101 Then 
 							linie = linie & langL(1332, 1)
 						Else
 							linie = linie & langL(39, 1) & Players(Indx).Drop
