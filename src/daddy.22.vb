@@ -16,13 +16,13 @@ Partial Public Class Daddy
 #End Region
     Private Sub mnuSideEvents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSideEvents.Click
         If UserConfig.SideEvents = False Then Exit Sub
-        If nx > 0 Then Dim dummy8 As MsgBoxResult = MsgBox(langL(80, 1), MsgBoxStyle.Information) : Exit Sub
+        If nx > 0 Then MsgBox(langL(80, 1), MsgBoxStyle.Information) : Exit Sub
         ' Any open composite form gets its Button2 clicked before side-event mode starts.
         If fComposite IsNot Nothing Then fComposite.Button2.PerformClick()
         ' A PIN database name shorter than three characters blocks entry. The PIN database form
         ' opens instead, and the user has to click the menu again.
         If Len(koord.pin_dbname) < 3 Then
-            Dim dummypin As MsgBoxResult = MsgBox(langL(1567, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1567, 1), MsgBoxStyle.Information)
             If fPINdb Is Nothing Then fPINdb = New frmPINdb : fPINdb.MdiParent = H1
             fPINdb.Show()
             Exit Sub
@@ -64,7 +64,7 @@ L0:     On Error Resume Next
         ' If the system clock's year is below the threshold, the start is abandoned. The six menus
         ' disabled above are re-enabled and mnuTournament is clicked, the same undo as a declined
         ' confirmation. Keep both lists in step with the menus disabled at the top.
-        If Val(VB6.Format(Now, "yyyy")) < 2006 Then Dim dummy3 As MsgBoxResult = MsgBox(CStr(Now) & langL(280, 1), MsgBoxStyle.Information, langL(83, 1)) : mnuFile.Enabled = True : mnuEdit.Enabled = True : mnuView.Enabled = True : mnuPerform.Enabled = True : mnuPrint.Enabled = True : mnuDCIutil.Enabled = True : mnuTournament.PerformClick() : Exit Sub
+        If Val(VB6.Format(Now, "yyyy")) < 2006 Then MsgBox(CStr(Now) & langL(280, 1), MsgBoxStyle.Information, langL(83, 1)) : mnuFile.Enabled = True : mnuEdit.Enabled = True : mnuView.Enabled = True : mnuPerform.Enabled = True : mnuPrint.Enabled = True : mnuDCIutil.Enabled = True : mnuTournament.PerformClick() : Exit Sub
         ' DefaultButton2 makes No the default, so pressing Enter on this box does not start
         ' side-event mode.
         Dim dummy4 As MsgBoxResult = MsgBox(langL(81, 1) & CStr(Now) & langL(82, 1), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, langL(83, 1))
@@ -131,7 +131,7 @@ L2:     If bf > 0 Then FileClose(bf)
     End Sub
     Private Sub mnuSEalltourns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fAllEv Is Nothing Then fAllEv = New frmSideAllEv : fAllEv.MdiParent = H1
         fAllEv.Show()
     End Sub
@@ -139,7 +139,7 @@ L2:     If bf > 0 Then FileClose(bf)
         If ActiveSideEvent = False Then Exit Sub
         ' An ast of zero or below stops this and the other event screens and print jobs with
         ' message 1513.
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         ' Each screen is created once with H1 as MDI parent and reused on later clicks while its
         ' variable stays set.
         If fSideComposite Is Nothing Then fSideComposite = New frmSideComposite : fSideComposite.MdiParent = H1
@@ -152,30 +152,30 @@ L2:     If bf > 0 Then FileClose(bf)
     End Sub
     Private Sub mnuSEeventmaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEeventmaster.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fEventMaster Is Nothing Then fEventMaster = New frmSideEventMaster : fEventMaster.MdiParent = H1
         fEventMaster.Show()
     End Sub
     Private Sub mnuSEplayermaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEplayermaster.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fPlayerMaster Is Nothing Then fPlayerMaster = New frmSidePlayerMaster : fPlayerMaster.MdiParent = H1
         fPlayerMaster.Show()
     End Sub
     Private Sub mnuSEeventreport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEeventreport.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fsideDCImatches Is Nothing Then fsideDCImatches = New frmSideDCImatches : fsideDCImatches.MdiParent = H1
         fsideDCImatches.Show()
     End Sub
     Private Sub mnuSEjudgeload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEJudgeLoad.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             If fJudgeLoad Is Nothing Then fJudgeLoad = New frmSideJudgeLoad : fJudgeLoad.MdiParent = H1
             fJudgeLoad.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEPcancelfont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -183,9 +183,9 @@ L2:     If bf > 0 Then FileClose(bf)
         Dim dc As Integer
         If BrugerFont = "" And BrugerFS <= 0 Then dc = 0 Else dc = 1
         If dc <> 0 Then
-            Dim dummy3 As MsgBoxResult = MsgBox(langL(13, 1), MsgBoxStyle.Information)
+            MsgBox(langL(13, 1), MsgBoxStyle.Information)
         Else
-            Dim dummy4 As MsgBoxResult = MsgBox(langL(1593, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1593, 1), MsgBoxStyle.Information)
         End If
         BrugerFont = ""
         BrugerFS = 0
@@ -201,19 +201,19 @@ L2:     If bf > 0 Then FileClose(bf)
             If fCreateL Is Nothing Then fCreateL = New frmSideCreate : fCreateL.MdiParent = H1
             fCreateL.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEprizes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEprizes.Click
         If SEActive = False Then Exit Sub
         ' In this handler the ast check runs before the ActiveSideEvent check and shows 1513,
         ' while the inactive branch shows 1515, the same messages as the other handlers.
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If ActiveSideEvent Then
             If fsidePrizes Is Nothing Then fsidePrizes = New frmSidePrizes : fsidePrizes.MdiParent = H1
             fsidePrizes.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEjudges_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEjudges.Click
@@ -236,95 +236,95 @@ L2:     If bf > 0 Then FileClose(bf)
                 Shell("c:\windows\notepad.exe """ & fileSENotePad & """", AppWinStyle.NormalFocus, False)
             Catch ex As Exception
                 If Exists(fileSENotePad) Then Delete(fileSENotePad)
-                Dim dummy5 As MsgBoxResult = MsgBox(langL(1846, 1) & vbCrLf & SEdir & FOL.ident & "357.txt" & langL(1847, 1), MsgBoxStyle.Information)
+                MsgBox(langL(1846, 1) & vbCrLf & SEdir & FOL.ident & "357.txt" & langL(1847, 1), MsgBoxStyle.Information)
             End Try
         Else
-            Dim dummy4 As MsgBoxResult = MsgBox(langL(84, 1), MsgBoxStyle.Information)
+            MsgBox(langL(84, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEOpenTourns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEOpenTourns.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fOpenEv Is Nothing Then fOpenEv = New frmSideOpenEv : fOpenEv.MdiParent = H1
         fOpenEv.Show()
     End Sub
     Private Sub mnuSERunEv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSERunEv.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fRunEv Is Nothing Then fRunEv = New frmSideRunEv : fRunEv.MdiParent = H1
         fRunEv.Show()
     End Sub
     Private Sub mnuSEAllEv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEAllEv.Click
         If ActiveSideEvent = False Then Exit Sub
-        If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+        If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
         If fAllEv Is Nothing Then fAllEv = New frmSideAllEv : fAllEv.MdiParent = H1
         fAllEv.Show()
     End Sub
     Private Sub mnuSEsummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEsummary.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             If fSideSummary Is Nothing Then fSideSummary = New frmSideSummary : fSideSummary.MdiParent = H1
             fSideSummary.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSEPinCorr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSEPinCorr.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             If fCorrPin Is Nothing Then fCorrPin = New frmSideCorrPin : fCorrPin.MdiParent = H1
             fCorrPin.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuSideDCIreport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSideDCIreport.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             If fSideDCIreport Is Nothing Then fSideDCIreport = New frmSideDCIreporting : fSideDCIreport.MdiParent = H1
             fSideDCIreport.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuXwinners_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuXwinners.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             If fXwinners Is Nothing Then fXwinners = New frmSideXwinners : fXwinners.MdiParent = H1
             fXwinners.Show()
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuPopen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPopen.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             PrintLJob("Ropen", 0)
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuPrunning_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrunning.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             PrintLJob("Rrunning", 0)
         Else
-            Dim dummy4 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuPall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPall.Click
         If SEActive = False Then Exit Sub
         If ActiveSideEvent Then
-            If ast <= 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
+            If ast <= 0 Then MsgBox(langL(1513, 1), MsgBoxStyle.Information) : Exit Sub
             PrintLJob("Rall", 0)
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuPsummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPsummary.Click
@@ -342,10 +342,10 @@ L2:     If bf > 0 Then FileClose(bf)
                 Next
                 PrintLJob("Rsummary", 0)
             Else
-                Dim dummy2 As MsgBoxResult = MsgBox(langL(1513, 1), MsgBoxStyle.Information)
+                MsgBox(langL(1513, 1), MsgBoxStyle.Information)
             End If
         Else
-            Dim dummy2 As MsgBoxResult = MsgBox(langL(1515, 1), MsgBoxStyle.Information)
+            MsgBox(langL(1515, 1), MsgBoxStyle.Information)
         End If
     End Sub
     Private Sub mnuRisk2210_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRisk2210.Click
@@ -362,31 +362,31 @@ L2:     If bf > 0 Then FileClose(bf)
         ' The composite form opens only when nx is zero or below and side-event mode is off. In
         ' every other case message 96 shows.
         If nx <= 0 And SEActive = False Then m9 = 0 Else m9 = 1
-        If m9 Then Dim dummy4 As MsgBoxResult = MsgBox(langL(96, 1), MsgBoxStyle.Information) : Exit Sub
+        If m9 Then MsgBox(langL(96, 1), MsgBoxStyle.Information) : Exit Sub
         If fComposite Is Nothing Then fComposite = New frmComposite : fComposite.MdiParent = H1
         fComposite.Show()
     End Sub
     Private Sub mnuCS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCS.Click
         ' More than one tournament blocks the network manager before network availability is
         ' checked.
-        If nTourns > 1 Then Dim dummy4 As MsgBoxResult = MsgBox(langL(202, 1), MsgBoxStyle.Information) : Exit Sub
+        If nTourns > 1 Then MsgBox(langL(202, 1), MsgBoxStyle.Information) : Exit Sub
         ' Check network available
-        If My.Computer.Network.IsAvailable = False Then Dim dummy3 As Integer = MsgBox(langL(203, 1), MsgBoxStyle.Exclamation) : Exit Sub
+        If My.Computer.Network.IsAvailable = False Then MsgBox(langL(203, 1), MsgBoxStyle.Exclamation) : Exit Sub
         If nx > 0 Then
             Dim dummy1 As Integer
             ' With nx above zero, Team, Selim, BoardGame or Manual on FO(nx) blocks the network
             ' manager. So does program, kampf and ar all being equal.
             If FO(nx).Team OrElse FO(nx).Selim OrElse FO(nx).BoardGame OrElse FO(nx).Manual Then dummy1 = 1 Else dummy1 = 0
-            If dummy1 Then Dim dummy2 As MsgBoxResult = MsgBox(langL(254, 1), MsgBoxStyle.Information) : Exit Sub
+            If dummy1 Then MsgBox(langL(254, 1), MsgBoxStyle.Information) : Exit Sub
             If FO(nx).program = FO(nx).kampf And FO(nx).kampf = FO(nx).ar Then dummy1 = 1 Else dummy1 = 0
-            If dummy1 Then Dim dummy2 As MsgBoxResult = MsgBox(langL(490, 1), MsgBoxStyle.Information) : Exit Sub
+            If dummy1 Then MsgBox(langL(490, 1), MsgBoxStyle.Information) : Exit Sub
         End If
         If fNM Is Nothing Then fNM = New frmNetworkManager : fNM.MdiParent = H1
         fNM.Show()
     End Sub
     Private Sub mnuSideboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSideboard.Click
-        If nx = 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1, 1), MsgBoxStyle.Information) : Exit Sub
-        If FO(nx).program = 0 Then Dim dummy7 As MsgBoxResult = MsgBox(langL(57, 1), MsgBoxStyle.Information) : Exit Sub
+        If nx = 0 Then MsgBox(langL(1, 1), MsgBoxStyle.Information) : Exit Sub
+        If FO(nx).program = 0 Then MsgBox(langL(57, 1), MsgBoxStyle.Information) : Exit Sub
         If fSideBoard Is Nothing Then fSideBoard = New frmSideBoard : fSideBoard.MdiParent = H1
         fSideBoard.Show()
     End Sub
@@ -400,9 +400,9 @@ L2:     If bf > 0 Then FileClose(bf)
     End Sub
 
     Private Sub mnuSpecialEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSpecialEditor.Click
-        If nx = 0 Then Dim dummy1 As MsgBoxResult = MsgBox(langL(1, 1), MsgBoxStyle.Information) : Exit Sub
+        If nx = 0 Then MsgBox(langL(1, 1), MsgBoxStyle.Information) : Exit Sub
         ' The editor needs a nonzero program or Prolong set.
-        If Not (FO(nx).program <> 0 Or FO(nx).Prolong) Then Dim dummy4 As MsgBoxResult = MsgBox(langL(387, 1), MsgBoxStyle.Information) : Exit Sub
+        If Not (FO(nx).program <> 0 Or FO(nx).Prolong) Then MsgBox(langL(387, 1), MsgBoxStyle.Information) : Exit Sub
         ' When kampf equals ar and POar is above zero, the Results menu is clicked instead and the
         ' editor does not open.
         If FO(nx).kampf = FO(nx).ar Then
