@@ -99,7 +99,7 @@ Partial Public Class frmPlayerEntry
         If asp(nx) > MaxPlayers Then
             s = langL(347, 1) & vbNewLine
             s = s & langL(1558, 1) & MaxPlayers & langL(348, 1)
-            Dim response As MsgBoxResult = MsgBox(s, MsgBoxStyle.Information, langL(349, 1))
+            MsgBox(s, MsgBoxStyle.Information, langL(349, 1))
             Me.Close()
             If H2 IsNot Nothing Then
                 H2.Show()

@@ -655,7 +655,7 @@ nop:
 
         Dim msg As String = langL(220, 1) & vbCrLf & vbCrLf
         msg = msg & langL(332, 1)
-        Dim ertu As MsgBoxResult = MsgBox(msg, MsgBoxStyle.Exclamation)
+        MsgBox(msg, MsgBoxStyle.Exclamation)
         If fPlayoff Is Nothing Then
             fPlayoff = New frmPlayoff
             fPlayoff.MdiParent = H1
