@@ -65,11 +65,7 @@ Public Class frmRating
         Try
             Dim head As Integer = 6 '//6 linier er reserveret til sidehoved. En linie mellem hver
             With dlgPS.PageSettings
-                If .Landscape Then
-                    iPrintAreaHeight = VB.Int(.PaperSize.Width - .Margins.Top - .Margins.Bottom)
-                Else
-                    iPrintAreaHeight = VB.Int(.PaperSize.Height - .Margins.Top - .Margins.Bottom)
-                End If
+                iPrintAreaHeight = VB.Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Printable height is divided by the chosen font's height, and the six header
                 ' lines are taken off. With a paper height of 1100, margins of 30 and a font
                 ' height of 19, 1040/19 gives 54, so a page holds 48 report lines.
