@@ -287,8 +287,13 @@ Public Class StandingsTests
                                End Sub)
             Assert.True(Enumerable.Range(1, 8).Any(Function(p) Oppon(nx, p, 5).points > 0))
             EnterRound()
+            ' The format has no OOMWP; the tester's setting has it worked out too.
+            UserConfig.Tester = True
             main.mnuStandings.PerformClick()
+            UserConfig.Tester = False
             Assert.Equal(langL(609, 1) & "5", fStandings.Text)
+            ' A's OOMWP: the mean over all its opponents' opponents, that is of its opponents' OMWPs.
+            Assert.Equal(Enumerable.Range(1, 5).Average(Function(k) HandOMWP(Oppon(nx, 1, k).opponent, 5)), Accum1(1).OOMWP, 6)
 
             main.mnuStanAma.PerformClick()
             Assert.Equal(langL(1672, 1) & "5", fStandings.Text)
