@@ -406,6 +406,16 @@ Public Class PrintTests
         Using run As New ProgramRun()
             ' The prize tables, as an installed copy has them in the user folder.
             File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Prizes.txt"), "C:\DCIReporterUser\Prizes.txt")
+            ' A file of one valid entry keeps it as the whole table.
+            Dim tables() As String = File.ReadAllLines("C:\DCIReporterUser\Prizes.txt")
+            Try
+                File.WriteAllLines("C:\DCIReporterUser\Prizes.txt", {tables(0)})
+                run.Start().Close()
+                Assert.Equal(1, UBound(FTprizes))
+                Assert.Equal("Q1", FTprizes(1).Code)
+            Finally
+                File.WriteAllLines("C:\DCIReporterUser\Prizes.txt", tables)
+            End Try
             Dim main As Daddy = StartWithEvent(run, 16)
             AddPlayers(8)
             Using a As New Answers(run)

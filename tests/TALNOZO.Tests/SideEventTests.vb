@@ -198,7 +198,13 @@ Public Class SideEventTests
             Assert.True(File.Exists(SEdir & id & "351.dat"))
 
             Dim format As Integer = AFormat(m)
-            AddTournament(m, answers, "Booster", format, 1, 8)
+            AddTournament(m, answers, "Booster", format, 1, 7)
+            ' With this tournament the only one, a player entered again is refused, not seated twice.
+            Dim shown As Integer = run.Dialogs.Count
+            m.Text1.Text = Pin(1) : m.Command1.PerformClick()
+            Assert.Equal(langL(1042, 1), run.Dialogs.Skip(shown).FirstOrDefault())
+            Assert.Equal(7, SEturn(1).players)
+            m.Text1.Text = Pin(8) : m.Command1.PerformClick()
             AddTournament(m, answers, "Sealed", format, 1, 0)
             Assert.Equal(2, ast)
             Assert.Equal(8, SEturn(1).players)
