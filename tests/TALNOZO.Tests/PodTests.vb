@@ -149,6 +149,16 @@ Public Class PodTests
             Assert.Equal(3, fSelect.ListBox3.Items.Count)
             Dim t As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox3, 2)
             Assert.Equal(Matches(1, t, 1).b, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(fSelect.ListBox2, 2))
+            ' One table at or below table 1, which has no players: the draw gives up after three
+            ' seconds with none (table 1 is put back after ten, should it not).
+            Dim m1 As matchesLayout = Matches(1, 1, 1)
+            Matches(1, 1, 1) = Nothing
+            fSelect.TextBox1.Text = "1"
+            fSelect.TextBox2.Text = "1"
+            Using New Threading.Timer(Sub() Matches(1, 1, 1) = m1, Nothing, 10000, Threading.Timeout.Infinite)
+                fSelect.Button3.PerformClick()
+            End Using
+            Assert.Equal(0, fSelect.ListBox3.Items.Count)
             fSelect.Close()
         End Using
     End Sub
@@ -175,6 +185,27 @@ Public Class PodTests
             Assert.Equal(7, Pod(1, PodOf(byes(0)), 1))
             Assert.Equal(FO(1).pover, Oppon(1, byes(0), 1).points)
             Assert.True(Enumerable.Range(1, 15).Except(byes).All(Function(p) PodOf(Oppon(1, p, 1).opponent) = PodOf(p)))
+            fPodPairingControl.Close()
+            ' Re-Pair of a full pod of eleven (slots 2 to 12) in round 1 gives one of them the bye.
+            ResetEverything()
+            NewEvent(11)
+            H1.mnuMakePods.PerformClick()
+            Application.DoEvents()
+            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+            H1.mnuPair.PerformClick()
+            Application.DoEvents()
+            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick())
+            Assert.Equal(11, Pod(1, 1, 1))
+            fPodPairingControl.TextBox1.Text = "1"
+            ' A Re-Pair that has not returned after ten seconds is stopped.
+            Dim ui As Threading.Thread = Threading.Thread.CurrentThread
+            Using New Threading.Timer(Sub() ui.Abort(), Nothing, 10000, Threading.Timeout.Infinite)
+                PairingTests.Answering(run, Sub() fPodPairingControl.Button1.PerformClick())
+            End Using
+            Assert.DoesNotContain(langL(1705, 1), run.Dialogs)
+            Assert.Single(Enumerable.Range(1, 11).Where(Function(p) Oppon(1, p, 1).opponent = ByeNb))
+            Assert.True(Enumerable.Range(1, 11).All(Function(p) Oppon(1, p, 1).opponent = ByeNb OrElse Oppon(1, Oppon(1, p, 1).opponent, 1).opponent = p))
             fPodPairingControl.Close()
             ' Round 4 of two pods of four, 1-4 and 5-8: of 1-4, only 1 and 2 have not met, and
             ' 5-8 can meet only as 5-8 and 6-7. Round, player, opponent, points of each.
