@@ -172,14 +172,19 @@ Public Class PodTests
     Public Sub GivesTheOddPodsByeAndLeavesAPodThatCannotPair()
         Using run As New ProgramRun()
             run.Start()
-            NewEvent(15)
-            H1.mnuMakePods.PerformClick()
-            Application.DoEvents()
-            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
-            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
-            H1.mnuPair.PerformClick()
-            Application.DoEvents()
-            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick())
+            ' A new event of this many players, its pods made and their round 1 paired.
+            Dim podsPaired As Action(Of Integer) =
+                Sub(players As Integer)
+                    NewEvent(players)
+                    H1.mnuMakePods.PerformClick()
+                    Application.DoEvents()
+                    PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
+                    PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
+                    H1.mnuPair.PerformClick()
+                    Application.DoEvents()
+                    PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick())
+                End Sub
+            podsPaired(15)
             Dim byes As List(Of Integer) = Enumerable.Range(1, 15).Where(Function(p) Oppon(1, p, 1).opponent = ByeNb).ToList()
             Assert.Single(byes)
             Assert.Equal(7, Pod(1, PodOf(byes(0)), 1))
@@ -188,14 +193,7 @@ Public Class PodTests
             fPodPairingControl.Close()
             ' Re-Pair of a full pod of eleven (slots 2 to 12) in round 1 gives one of them the bye.
             ResetEverything()
-            NewEvent(11)
-            H1.mnuMakePods.PerformClick()
-            Application.DoEvents()
-            PairingTests.Answering(run, Sub() fMakePods.Button6.PerformClick(), "OK", "OK", "OK", "OK")
-            PairingTests.Answering(run, Sub() fMakePods.Button1.PerformClick(), "OK", "OK", "Yes", "OK")
-            H1.mnuPair.PerformClick()
-            Application.DoEvents()
-            PairingTests.Answering(run, Sub() fPodPair.Button1.PerformClick())
+            podsPaired(11)
             Assert.Equal(11, Pod(1, 1, 1))
             fPodPairingControl.TextBox1.Text = "1"
             ' A Re-Pair that has not returned after ten seconds is stopped.
