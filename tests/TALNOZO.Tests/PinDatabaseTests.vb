@@ -518,6 +518,19 @@ Public Class PinDatabaseTests
                           "3" & vbTab & "First3 Last3" & vbTab & Pin(3) & vbTab & "6",
                           "4" & vbTab & "First4 Last4" & vbTab & Pin(4) & vbTab & "3",
                           "5" & vbTab & "First2 Last2" & vbTab & Pin(2) & vbTab & "1"}, File.ReadAllLines(FullPath("check.txt")))
+
+            ' As a team event with the pro flag on: only the members of a team with ProFlag 0 are
+            ' marked amateur.
+            FO(nx).Team = True : FO(nx).team_size = 2 : FO(nx).teams = 2 : FO(nx).ProFlag = True
+            Team(1) = New TeamData With {.id = 1, .enrolled = 1, .TeamName = "Pros", .p1 = 1, .p2 = 2, .ProFlag = 1}
+            Team(2) = New TeamData With {.id = 2, .enrolled = 1, .TeamName = "Amateurs", .p1 = 3, .p2 = 4}
+            For k As Integer = 1 To 3
+                Toppon(nx, 1, k).opponent = 2 : Toppon(nx, 2, k).opponent = 1 : Toppon(nx, 1, k).points = 3
+            Next
+            ClickWithFile(AddressOf main.mnuCheckRequest.PerformClick, FullPath("team.txt"))
+            Dim members() As String = File.ReadAllLines(FullPath("team.txt")).Skip(1).ToArray()
+            Assert.Equal({"First3 Last3", "First4 Last4"}, members.Where(Function(l) l.EndsWith(vbTab & "*")).Select(Function(l) l.Split(vbTab)(1)))
+            Assert.Equal({"First1 Last1", "First2 Last2"}, members.Where(Function(l) Not l.EndsWith("*")).Select(Function(l) l.Split(vbTab)(1)))
         End Using
     End Sub
 

@@ -183,6 +183,30 @@ Public Class PlayoffTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Random Pairing in the playoff window of a team elimination event of 11 teams of three (33
+    ''' active players): a bracket of 8 draws 8 different teams.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawsATeamEventsBracketOfEightAtRandom()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(33)
+            FO(1).Selim = True : FO(1).Team = True : FO(1).team_size = 3 : FO(1).teams = 11
+            For t As Integer = 1 To 11
+                Team(t) = New TeamData With {.id = t, .enrolled = 1, .TeamName = "Team " & t, .p1 = 3 * t - 2, .p2 = 3 * t - 1, .p3 = 3 * t}
+            Next
+            H1.mnuPlayoffPairing.PerformClick()
+            selimasp(1) = 8
+            ' A draw that never ends ends the test run instead.
+            Using guard As New Threading.Timer(Sub(s) Environment.FailFast("Random Pairing did not end"), Nothing, 20000, Threading.Timeout.Infinite)
+                fPlayoff.Button11.PerformClick()
+            End Using
+            Assert.Equal(8, selimasp(1))
+            Assert.Equal(8, Enumerable.Range(1, 8).Select(Function(s) selim(1, s, 2)).Where(Function(t) t >= 1 AndAlso t <= 11).Distinct().Count())
+        End Using
+    End Sub
+
     ''' <summary>Perform > Pairing of a single elimination event, round by round to its winner.</summary>
     <Theory>
     <InlineData(8, 3, 0)>
