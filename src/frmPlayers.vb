@@ -139,28 +139,15 @@ Public Class frmPlayers
                         blois(2) = 1
                     End If
                 End If
-                If mpswitch = 0 Then
-                    If Not FO(nx).team Then
-                        If FO(nx).Draft AndAlso FO(nx).podseat > 0 Then
-                            .Columns.Add(langL(1326,1), 60, HorizontalAlignment.Center)
-                        Else
-                            If UseRatings Then
-                                .Columns.Add(langL(1570,1) & " 2", 60, HorizontalAlignment.Center)
-                            Else
-                                .Columns.Add(langL(1413,1), 60, HorizontalAlignment.Center) ' extra column ?team?
-                                blois(3) = 1
-                            End If
-                        End If
-                    Else
-                        .Columns.Add(langL(780,1), 60, HorizontalAlignment.Center)
-                    End If
+                If mpswitch = 0 AndAlso FO(nx).team Then
+                    .Columns.Add(langL(780,1), 60, HorizontalAlignment.Center)
+                ElseIf mpswitch = 0 AndAlso FO(nx).Draft AndAlso FO(nx).podseat > 0 Then
+                    .Columns.Add(langL(1326,1), 60, HorizontalAlignment.Center)
+                ElseIf UseRatings Then
+                    .Columns.Add(langL(1570,1) & " 2", 60, HorizontalAlignment.Center)
                 Else
-                    If UseRatings Then
-                        .Columns.Add(langL(1570,1) & " 2", 60, HorizontalAlignment.Center)
-                    Else
-                        .Columns.Add(langL(1413,1), 60, HorizontalAlignment.Center) ' extra column ?team?
-                        blois(3) = 1
-                    End If
+                    .Columns.Add(langL(1413,1), 60, HorizontalAlignment.Center) ' extra column ?team?
+                    blois(3) = 1
                 End If
                 If FO(nx).Team OrElse FO(nx).DoubleElim Then
                     .Columns.Add(langL(1273,1), 60, HorizontalAlignment.Center) 'seed 
