@@ -464,7 +464,7 @@ PROC_ERR:
             Editorhovede = 6
             With dlgPS.PageSettings
 
-                iPrintAreaHeight = Int(IIf(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
+                iPrintAreaHeight = Int(If(.Landscape, .PaperSize.Width, .PaperSize.Height) - .Margins.Top - .Margins.Bottom)
                 ' Example: a paper height of 1100 with margins of 30 and 30 leaves 1040. With a
                 ' font height of 18 that gives Int(57.8) = 57, and minus 6 gives lpp 51. lpp must
                 ' be set before any list builder runs, which is why PrinterSetup calls this last.

@@ -150,7 +150,7 @@ Partial Module Module4
 						End If
 					Next 
 				End If
-				.Sorted = 1
+				.Sorted = True
 				.EndUpdate()
 				' An empty list ends the routine before any header, footer or reset of H1.AcPl. In
 				' range mode, an empty range still gets its page and later ranges follow.
