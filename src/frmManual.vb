@@ -198,8 +198,9 @@ Public Class frmManual
                 .redraw = False
                 'gegeneinander
                 For l = 1 To FO(nx).kampf
-                    ' Matches are written to consecutive rows from row 1, round by round and slot
-                    ' by slot.
+                    ' Each round's matches are written to consecutive rows from the first row
+                    ' labelled with that round, slot by slot.
+                    fnr = (l - 1) * rsg + 1
                     For h = 1 To 32
                         If Matches(nx, h, l).match > 0 Then
                             .row = fnr
@@ -273,13 +274,21 @@ Public Class frmManual
                 fnr = 1
                 .redraw = False
                 Do Until EOF(h)
-                    ' Each line holds the sanction number and the name as Button1 writes them. The
-                    ' number lands in ddate and is not used, so only column 1 is filled.
+                    ' Each line holds the sanction number and the name as Button1 writes them.
+                    ' Column 1 gets the name and column 2 the index of the player with that
+                    ' number and name, which Button1 needs to write the line again.
                     Input(h, ddate)
                     Input(h, par)
                     .row = fnr
                     .col = 1
                     .Text = par
+                    For j = 1 To asp(nx)
+                        If Players(j).Sanct = ddate AndAlso Players(j).FullName = par Then
+                            .col = 2
+                            .Text = CStr(j)
+                            Exit For
+                        End If
+                    Next j
                     fnr += 1
                     ' Stops after row 64, the last row of grid3.
                     If fnr > .Rows - 1 Then
@@ -655,6 +664,8 @@ fm10:
             End If
         End If
         Me.Close()
+        ' Cancel in the closing prompt keeps the window, and the event, open.
+        If Not fManual Is Nothing Then Exit Sub
         If Not Me.FinishOrder And FO(nx).kampf > 0 Then
             Button4.PerformClick()
         End If
@@ -743,6 +754,8 @@ fm10:
             With AxMSFlexGrid3
                 .redraw = False
                 For j = lbox.Items.Count - 1 To 0 Step -1
+                    ' Stops after row 64, the last row of grid3, as in_ManualFiles does.
+                    If fnr > .Rows - 1 Then Exit For
                     pnr = GetItemData(lbox, j)
                     .row = fnr
                     .col = 0
@@ -1201,7 +1214,7 @@ fm10:
             If .MouseRow > 0 Then
                 .row = .MouseRow
                 ' All three source cells must be filled. Rows read back from the finish file carry
-                ' only a name, so they cannot be moved until Button4 rebuilds the list.
+                ' no points, so they cannot be moved until Button4 rebuilds the list.
                 If Val(rk3) > 0 AndAlso Len(husk31) > 0 AndAlso Len(husk32) > 0 AndAlso Len(husk33) > 0 Then
                     .col = 0
                     If Len(.Text) > 0 Then

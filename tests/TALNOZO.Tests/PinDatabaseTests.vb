@@ -601,6 +601,50 @@ Public Class PinDatabaseTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A manual-entry event of 65 players (33 rows a round) and two rounds, round 1 of one match:
+    ''' the finishing order takes the 64 rows it has. Opened again, round 2's match stands in round
+    ''' 2's rows, and a Save keeps both rounds and the whole finishing order. Close after an edit,
+    ''' No to saving and Cancel when closing asks again, keeps the window and the event open.
+    ''' </summary>
+    <Fact>
+    Public Sub ReopensAManualEventAsSavedAndCancelKeepsItOpen()
+        Using run As New ProgramRun()
+            Dim main As Daddy = StartIn(run)
+            Create(main, 2, manual:=True)
+            AddPlayers(65)
+            main.MenuManual.PerformClick()
+            With fManual.AxMSFlexGrid2
+                For Each row() As String In {New String() {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, New String() {"34", "First1 Last1", "First3 Last3", "", "1", "3"}}
+                    .Row = CInt(row(0))
+                    For c As Integer = 1 To 5
+                        .Col = c
+                        .Text = row(c)
+                    Next
+                Next
+            End With
+            fManual.Button4.PerformClick()
+            Assert.Equal(2, FO(nx).kampf)
+            Assert.Equal(64, File.ReadAllLines(FileFinish(nx)).Length)
+            main.MenuManual.PerformClick()
+            Assert.Equal("First3 Last3", Cell(fManual.AxMSFlexGrid2, 34, 2))
+            fManual.Button1.PerformClick()
+            Assert.Equal({2, 3}, {Matches(nx, 1, 1).b, Matches(nx, 1, 2).b})
+            Assert.Equal(64, File.ReadAllLines(FileFinish(nx)).Length)
+
+            Dim f As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim grid As AxMSFlexGridLib.AxMSFlexGrid = fManual.AxMSFlexGrid2
+            grid.GetType().GetMethod("OnMouseDown", f).Invoke(grid, {New MouseEventArgs(MouseButtons.Right, 1, 80, grid.Height - 5, 0)})
+            grid = fManual.AxMSFlexGrid3
+            grid.GetType().GetMethod("OnMouseUp", f).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            run.Dialogs.Clear()
+            PlayoffTests.Answering(run, Sub() fManual.Button2.PerformClick(), {}, "No")
+            Assert.Equal({langL(1005, 1), langL(1005, 1)}, run.Dialogs)
+            Assert.NotNull(fManual)
+            Assert.True(nx > 0)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PlayerTeamAndJudgeEntryFillInTheNameOfANumberFromThePinDatabase()
         Using run As New ProgramRun()
