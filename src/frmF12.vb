@@ -487,18 +487,20 @@ Public Class frmF12
         ' text.
         n = InStr(1, TextBox1.Text, "[", Microsoft.VisualBasic.CompareMethod.Text)
         If n > 3 Then TextBox1.Text = Mid(TextBox1.Text, 1, n - 2)
-        TextBox1.Text = TextBox1.Text.Trim
+        ' The search ignores leading and trailing spaces; the box keeps them, so a space typed
+        ' between two names stays where it was typed.
+        Dim s As String = TextBox1.Text.Trim
         With ListBox1
             If .Items.Count = 0 Then Exit Sub
             ' Clearing the selection first makes SetSelected raise SelectedIndexChanged, and so
             ' run lookup, even when the same name matches again. With no match the details stay
             ' empty.
             .SelectedIndex = -1 : ListBox2.Items.Clear()
-            le = Len(TextBox1.Text)
+            le = Len(s)
             ' Prefix match that ignores case: only the first le characters of each name are
             ' compared, and the first hit in sorted order is selected.
             For xx = 0 To .Items.Count - 1
-                If InStr(1, Mid(.GetItemText(.Items.Item(xx)), 1, le), TextBox1.Text, Microsoft.VisualBasic.CompareMethod.Text) > 0 Then .SetSelected(xx, True) : Exit For
+                If InStr(1, Mid(.GetItemText(.Items.Item(xx)), 1, le), s, Microsoft.VisualBasic.CompareMethod.Text) > 0 Then .SetSelected(xx, True) : Exit For
             Next xx
         End With
         TextBox1.Focus()

@@ -516,11 +516,12 @@ Public Class frmProgress
                     End If
                 Else
                     ' A hidden entrant in by-number mode takes no grid row. r1 is not advanced, so
-                    ' the next entrant reuses the same row.
+                    ' the next entrant reuses the same row. By name only an empty list gets here,
+                    ' and it ends the list.
                     If r_m = 1 Then
                         p1 = p1 + 1
                     End If
-                    If (Not FO(nx).Team AndAlso r_m = 1 AndAlso p1 > asp(nx)) OrElse (FO(nx).Team AndAlso r_m = 1 AndAlso p1 > FO(nx).teams) Then
+                    If (Not FO(nx).Team AndAlso r_m = 1 AndAlso p1 > asp(nx)) OrElse (FO(nx).Team AndAlso r_m = 1 AndAlso p1 > FO(nx).teams) OrElse (r_m = 2 AndAlso p2 > lbox.Items.Count - 1) Then
                         Exit Do
                     End If
                 End If
@@ -670,13 +671,14 @@ Public Class frmProgress
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         On Error Resume Next
 
-        ' Trimming means leading or trailing spaces never take part in the match.
-        TextBox1.Text = TextBox1.Text.Trim
+        ' Trimming means leading or trailing spaces never take part in the match. The box keeps
+        ' them, so a space typed between two names stays where it was typed.
+        Dim s As String = TextBox1.Text.Trim
         Dim v As Integer
         Dim z As Integer
         With AxMSFlexGrid1
-            If Len(TextBox1.Text) > 0 Then
-                z = Len(TextBox1.Text)
+            If Len(s) > 0 Then
+                z = Len(s)
                 .Redraw = False
                 If .Rows > 0 Then
                     .Col = 1
@@ -688,7 +690,7 @@ Public Class frmProgress
                             ' Case-insensitive prefix match. Searching "ab" finds the first name
                             ' starting "AB" or "ab", selects its whole row and scrolls it to the
                             ' top.
-                            If String.Compare(Mid(.Text, 1, z), TextBox1.Text, True) = 0 Then
+                            If String.Compare(Mid(.Text, 1, z), s, True) = 0 Then
                                 .Row = v
                                 .Col = 0
                                 .RowSel = v

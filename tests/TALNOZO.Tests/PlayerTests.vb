@@ -144,6 +144,12 @@ Public Class PlayerTests
             main.mnuF12.PerformClick()
             F12.TextBox1.Text = "Anna"
             Assert.Contains(F12.ListBox2.Items.Cast(Of String), Function(l) l.EndsWith("Anna Young"))
+            ' A name typed key by key, its space too.
+            F12.TextBox1.Text = ""
+            For Each ch As Char In "Adam B"
+                F12.TextBox1.SelectedText = ch
+            Next
+            Assert.Contains(F12.ListBox2.Items.Cast(Of String), Function(l) l.EndsWith("Adam Baker"))
 
             ' File > Local Players: a player of the local file, marked, is enrolled through F2 with
             ' the file's country.

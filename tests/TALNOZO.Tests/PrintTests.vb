@@ -517,7 +517,12 @@ Public Class PrintTests
                 Next
                 Assert.Equal(7, listed)
                 Assert.EndsWith(langL(375, 1) & (grid.Rows - 1), fProgress.Label2.Text)
-                fProgress.TextBox1.Text = "Dnn"
+                ' A name typed key by key, its space too, finds the player.
+                fProgress.TextBox1.Focus()
+                For Each ch As Char In Players(4).FullName
+                    fProgress.TextBox1.SelectedText = ch
+                Next
+                Assert.Equal(Players(4).FullName, fProgress.TextBox1.Text)
                 grid.Col = 1
                 Assert.Equal(Players(4).FullName, grid.Text)
                 grid.Col = 3
@@ -525,6 +530,18 @@ Public Class PrintTests
                 grid.Col = 6
                 ' Round 1 is paired at random: a bye shows its points alone.
                 Assert.StartsWith(Oppon(nx, 4, 1).points & If(Oppon(nx, 4, 1).opponent = ByeNb, "", "-"), grid.Text)
+
+                ' With no player enrolled the report by name lists no one; one that has not
+                ' returned after ten seconds is stopped.
+                fProgress.Close()
+                For p As Integer = 1 To 7
+                    Players(p).Enrolled = 0
+                Next
+                Dim ui As Threading.Thread = Threading.Thread.CurrentThread
+                Using New Threading.Timer(Sub() ui.Abort(), Nothing, 10000, Threading.Timeout.Infinite)
+                    main.mnuProgress.PerformClick()
+                End Using
+                Assert.Equal(1, fProgress.AxMSFlexGrid1.Rows)
             End Using
         End Using
     End Sub
