@@ -96,15 +96,18 @@ Public Class frmFixedSeating
             Else
                 With AxMSFlexGrid1
                     .Redraw = False
+                    ' As for players, no row of an earlier list stays behind.
+                    .Clear()
                     For index = 0 To newli.Items.Count - 1
                         anzplayers = GetItemData(newli, index)
                         .Row = autono : .Col = 0 : .Text = Team(anzplayers).FixedSeat.ToString
                         .Col = 1 : .Text = Team(anzplayers).TeamName
                         If FO(nx).sanct Then .Col = 2 : .Text = PINmask(Players(Team(anzplayers).p1).Sanct, Team(anzplayers).p1)
+                        .Col = 3 : .Text = anzplayers.ToString
                         autono = autono + 1
                         If autono > .Rows - 1 Then .Rows += 1
                     Next
-                    If autono > 14 Then .Rows = autono - 1
+                    If autono > 14 Then .Rows = autono
                     .TopRow = 0
                     .Col = 0
                     .Redraw = True

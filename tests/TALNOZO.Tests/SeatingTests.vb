@@ -141,6 +141,38 @@ Public Class SeatingTests
     End Sub
 
     ''' <summary>
+    ''' Edit > Fixed Seating in a team event: fifteen teams given seats from the search list all
+    ''' stand in the list of fixed seats; a double click there picks a team, and Enter with no
+    ''' seat takes its seat away.
+    ''' </summary>
+    <Fact>
+    Public Sub GivesFifteenTeamsFixedSeatsAndTakesOneAway()
+        Using run As New ProgramRun()
+            run.Start()
+            NewEvent(45, True)
+            H1.mnuFixedSeating.PerformClick()
+            Application.DoEvents()
+            Dim g1 As AxMSFlexGridLib.AxMSFlexGrid = fFixedSeating.AxMSFlexGrid1
+            Dim g2 As AxMSFlexGridLib.AxMSFlexGrid = fFixedSeating.AxMSFlexGrid2
+            For t As Integer = 1 To 15
+                g2.TopRow = RowOf(g2, t)
+                DoubleClickRow(g2, RowOf(g2, t))
+                fFixedSeating.TextBox2.Text = CStr(3 * t - 2)
+                fFixedSeating.Button4.PerformClick()
+                Assert.Equal(3 * t - 2, Team(t).FixedSeat)
+            Next
+            Assert.True(Enumerable.Range(1, 15).All(Function(t) RowOf(g1, t) >= 0))
+            g1.TopRow = RowOf(g1, 15)
+            DoubleClickRow(g1, RowOf(g1, 15))
+            Assert.EndsWith(Team(15).TeamName & " #15", fFixedSeating.Label4.Text)
+            fFixedSeating.TextBox2.Text = ""
+            fFixedSeating.Button4.PerformClick()
+            Assert.Equal(0, Team(15).FixedSeat)
+            Assert.Equal(-1, RowOf(g1, 15))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Perform > Seat All Teams: Seat puts the 4 teams of a team event at tables 1-2, each once;
     ''' Print by Table prints the list of their players.
     ''' </summary>
