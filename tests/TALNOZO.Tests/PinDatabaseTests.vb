@@ -561,6 +561,23 @@ Public Class PinDatabaseTests
     End Sub
 
     ''' <summary>
+    ''' Edit > Manual Tournament Registration, with these rows of its match grid: row, the two
+    ''' names, the draw or bye marker and the two player numbers.
+    ''' </summary>
+    Private Shared Sub EnterManual(main As Daddy, ParamArray rows As String()())
+        main.MenuManual.PerformClick()
+        With fManual.AxMSFlexGrid2
+            For Each row() As String In rows
+                .Row = CInt(row(0))
+                For c As Integer = 1 To 5
+                    .Col = c
+                    .Text = row(c)
+                Next
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
     ''' A manual-entry event of one round, as File > Create Tournament makes one: Edit > Manual
     ''' Tournament Registration takes that round (1 beat 2, 3 drew with 4) and its finishing order,
     ''' again on a second Save, and the event's report lists the round's matches and the finishing order.
@@ -571,16 +588,7 @@ Public Class PinDatabaseTests
             Dim main As Daddy = StartIn(run)
             Create(main, 1, manual:=True)
             AddPlayers(4)
-            main.MenuManual.PerformClick()
-            With fManual.AxMSFlexGrid2
-                For Each row() As String In {New String() {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, New String() {"2", "First3 Last3", "First4 Last4", "X", "3", "4"}}
-                    .Row = CInt(row(0))
-                    For c As Integer = 1 To 5
-                        .Col = c
-                        .Text = row(c)
-                    Next
-                Next
-            End With
+            EnterManual(main, {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, {"2", "First3 Last3", "First4 Last4", "X", "3", "4"})
             fManual.Button4.PerformClick()
             Assert.Equal(1, FO(nx).kampf)
             fManual.Button1.PerformClick()
@@ -613,16 +621,7 @@ Public Class PinDatabaseTests
             Dim main As Daddy = StartIn(run)
             Create(main, 2, manual:=True)
             AddPlayers(65)
-            main.MenuManual.PerformClick()
-            With fManual.AxMSFlexGrid2
-                For Each row() As String In {New String() {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, New String() {"34", "First1 Last1", "First3 Last3", "", "1", "3"}}
-                    .Row = CInt(row(0))
-                    For c As Integer = 1 To 5
-                        .Col = c
-                        .Text = row(c)
-                    Next
-                Next
-            End With
+            EnterManual(main, {"1", "First1 Last1", "First2 Last2", "", "1", "2"}, {"34", "First1 Last1", "First3 Last3", "", "1", "3"})
             fManual.Button4.PerformClick()
             Assert.Equal(2, FO(nx).kampf)
             Assert.Equal(64, File.ReadAllLines(FileFinish(nx)).Length)
